@@ -1,0 +1,177 @@
+' Stand-in for the FlexCell grid control's clipboard, row, file and print work (outside library that can't be had here)
+Partial Public Class Grid
+    Private pages As New List(Of Integer()), pageNo As Integer
+
+    Friend Sub ClearRange(s As Integer())
+        For Each k In New List(Of Long)(Data.Keys)
+            Dim r = CInt(k >> 16), c = CInt(k And &HFFFF)
+            If r >= s(0) AndAlso r <= s(2) AndAlso c >= s(1) AndAlso c <= s(3) Then Store(r, c, "", Nothing)
+        Next
+    End Sub
+
+    Friend Sub CopySel(cut As Boolean)
+        Dim s = Sel(), lr, lc As Integer, sb As New System.Text.StringBuilder
+        LastUsed(lr, lc)
+        For r = s(0) To Math.Min(s(2), Math.Max(lr, s(0)))
+            For c = s(1) To Math.Min(s(3), Math.Max(lc, s(1)))
+                sb.Append(If(c > s(1), vbTab, "")).Append(GetText(r, c))
+            Next
+            sb.Append(vbCrLf)
+        Next
+        Clipboard.SetText(sb.ToString())
+        If cut Then ClearRange(s)
+    End Sub
+
+    Friend Sub PasteSel()
+        If Not Clipboard.ContainsText() Then Return
+        Dim t = Clipboard.GetText().Replace(vbCrLf, vbLf).Replace(vbCr, vbLf), s = Sel(), w = 1
+        If t.EndsWith(vbLf) Then t = t.Substring(0, t.Length - 1)
+        Dim lines = t.Split(CChar(vbLf))
+        For i = 0 To lines.Length - 1
+            Dim f = lines(i).Split(CChar(vbTab))
+            w = Math.Max(w, f.Length)
+            For j = 0 To f.Length - 1
+                Store(s(0) + i, s(1) + j, f(j), Nothing)
+            Next
+        Next
+        MoveTo(s(0), s(1), False)
+        SetEnd(s(0) + lines.Length - 1, s(1) + w - 1)
+    End Sub
+
+    Friend Sub DeleteSelRows()
+        Dim s = Sel(), r1 = Math.Max(1, s(0)), n = s(2) - r1 + 1
+        If n < 1 Then Return
+        EndEdit(True)
+        ShiftRows(r1, -n)
+        Rows = mRows - n
+    End Sub
+
+    Friend Sub InsertSelRows()
+        Dim s = Sel(), r1 = Math.Max(1, s(0)), n = s(2) - r1 + 1
+        If n < 1 Then Return
+        EndEdit(True)
+        ShiftRows(r1, n)
+        Rows = mRows + n
+    End Sub
+
+    Private Shared Function Esc(t As String) As String
+        Return t.Replace("\", "\\").Replace(vbTab, "\t").Replace(vbCr, "\r").Replace(vbLf, "\n")
+    End Function
+
+    Private Shared Function Unesc(t As String) As String
+        Dim sb As New System.Text.StringBuilder, i = 0
+        Do While i < t.Length
+            If t(i) = "\"c AndAlso i + 1 < t.Length Then
+                i += 1
+                sb.Append(If(t(i) = "t"c, vbTab, If(t(i) = "r"c, vbCr, If(t(i) = "n"c, vbLf, t(i).ToString()))))
+            Else
+                sb.Append(t(i))
+            End If
+            i += 1
+        Loop
+        Return sb.ToString()
+    End Function
+
+    Public Sub SaveFile(fileName As String)
+        EndEdit(True)
+        Using w As New IO.StreamWriter(fileName, False, System.Text.Encoding.UTF8)
+            w.WriteLine(mRows & vbTab & mCols)
+            For Each kv In widths
+                w.Write(kv.Key & ":" & kv.Value & vbTab)
+            Next
+            w.WriteLine()
+            For Each kv In Data
+                w.WriteLine((kv.Key >> 16) & vbTab & (kv.Key And &HFFFF) & vbTab & If(kv.Value.Bold, 1, 0) & vbTab & Esc(kv.Value.Text))
+            Next
+        End Using
+    End Sub
+
+    Public Sub OpenFile(fileName As String)
+        EndEdit(True)
+        Dim lines = IO.File.ReadAllLines(fileName, System.Text.Encoding.UTF8), f = lines(0).Split(CChar(vbTab))
+        Data.Clear() : widths.Clear()
+        mRows = CInt(f(0)) : mCols = CInt(f(1))
+        For Each p In lines(1).Split(New Char() {CChar(vbTab)}, StringSplitOptions.RemoveEmptyEntries)
+            widths(CInt(p.Split(":"c)(0))) = CInt(p.Split(":"c)(1))
+        Next
+        For i = 2 To lines.Length - 1
+            f = lines(i).Split(New Char() {CChar(vbTab)}, 4)
+            If f.Length = 4 Then Store(CInt(f(0)), CInt(f(1)), Unesc(f(3)), f(2) = "1")
+        Next
+        topRow = 1 : leftCol = 1 : curR = 1 : curC = 1
+        Trim()
+        RaiseEvent RowColChange(Me, New RowColChangeEventArgs(curR, curC))
+    End Sub
+
+    Private Function MakeDoc() As Drawing.Printing.PrintDocument
+        Dim d As New Drawing.Printing.PrintDocument, ps = PageSetup
+        d.DefaultPageSettings.Landscape = ps.Landscape
+        d.DefaultPageSettings.Margins = New Drawing.Printing.Margins(CInt(ps.LeftMargin * 100), CInt(ps.RightMargin * 100), CInt(ps.TopMargin * 100), CInt(ps.BottomMargin * 100))
+        AddHandler d.BeginPrint, Sub() pageNo = 0
+        AddHandler d.PrintPage, AddressOf PrintPage
+        Return d
+    End Function
+
+    Public Function ShowPageSetupDialog() As DialogResult
+        Dim d = MakeDoc()
+        Using dlg As New PageSetupDialog With {.Document = d}
+            Dim res = dlg.ShowDialog()
+            If res = DialogResult.OK Then
+                Dim m = d.DefaultPageSettings.Margins
+                PageSetup.Landscape = d.DefaultPageSettings.Landscape
+                PageSetup.LeftMargin = m.Left / 100.0F : PageSetup.RightMargin = m.Right / 100.0F
+                PageSetup.TopMargin = m.Top / 100.0F : PageSetup.BottomMargin = m.Bottom / 100.0F
+            End If
+            Return res
+        End Using
+    End Function
+
+    Public Sub PrintPreview()
+        Using dlg As New PrintPreviewDialog With {.Document = MakeDoc()}
+            dlg.ShowDialog()
+        End Using
+    End Sub
+
+    Public Sub Print()
+        MakeDoc().Print()
+    End Sub
+
+    Private Sub PrintPage(sender As Object, e As Drawing.Printing.PrintPageEventArgs)
+        Dim ps = PageSetup, z = ps.Zoom / 100.0F, k = 100.0F / 96.0F, mb = e.MarginBounds, lr, lc As Integer
+        LastUsed(lr, lc)
+        Dim r0 = 1, c0 = 1, rh = RowH() * k, n = Math.Max(1, CInt(Math.Floor(mb.Height / (rh * z))))
+        For c = 0 To lc
+            If GetText(0, c) <> "" Then r0 = 0
+        Next
+        For r = 0 To lr
+            If GetText(r, 0) <> "" Then c0 = 0
+        Next
+        Dim blocks As New List(Of Integer()), x = 0.0F, b0 = c0
+        For c = c0 To lc
+            If x > 0 AndAlso x + ColW(c) * k * z > mb.Width Then blocks.Add({b0, c - 1}) : b0 = c : x = 0
+            x += ColW(c) * k * z
+        Next
+        blocks.Add({b0, Math.Max(b0, lc)})
+        Dim rowPages = Math.Max(1, CInt(Math.Ceiling((lr - r0 + 1) / n))), blk = blocks(pageNo \ rowPages)
+        Dim ra = r0 + (pageNo Mod rowPages) * n, rb = Math.Min(lr, ra + n - 1), bw = 0.0F
+        For c = blk(0) To blk(1)
+            bw += ColW(c) * k
+        Next
+        Dim g = e.Graphics, ox = mb.Left + If(ps.CenterHorizontally, (mb.Width - bw * z) / 2, 0), oy = mb.Top + If(ps.CenterVertically, (mb.Height - (rb - ra + 1) * rh * z) / 2, 0)
+        g.TranslateTransform(ox, oy) : g.ScaleTransform(z, z)
+        Dim y = 0.0F
+        For r = ra To rb
+            x = 0
+            For c = blk(0) To blk(1)
+                Dim rc As New RectangleF(x, y, ColW(c) * k, rh), d = Item(r, c)
+                If ps.PrintGridLines Then g.DrawRectangle(Pens.Black, rc.X, rc.Y, rc.Width, rc.Height)
+                If d IsNot Nothing Then g.DrawString(d.Text, If(d.Bold, boldFont, mFont), Brushes.Black, New RectangleF(rc.X + 3, rc.Y, rc.Width - 4, rc.Height), sfLeft)
+                x += rc.Width
+            Next
+            y += rh
+        Next
+        g.ResetTransform()
+        pageNo += 1
+        e.HasMorePages = pageNo < rowPages * blocks.Count
+    End Sub
+End Class

@@ -1,0 +1,93 @@
+Imports System.Threading
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+' Runs every test body on one UI thread with a message loop, as the program runs its forms.
+Public Module UI
+    Private Ctl As Control
+    Private ReadOnly Started As New ManualResetEvent(False)
+
+    Public Sub Run(Body As Action)
+        If Ctl Is Nothing Then
+            Dim T As New Thread(Sub()
+                                    Ctl = New Control
+                                    Ctl.CreateControl()
+                                    Started.Set()
+                                    Application.Run()
+                                End Sub)
+            T.SetApartmentState(ApartmentState.STA)
+            T.IsBackground = True
+            T.Start()
+            Started.WaitOne()
+        End If
+        Dim Err As Exception = Nothing
+        Ctl.Invoke(Sub()
+                       Try
+                           Body()
+                       Catch ex As Exception
+                           Err = ex
+                       End Try
+                   End Sub)
+        If Err IsNot Nothing Then Throw New Exception(Err.Message, Err)
+    End Sub
+
+    ' Lets the message loop run (paint, focus, timers) for a while.
+    Public Sub Pump(Optional Ms As Integer = 50)
+        Dim Until = Date.Now.AddMilliseconds(Ms)
+        Do
+            Application.DoEvents()
+            Thread.Sleep(5)
+        Loop While Date.Now < Until
+    End Sub
+
+    ' Answers the next modal dialog (message box or ShowDialog form) as a user would: Act gets the dialog form.
+    Public Sub Answer(Act As Action(Of Form))
+        Dim Tm As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler Tm.Tick, Sub()
+                                For Each F As Form In Application.OpenForms
+                                    If F.Modal Then
+                                        Tm.Stop()
+                                        Tm.Dispose()
+                                        Act(F)
+                                        Exit For
+                                    End If
+                                Next
+                            End Sub
+        Tm.Start()
+    End Sub
+
+    Public Sub Answer(Result As DialogResult)
+        Answer(Sub(F) F.DialogResult = Result)
+    End Sub
+
+    ' The main window as the program starts it, with its first spreadsheet.
+    Public Function MainWindow() As MDIForm1
+        Dim M = CrossSectionMS.My.MyProject.Forms.MDIForm1
+        If Not M.Visible Then M.Show()
+        Pump()
+        Return M
+    End Function
+
+    ' A new start of the program: the old main window closes (Yes), saved settings are removed.
+    Public Function Fresh() As MDIForm1
+        Dim Old = CrossSectionMS.My.MyProject.Forms.MDIForm1
+        If Old.Visible Then
+            Answer(DialogResult.Yes)
+            Old.Close()
+            Pump()
+        End If
+        ClearSettings()
+        NewFile = 0
+        Return MainWindow()
+    End Function
+
+    Public Sub ClearSettings()
+        Try
+            DeleteSetting("CrossSectionMS")
+        Catch
+        End Try
+    End Sub
+
+    Public Function ActiveGrid() As FlexCell.Grid
+        Return CType(CrossSectionMS.My.MyProject.Forms.MDIForm1.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+    End Function
+End Module
