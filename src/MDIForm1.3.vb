@@ -117,6 +117,10 @@ L0:
         Next
     End Sub
 
+    Private Sub ListToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ListToolStripMenuItem.Click
+        WindowList1.ShowDialog()
+    End Sub
+
     Private Sub ToolStripStatusLabel1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripStatusLabel1.Click
     End Sub
 

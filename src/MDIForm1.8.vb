@@ -377,15 +377,15 @@ ErrHandler:
 ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
-    Private Sub LettersToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub LettersToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles LettersToolStripMenuItem.Click
     End Sub
     Private Sub AboutToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AboutToolStripMenuItem.Click
         AboutBox1.Show()
     End Sub
-    Private Sub ToolStripMenuItem18_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ToolStripMenuItem18_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem18.Click
         Sort1.Show()
     End Sub
-    Private Sub ToolStripMenuItem17_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ToolStripMenuItem17_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem17.Click
         SearchFor.Show()
     End Sub
     Private Sub ToolStripMenuItem16_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
@@ -531,6 +531,33 @@ ErrHandler:
                 ActiveGrid.Cell(1, 5).Text = "Easting"
                 ActiveGrid.Cell(1, 6).Text = "Northing"
                 ActiveGrid.Cell(1, 7).Text = "Data"
+            End If
+        End If
+    End Sub
+    Private Sub ToolStripMenuItem6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem6.Click
+        Dim j As Short
+        Dim ActiveGrid As Grid
+        If Not Main Is Nothing Then
+            ActiveGrid = ActiveMdiChild.ActiveControl
+            If Not ActiveGrid Is Nothing Then
+                For j = 1 To 100
+                    ActiveGrid.Cell(1, j).Text = ""
+                Next
+                FState(Val(ActiveMdiChild.Tag)).GraphType = "Cross Section"
+                ToolStripStatusLabel1.Text = FState(Val(ActiveMdiChild.Tag)).GraphType
+                ActiveGrid.Cell(1, SampleCol).Text = "Sample #"
+                ActiveGrid.Cell(1, NameCol).Text = "Name"
+                ActiveGrid.Cell(1, SymbolCol).Text = "Symbol"
+                ActiveGrid.Cell(1, ColorCol).Text = "Color"
+                ActiveGrid.Cell(1, XCol).Text = "X"
+                ActiveGrid.Cell(1, YCol).Text = "Y"
+                ActiveGrid.Cell(1, TopCol).Text = "Top"
+                ActiveGrid.Cell(1, BottCol).Text = "Bottom"
+                ActiveGrid.Cell(1, LengthCol).Text = "Length"
+                ActiveGrid.Cell(1, DatumCol).Text = "Datum"
+                ActiveGrid.Cell(1, BearCol).Text = "Bearing"
+                ActiveGrid.Cell(1, InclCol).Text = "Inclination"
+                ActiveGrid.Cell(1, DataCol).Text = "Data"
             End If
         End If
     End Sub
