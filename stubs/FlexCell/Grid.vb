@@ -21,6 +21,20 @@ Partial Public Class Grid
         End Sub
     End Class
 
+    Private Class VBar
+        Inherits VScrollBar
+        Public Sub New()
+            SetStyle(ControlStyles.Selectable, False)
+        End Sub
+    End Class
+
+    Private Class HBar
+        Inherits HScrollBar
+        Public Sub New()
+            SetStyle(ControlStyles.Selectable, False)
+        End Sub
+    End Class
+
     Friend Class CellData
         Public Text As String = ""
         Public Bold As Boolean
@@ -29,14 +43,14 @@ Partial Public Class Grid
     Public Event RowColChange(sender As Object, e As RowColChangeEventArgs)
     Public Event CellChange(sender As Object, e As CellChangeEventArgs)
 
-    Friend Data As New Dictionary(Of Long, CellData)
+    Private Data As New Dictionary(Of Long, CellData)
     Private widths As New Dictionary(Of Integer, Integer)
     Private mRows As Integer = 50, mCols As Integer = 11
     Private curR As Integer = 1, curC As Integer = 1, endR As Integer = 1, endC As Integer = 1
     Private topRow As Integer = 1, leftCol As Integer = 1, dragMode As Integer = -1
     Private mFont As Font = Control.DefaultFont, boldFont As Font = New Font(Control.DefaultFont, FontStyle.Bold)
     Private mRowNum As Boolean = True, editing As Boolean, syncing As Boolean
-    Private WithEvents vs As New VScrollBar, hs As New HScrollBar, ed As New TextBox
+    Private WithEvents vs As New VBar, hs As New HBar, ed As New TextBox
     Private ReadOnly sfLeft As New StringFormat(StringFormatFlags.NoWrap) With {.LineAlignment = StringAlignment.Center}
     Private ReadOnly sfMid As New StringFormat(StringFormatFlags.NoWrap) With {.LineAlignment = StringAlignment.Center, .Alignment = StringAlignment.Center}
 
@@ -50,8 +64,8 @@ Partial Public Class Grid
         SetStyle(ControlStyles.Selectable Or ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
         vs.Dock = DockStyle.Right : hs.Dock = DockStyle.Bottom
         vs.TabStop = False : hs.TabStop = False : ed.TabStop = False
-        ed.Visible = False : ed.BorderStyle = BorderStyle.None
-        Controls.AddRange({ed, vs, hs})
+        ed.BorderStyle = BorderStyle.None
+        Controls.AddRange({vs, hs})
         BackColor = SystemColors.Window
         SyncScroll()
     End Sub
@@ -137,7 +151,7 @@ Partial Public Class Grid
         Return d
     End Function
 
-    Friend Function GetText(r As Integer, c As Integer) As String
+    Private Function GetText(r As Integer, c As Integer) As String
         Dim d = Item(r, c)
         Return If(d Is Nothing, "", d.Text)
     End Function
@@ -153,6 +167,7 @@ Partial Public Class Grid
     End Sub
 
     Private Sub Trim()
+        EndEdit(True)
         For Each k In New List(Of Long)(Data.Keys)
             If (k >> 16) >= mRows OrElse (k And &HFFFF) >= mCols Then Data.Remove(k)
         Next
@@ -161,7 +176,7 @@ Partial Public Class Grid
         SyncScroll() : Invalidate()
     End Sub
 
-    Friend Sub ShiftRows(from As Integer, n As Integer)
+    Private Sub ShiftRows(from As Integer, n As Integer)
         Dim nd As New Dictionary(Of Long, CellData)
         For Each kv In Data
             Dim r = CInt(kv.Key >> 16)
@@ -174,22 +189,22 @@ Partial Public Class Grid
         Data = nd
     End Sub
 
-    Friend Sub LastUsed(ByRef lr As Integer, ByRef lc As Integer)
+    Private Sub LastUsed(ByRef lr As Integer, ByRef lc As Integer)
         lr = 0 : lc = 0
         For Each kv In Data
             If kv.Value.Text <> "" Then lr = Math.Max(lr, CInt(kv.Key >> 16)) : lc = Math.Max(lc, CInt(kv.Key And &HFFFF))
         Next
     End Sub
 
-    Friend Function Sel() As Integer()
+    Private Function Sel() As Integer()
         Return {Math.Min(curR, endR), Math.Min(curC, endC), Math.Max(curR, endR), Math.Max(curC, endC)}
     End Function
 
     Friend Function ColW(c As Integer) As Integer
         Dim w As Integer
-        If widths.TryGetValue(c, w) Then Return w
-        If c = 0 Then Return TextRenderer.MeasureText(Math.Max(1, mRows - 1).ToString(), mFont).Width + 12
-        Return 80
+        If Not widths.TryGetValue(c, w) Then w = If(c = 0, 30, 80)
+        If c = 0 AndAlso mRowNum Then w = Math.Max(w, TextRenderer.MeasureText(Math.Max(1, mRows - 1).ToString(), mFont).Width + 12)
+        Return w
     End Function
 
     Friend Sub SetColW(c As Integer, w As Integer)
@@ -406,7 +421,7 @@ Partial Public Class Grid
         ed.Font = mFont
         ed.Text = If(seed, GetText(curR, curC))
         ed.SetBounds(ColX(curC) + 3, RowH() * (curR - topRow + 1) + (RowH() - ed.Height) \ 2, ColW(curC) - 5, ed.Height)
-        editing = True : ed.Visible = True : ed.Focus()
+        editing = True : Controls.Add(ed) : ed.Focus()
         ed.SelectionStart = ed.Text.Length
     End Sub
 
@@ -419,8 +434,8 @@ Partial Public Class Grid
             RaiseEvent CellChange(Me, New CellChangeEventArgs(curR, curC, old))
         End If
         Dim f = ed.Focused
-        ed.Visible = False
-        If f Then ActiveControl = Nothing : Focus()
+        Controls.Remove(ed)
+        If f Then Focus()
     End Sub
 
     Private Sub ed_LostFocus(sender As Object, e As EventArgs) Handles ed.LostFocus

@@ -2,7 +2,7 @@
 Partial Public Class Grid
     Private pages As New List(Of Integer()), pageNo As Integer
 
-    Friend Sub ClearRange(s As Integer())
+    Private Sub ClearRange(s As Integer())
         For Each k In New List(Of Long)(Data.Keys)
             Dim r = CInt(k >> 16), c = CInt(k And &HFFFF)
             If r >= s(0) AndAlso r <= s(2) AndAlso c >= s(1) AndAlso c <= s(3) Then Store(r, c, "", Nothing)
@@ -127,9 +127,34 @@ Partial Public Class Grid
     End Function
 
     Public Sub PrintPreview()
-        Using dlg As New PrintPreviewDialog With {.Document = MakeDoc()}
-            dlg.ShowDialog()
-        End Using
+        Dim ps = PageSetup, w = If(ps.Landscape, 1100, 850), h = 1950 - w, n = 0
+        Dim mb As New Rectangle(CInt(ps.LeftMargin * 100), CInt(ps.TopMargin * 100), w - CInt((ps.LeftMargin + ps.RightMargin) * 100), h - CInt((ps.TopMargin + ps.BottomMargin) * 100))
+        Dim f As New Form With {.Text = "Print Preview", .Size = New Size(700, 850), .StartPosition = FormStartPosition.CenterScreen, .ShowInTaskbar = False}
+        Dim pb As New PictureBox With {.Dock = DockStyle.Fill, .SizeMode = PictureBoxSizeMode.Zoom, .BackColor = Color.Gray}
+        Dim bar As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 32}
+        Dim pv As New Button With {.Text = "< Prev"}, nx As New Button With {.Text = "Next >"}, pr As New Button With {.Text = "Print"}, cl As New Button With {.Text = "Close", .DialogResult = DialogResult.Cancel}
+        Dim show = Sub(d As Integer)
+                       n += d
+                       Dim bmp As New Bitmap(w, h), e As Drawing.Printing.PrintPageEventArgs
+                       bmp.SetResolution(100, 100)
+                       Using g = Graphics.FromImage(bmp)
+                           g.Clear(Color.White)
+                           e = New Drawing.Printing.PrintPageEventArgs(g, mb, New Rectangle(0, 0, w, h), Nothing)
+                           pageNo = n : PrintPage(Nothing, e)
+                       End Using
+                       If pb.Image IsNot Nothing Then pb.Image.Dispose()
+                       pb.Image = bmp : nx.Enabled = e.HasMorePages : pv.Enabled = n > 0
+                       f.Text = "Print Preview - page " & (n + 1)
+                   End Sub
+        AddHandler pv.Click, Sub() show(-1)
+        AddHandler nx.Click, Sub() show(1)
+        AddHandler pr.Click, Sub() Print()
+        bar.Controls.AddRange({pv, nx, pr, cl})
+        f.Controls.AddRange({pb, bar})
+        f.CancelButton = cl
+        show(0)
+        f.ShowDialog(Me)
+        f.Dispose()
     End Sub
 
     Public Sub Print()

@@ -67,6 +67,28 @@ Public Module UI
         Return M
     End Function
 
+    ' Types keys into the focused control as the keyboard does ("~" is Enter).
+    Public Sub Type(Text As String)
+        Dim WndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each Ch As Char In Text
+            Dim C As Control = If(Form.ActiveForm, CrossSectionMS.My.MyProject.Forms.MDIForm1)
+            Do While TypeOf C Is ContainerControl AndAlso CType(C, ContainerControl).ActiveControl IsNot Nothing
+                C = CType(C, ContainerControl).ActiveControl
+            Loop
+            If TypeOf C Is Form AndAlso CType(C, Form).ActiveMdiChild IsNot Nothing Then C = CType(C, Form).ActiveMdiChild.ActiveControl
+            Do While TypeOf C Is ContainerControl AndAlso CType(C, ContainerControl).ActiveControl IsNot Nothing
+                C = CType(C, ContainerControl).ActiveControl
+            Loop
+            If Ch = "~"c Then
+                Dim M = Message.Create(C.Handle, &H100, New IntPtr(Keys.Return), IntPtr.Zero)
+                If Not C.PreProcessMessage(M) Then WndProc.Invoke(C, {M})
+            Else
+                WndProc.Invoke(C, {Message.Create(C.Handle, &H102, New IntPtr(AscW(Ch)), IntPtr.Zero)})
+            End If
+            Pump(10)
+        Next
+    End Sub
+
     ' A new start of the program: the old main window closes (Yes), saved settings are removed.
     Public Function Fresh() As MDIForm1
         Dim Old = CrossSectionMS.My.MyProject.Forms.MDIForm1
