@@ -489,7 +489,7 @@ ErrHandler:
     End Sub
     Private Sub ToolStripMenuItem33_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
     End Sub
-    Private Sub AutoColorsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub AutoColorsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AutoColorsToolStripMenuItem.Click
         Dim value1 As Boolean
         value1 = True
         ' The menu tick and AutoColor are flipped together so they always agree; value1 is simply
