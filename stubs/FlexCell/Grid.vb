@@ -50,7 +50,8 @@ Partial Public Class Grid
     Private topRow As Integer = 1, leftCol As Integer = 1, dragMode As Integer = -1
     Private mFont As Font = Control.DefaultFont, boldFont As Font = New Font(Control.DefaultFont, FontStyle.Bold)
     Private mRowNum As Boolean = True, editing As Boolean, syncing As Boolean
-    Private WithEvents vs As New VBar, hs As New HBar, ed As New TextBox
+    Private WithEvents vs As New VBar, hs As New HBar
+    Private edText As String
     Private ReadOnly sfLeft As New StringFormat(StringFormatFlags.NoWrap) With {.LineAlignment = StringAlignment.Center}
     Private ReadOnly sfMid As New StringFormat(StringFormatFlags.NoWrap) With {.LineAlignment = StringAlignment.Center, .Alignment = StringAlignment.Center}
 
@@ -63,8 +64,7 @@ Partial Public Class Grid
     Public Sub New()
         SetStyle(ControlStyles.Selectable Or ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
         vs.Dock = DockStyle.Right : hs.Dock = DockStyle.Bottom
-        vs.TabStop = False : hs.TabStop = False : ed.TabStop = False
-        ed.BorderStyle = BorderStyle.None
+        vs.TabStop = False : hs.TabStop = False
         Controls.AddRange({vs, hs})
         BackColor = SystemColors.Window
         SyncScroll()
@@ -339,7 +339,12 @@ Partial Public Class Grid
                     g.DrawLine(Pens.LightGray, rc.Right - 1, rc.Y, rc.Right - 1, rc.Bottom - 1)
                     g.DrawLine(Pens.LightGray, rc.X, rc.Bottom - 1, rc.Right - 1, rc.Bottom - 1)
                     Dim d = Item(r, c)
-                    If d IsNot Nothing Then g.DrawString(d.Text, If(d.Bold, boldFont, mFont), Brushes.Black, New RectangleF(rc.X + 3, rc.Y, rc.Width - 4, rc.Height), sfLeft)
+                    If editing AndAlso r = curR AndAlso c = curC Then
+                        g.FillRectangle(Brushes.White, rc)
+                        g.DrawString(edText & "|", mFont, Brushes.Black, New RectangleF(rc.X + 3, rc.Y, rc.Width - 4, rc.Height), sfLeft)
+                    ElseIf d IsNot Nothing Then
+                        g.DrawString(d.Text, If(d.Bold, boldFont, mFont), Brushes.Black, New RectangleF(rc.X + 3, rc.Y, rc.Width - 4, rc.Height), sfLeft)
+                    End If
                     If r = curR AndAlso c = curC Then
                         Using p As New Pen(Color.Black, 2)
                             g.DrawRectangle(p, rc.X + 1, rc.Y + 1, rc.Width - 3, rc.Height - 3)
@@ -418,28 +423,19 @@ Partial Public Class Grid
     Private Sub BeginEdit(seed As String)
         If curR >= mRows OrElse curC >= mCols Then Return
         ShowCell(curR, curC)
-        ed.Font = mFont
-        ed.Text = If(seed, GetText(curR, curC))
-        ed.SetBounds(ColX(curC) + 3, RowH() * (curR - topRow + 1) + (RowH() - ed.Height) \ 2, ColW(curC) - 5, ed.Height)
-        editing = True : Controls.Add(ed) : ed.Focus()
-        ed.SelectionStart = ed.Text.Length
+        edText = If(seed, GetText(curR, curC))
+        editing = True : Invalidate()
     End Sub
 
     Private Sub EndEdit(commit As Boolean)
         If Not editing Then Return
         editing = False
         Dim old = GetText(curR, curC)
-        If commit AndAlso ed.Text <> old Then
-            Store(curR, curC, ed.Text, Nothing)
+        If commit AndAlso edText <> old Then
+            Store(curR, curC, edText, Nothing)
             RaiseEvent CellChange(Me, New CellChangeEventArgs(curR, curC, old))
         End If
-        Dim f = ed.Focused
-        Controls.Remove(ed)
-        If f Then Focus()
-    End Sub
-
-    Private Sub ed_LostFocus(sender As Object, e As EventArgs) Handles ed.LostFocus
-        EndEdit(True)
+        Invalidate()
     End Sub
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
@@ -448,7 +444,7 @@ Partial Public Class Grid
         If editing Then
             Select Case k
                 Case Keys.Escape : EndEdit(False) : Return True
-                Case Keys.Enter, Keys.Tab, Keys.Up, Keys.Down : EndEdit(True)
+                Case Keys.Enter, Keys.Tab, Keys.Up, Keys.Down, Keys.Left, Keys.Right : EndEdit(True)
                 Case Else : Return MyBase.ProcessCmdKey(msg, keyData)
             End Select
         End If
@@ -476,8 +472,21 @@ Partial Public Class Grid
         Return True
     End Function
 
+    Protected Overrides Function IsInputChar(charCode As Char) As Boolean
+        Return True
+    End Function
+
     Protected Overrides Sub OnKeyPress(e As KeyPressEventArgs)
         MyBase.OnKeyPress(e)
-        If Not editing AndAlso Not Char.IsControl(e.KeyChar) Then BeginEdit(e.KeyChar.ToString()) : e.Handled = True
+        If editing AndAlso e.KeyChar = ChrW(8) Then
+            If edText <> "" Then edText = edText.Substring(0, edText.Length - 1)
+        ElseIf Char.IsControl(e.KeyChar) Then
+            Return
+        ElseIf editing Then
+            edText &= e.KeyChar
+        Else
+            BeginEdit(e.KeyChar.ToString())
+        End If
+        e.Handled = True : Invalidate()
     End Sub
 End Class
