@@ -34,6 +34,14 @@ Partial Public Class MDIForm1
         ' AutoSize makes the picture box take the image's own pixel size.
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
+    Private Sub ToolStripMenuItem13_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem13.Click
+        Grainsize1 = True
+        ShowPicture1.Show()
+        GraphicsFile1 = AppPath + "\diagrams\Elements.jpg"
+        Dim bm As New Bitmap(GraphicsFile1)
+        ShowPicture1.PictureBox1.Image = bm
+        ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
+    End Sub
     Private Sub RockColorToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles RockColorToolStripMenuItem.Click
         Grainsize1 = True
         ShowPicture1.Show()
@@ -98,11 +106,7 @@ Partial Public Class MDIForm1
         ShowPicture1.PictureBox1.Image = bm
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
-    ''' <summary>
-    ''' This has no Handles clause, so it and the Precambrian handler run only when attached with
-    ''' AddHandler.
-    ''' </summary>
-    Private Sub PaleozoicToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub PaleozoicToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles PaleozoicToolStripMenuItem.Click
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath + "\diagrams\Timescale3.jpg"
@@ -110,7 +114,7 @@ Partial Public Class MDIForm1
         ShowPicture1.PictureBox1.Image = bm
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
-    Private Sub PrecambrianToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub PrecambrianToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles PrecambrianToolStripMenuItem.Click
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath + "\diagrams\Timescale4.jpg"
@@ -356,7 +360,7 @@ ErrHandler:
 ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
-    Private Sub ToolStripMenuItem14_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ToolStripMenuItem14_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem14.Click
         On Error GoTo ErrHandler
         Dim ShellExecute As Integer
         ' With Wait set to False, Shell returns as soon as the wizard starts and does not wait for
@@ -366,7 +370,7 @@ ErrHandler:
 ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
-    Private Sub ToolStripMenuItem15_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ToolStripMenuItem15_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem15.Click
         On Error GoTo ErrHandler
         Dim process1 As New System.Diagnostics.Process
         process1.StartInfo.UseShellExecute = True
@@ -388,18 +392,16 @@ ErrHandler:
     Private Sub ToolStripMenuItem17_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         SearchFor.Show()
     End Sub
-    Private Sub ToolStripMenuItem16_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ToolStripMenuItem16_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem16.Click
         Webconn.Show()
     End Sub
-    Private Sub DatabaseOptionsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub DatabaseOptionsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DatabaseOptionsToolStripMenuItem.Click
         dbases.Show()
     End Sub
-    Private Sub EconomicMinerasToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
-        ' The path is stored back upper-cased. Windows file names ignore case, so opening is
-        ' unaffected. If the path is empty or cannot be opened, the database options form is shown
+    Private Sub EconomicMinerasToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles EconomicMinerasToolStripMenuItem.Click
+        ' If the path is empty or cannot be opened, the database options form is shown
         ' so the path can be set. The five handlers below follow the same pattern.
         On Error GoTo ErrHandler
-        dbasePathemin = UCase(dbasePathemin)
         Dim process1 As New System.Diagnostics.Process
         process1.StartInfo.UseShellExecute = True
         process1.StartInfo.FileName = dbasePathemin
@@ -409,9 +411,8 @@ ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         dbases.Show()
     End Sub
-    Private Sub GeochemicalDatabaseToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub GeochemicalDatabaseToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles GeochemicalDatabaseToolStripMenuItem.Click
         On Error GoTo ErrHandler
-        dbasePathgchem = UCase(dbasePathgchem)
         Dim process1 As New System.Diagnostics.Process
         process1.StartInfo.UseShellExecute = True
         process1.StartInfo.FileName = dbasePathgchem
@@ -421,9 +422,8 @@ ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         dbases.Show()
     End Sub
-    Private Sub MineralsAllToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub MineralsAllToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MineralsAllToolStripMenuItem.Click
         On Error GoTo ErrHandler
-        dbasePathmin = UCase(dbasePathmin)
         Dim process1 As New System.Diagnostics.Process
         process1.StartInfo.UseShellExecute = True
         process1.StartInfo.FileName = dbasePathmin
@@ -433,9 +433,8 @@ ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         dbases.Show()
     End Sub
-    Private Sub MineralsRockFormingToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub MineralsRockFormingToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MineralsRockFormingToolStripMenuItem.Click
         On Error GoTo ErrHandler
-        dbasePathrfmin = UCase(dbasePathrfmin)
         Dim process1 As New System.Diagnostics.Process
         process1.StartInfo.UseShellExecute = True
         process1.StartInfo.FileName = dbasePathrfmin
@@ -445,9 +444,8 @@ ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         dbases.Show()
     End Sub
-    Private Sub RocksToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub RocksToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles RocksToolStripMenuItem.Click
         On Error GoTo ErrHandler
-        dbasePathpet = UCase(dbasePathpet)
         Dim process1 As New System.Diagnostics.Process
         process1.StartInfo.UseShellExecute = True
         process1.StartInfo.FileName = dbasePathpet
@@ -457,9 +455,8 @@ ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         dbases.Show()
     End Sub
-    Private Sub XRDMineralsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub XRDMineralsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles XRDMineralsToolStripMenuItem.Click
         On Error GoTo ErrHandler
-        dbasePathxrd = UCase(dbasePathxrd)
         Dim process1 As New System.Diagnostics.Process
         process1.StartInfo.UseShellExecute = True
         process1.StartInfo.FileName = dbasePathxrd
@@ -473,9 +470,7 @@ ErrHandler:
         On Error GoTo ErrHandler
         Dim process1 As New System.Diagnostics.Process
         process1.StartInfo.UseShellExecute = True
-        ' This relative name resolves against the process working directory, not AppPath as the
-        ' Contents menu entry does.
-        process1.StartInfo.FileName = "CrossSectionMSManual.pdf"
+        process1.StartInfo.FileName = AppPath + "CrossSectionMSManual.pdf"
         process1.Start()
         Exit Sub
 ErrHandler:
@@ -538,16 +533,19 @@ ErrHandler:
         PlotFile1 = True
         SectOpt1.Show()
     End Sub
-    Private Sub ToolStripMenuItem1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ToolStripMenuItem1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem1.Click
         AppDipCalc1.Show()
     End Sub
-    Private Sub ToolStripMenuItem2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ToolStripMenuItem2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem2.Click
         TrueDepth1.Show()
     End Sub
     Private Sub MDIForm1_MenuStart(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.MenuStart
     End Sub
-    Private Sub ToolStripMenuItem3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ToolStripMenuItem3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem3.Click
         GetLIcenseInfo()
+    End Sub
+    Private Sub ToolStripMenuItem11_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem11.Click
+        DeactivateLicense()
     End Sub
     Private Sub ToolStripMenuItem4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         On Error GoTo ErrHandler

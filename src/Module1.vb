@@ -10,7 +10,7 @@ Partial Module Module1
     Public Filen(4) As String
     Public Filter1, Skip1, NamedFile, NewFile As Short
     Public Filter2, View, PlotFile1, Grainsize1, DTables, MRight As Boolean
-    Public GraphicsFile1, ColHead1 As String
+    Public ColHead1 As String
     Public UndoRow1, UndoCol1 As Integer
     Public UndoText1 As String
 
