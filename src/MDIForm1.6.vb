@@ -537,10 +537,10 @@ Partial Public Class MDIForm1
         End If
     End Sub
 
-    Private Sub IgneousRocksToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub IgneousRocksToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles IgneousRocksToolStripMenuItem.Click
     End Sub
 
-    Private Sub ToolStripMenuItem12_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ToolStripMenuItem12_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem12.Click
     End Sub
 
 End Class

@@ -7,7 +7,7 @@ Partial Class MDIForm1
     ''' Loads the igneous report template into the active spreadsheet, tags the window as an igneous
     ''' report, and applies the report font, bold labels and fixed grid size.
     ''' </summary>
-    Private Sub OpenIgneousTemplate_Click(sender As Object, e As EventArgs)
+    Private Sub OpenIgneousTemplate_Click(sender As Object, e As EventArgs) Handles NewToolStripMenuItem1.Click
         Module1.Filter1 = 2
         ' Only the igneous command clears Filter2; the other template commands leave it as it was.
         Module1.Filter2 = False
@@ -60,7 +60,7 @@ Partial Class MDIForm1
     ''' a report already in the grid can be restyled. The two lists of bold cells must be kept
     ''' identical.
     ''' </summary>
-    Private Sub FormatIgneousReport_Click(sender As Object, e As EventArgs)
+    Private Sub FormatIgneousReport_Click(sender As Object, e As EventArgs) Handles FormatToolStripMenuItem1.Click
         If Module1.Main IsNot Nothing Then
             Dim grid As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If grid IsNot Nothing Then
@@ -90,7 +90,7 @@ Partial Class MDIForm1
     ''' Same sequence as the igneous command, for the pyroclastic/epiclastic template with its own
     ''' label rows and size.
     ''' </summary>
-    Private Sub OpenPyroTemplate_Click(sender As Object, e As EventArgs)
+    Private Sub OpenPyroTemplate_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem22.Click
         Module1.Filter1 = 2
         Module1.Delimiter1 = vbTab
         Module1.Skip1 = 0
@@ -122,7 +122,7 @@ Partial Class MDIForm1
         End If
     End Sub
 
-    Private Sub FormatPyroReport_Click(sender As Object, e As EventArgs)
+    Private Sub FormatPyroReport_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem23.Click
         If Module1.Main IsNot Nothing Then
             Dim grid As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If grid IsNot Nothing Then
@@ -149,7 +149,7 @@ Partial Class MDIForm1
     ''' <summary>
     ''' Same sequence for the metamorphic template; its lower label row is 34.
     ''' </summary>
-    Private Sub OpenMetamorphicTemplate_Click(sender As Object, e As EventArgs)
+    Private Sub OpenMetamorphicTemplate_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem25.Click
         Module1.Filter1 = 2
         Module1.Delimiter1 = vbTab
         Module1.Skip1 = 0
@@ -179,7 +179,7 @@ Partial Class MDIForm1
         End If
     End Sub
 
-    Private Sub FormatMetamorphicReport_Click(sender As Object, e As EventArgs)
+    Private Sub FormatMetamorphicReport_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem26.Click
         If Module1.Main IsNot Nothing Then
             Dim grid As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If grid IsNot Nothing Then
@@ -206,7 +206,7 @@ Partial Class MDIForm1
     ''' <summary>
     ''' Same sequence for the sedimentary template, which has two lower label rows, 26 and 33.
     ''' </summary>
-    Private Sub OpenSedimentaryTemplate_Click(sender As Object, e As EventArgs)
+    Private Sub OpenSedimentaryTemplate_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem28.Click
         Module1.Filter1 = 2
         Module1.Delimiter1 = vbTab
         Module1.Skip1 = 0
@@ -242,7 +242,7 @@ Partial Class MDIForm1
         End If
     End Sub
 
-    Private Sub FormatSedimentaryReport_Click(sender As Object, e As EventArgs)
+    Private Sub FormatSedimentaryReport_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem29.Click
         If Module1.Main IsNot Nothing Then
             Dim grid As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If grid IsNot Nothing Then
@@ -273,7 +273,7 @@ Partial Class MDIForm1
     ''' <summary>
     ''' Same sequence for the limestone template, which has a 41-row layout.
     ''' </summary>
-    Private Sub OpenLimestoneTemplate_Click(sender As Object, e As EventArgs)
+    Private Sub OpenLimestoneTemplate_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem31.Click
         Module1.Filter1 = 2
         Module1.Delimiter1 = vbTab
         Module1.Skip1 = 0
@@ -308,7 +308,7 @@ Partial Class MDIForm1
         End If
     End Sub
 
-    Private Sub FormatLimestoneReport_Click(sender As Object, e As EventArgs)
+    Private Sub FormatLimestoneReport_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem32.Click
         If Module1.Main IsNot Nothing Then
             Dim grid As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If grid IsNot Nothing Then
@@ -338,7 +338,7 @@ Partial Class MDIForm1
     ''' <summary>
     ''' Same sequence for the ore template, which has a 44 by 11 layout.
     ''' </summary>
-    Private Sub OpenOreTemplate_Click(sender As Object, e As EventArgs)
+    Private Sub OpenOreTemplate_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem34.Click
         Module1.Filter1 = 2
         Module1.Delimiter1 = vbTab
         Module1.Skip1 = 0
@@ -371,7 +371,7 @@ Partial Class MDIForm1
         End If
     End Sub
 
-    Private Sub FormatOreReport_Click(sender As Object, e As EventArgs)
+    Private Sub FormatOreReport_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem35.Click
         If Module1.Main IsNot Nothing Then
             Dim grid As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If grid IsNot Nothing Then

@@ -481,13 +481,13 @@ ErrHandler:
 ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
-    Private Sub ToolStripMenuItem24_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ToolStripMenuItem24_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem24.Click
     End Sub
-    Private Sub ToolStripMenuItem27_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ToolStripMenuItem27_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem27.Click
     End Sub
-    Private Sub ToolStripMenuItem30_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ToolStripMenuItem30_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem30.Click
     End Sub
-    Private Sub ToolStripMenuItem33_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ToolStripMenuItem33_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem33.Click
     End Sub
     Private Sub AutoColorsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         Dim value1 As Boolean
@@ -549,7 +549,7 @@ ErrHandler:
     Private Sub ToolStripMenuItem3_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         GetLIcenseInfo()
     End Sub
-    Private Sub ToolStripMenuItem4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ToolStripMenuItem4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem4.Click
         On Error GoTo ErrHandler
         ' The column map must be set before Open1 reads the sample file. TopCol and ZCol both
         ' point at column 7.
@@ -576,6 +576,31 @@ ErrHandler:
         Call Open1(Filename1, Delimiter1, Skip1, Filter1)
         Exit Sub
 ' A failed load ends here silently.
+ErrHandler:
+    End Sub
+    Private Sub ToolStripMenuItem5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem5.Click
+        On Error GoTo ErrHandler
+        ' Same column map as the cross-section demo; the drill-hole file is for the map.
+        SampleCol = 1
+        NameCol = 2
+        SymbolCol = 3
+        ColorCol = 4
+        XCol = 5
+        YCol = 6
+        TopCol = 7
+        BottCol = 8
+        ZCol = 7
+        LengthCol = 9
+        DatumCol = 10
+        BearCol = 11
+        InclCol = 12
+        DataCol = 13
+        Filename1 = My.Application.Info.DirectoryPath & "\data\drillhole1.plt"
+        Filter1 = 2
+        Delimiter1 = vbTab
+        Skip1 = 0
+        Call Open1(Filename1, Delimiter1, Skip1, Filter1)
+        Exit Sub
 ErrHandler:
     End Sub
 End Class

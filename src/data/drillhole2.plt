@@ -1,0 +1,7 @@
+Hole ID	Name	Symbol	Color	Easting	Northing	Top	Bottom	Length	Datum	Bearing	Incl	Cu %
+DDH-01	Andesite	1	2	1000	5000	412.5	282.6	150	0	90	60	0.12
+DDH-02	Andesite	1	2	1100	5005	418.0	262.1	180	0	270	60	0.35
+DDH-03	Granodiorite	2	5	1200	4995	425.5	218.8	220	0	90	70	0.81
+DDH-04	Granodiorite	2	5	1300	5000	431.0	196.1	250	0	270	70	1.24
+DDH-05	Breccia	3	11	1400	5010	428.5	255.3	200	0	90	60	0.66
+DDH-06	Andesite	1	2	1500	4990	420.0	260.0	160	0	270	90	0.09
