@@ -1,0 +1,168 @@
+Public Class SpreadsheetFileTests
+    Private ReadOnly Tmp As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "csms" & Guid.NewGuid().ToString("N"))).FullName
+
+    ' Answers the next (Mono) file dialog: picks the file type entry and types the file name, then presses Open/Save.
+    Private Shared Sub AnswerFile(Path As String, Index As Integer, Optional ThenAnswer As Action(Of Form) = Nothing)
+        UI.Answer(Sub(F)
+                      If ThenAnswer IsNot Nothing Then UI.Answer(ThenAnswer)
+                      Dim Boxes = F.Controls.OfType(Of ComboBox)().ToList()
+                      Boxes(0).SelectedIndex = Index - 1
+                      Boxes(1).Text = Path
+                      F.Controls.OfType(Of Button)().First(Function(B) B.Text = "Open" Or B.Text = "Save").PerformClick()
+                  End Sub)
+    End Sub
+
+    Private Shared Said As String
+
+    ' Answers a message box with OK and keeps its title.
+    Private Shared Sub Note(F As Form)
+        Said = F.Text
+        F.DialogResult = DialogResult.OK
+    End Sub
+
+    Private Shared Function Sample() As MDIForm1
+        Dim M = UI.Fresh(), G = UI.ActiveGrid()
+        G.Cell(1, 1).Text = "Hole" : G.Cell(1, 2).Text = "Cu %"
+        G.Cell(2, 1).Text = "DH-1" : G.Cell(2, 2).Text = "0.5" : G.Cell(3, 3).Text = "end"
+        Return M
+    End Function
+
+    Private Shared Sub AssertSample(G As FlexCell.Grid)
+        Assert.Equal({"Hole", "Cu %", "", "DH-1", "0.5", "end"}, {G.Cell(1, 1).Text, G.Cell(1, 2).Text, G.Cell(1, 3).Text, G.Cell(2, 1).Text, G.Cell(2, 2).Text, G.Cell(3, 3).Text})
+    End Sub
+
+    <Fact>
+    Public Sub FileOpenReadsEachFormatIntoANewWindowAndTheRecentList()
+        UI.Run(Sub()
+                   Dim M = Sample()
+                   For F = 1 To 6
+                       Dim P = IO.Path.Combine(Tmp, "s" & F & {".flx", ".plt", ".txt", ".csv", ".xls", ".xml"}(F - 1))
+                       Module1.SaveAs1(P, F)
+                       AnswerFile(P, F)
+                       M.OpenToolStripMenuItem.PerformClick()
+                       UI.Pump()
+                       Assert.Equal("Plot-" & P, M.ActiveMdiChild.Text)
+                       Assert.Same(M.ActiveMdiChild, Module1.Main)
+                       AssertSample(UI.ActiveGrid())
+                   Next
+                   Assert.Equal({"s6.xml", "s5.xls", "s4.csv", "s3.txt"}, {M.ToolStripMenuItem7.Text, M.ToolStripMenuItem8.Text, M.ToolStripMenuItem9.Text, M.ToolStripMenuItem10.Text}.Select(Function(T) IO.Path.GetFileName(T)))
+                   Assert.Equal(M.ToolStripMenuItem7.Text, Filen(1))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub FileOpenRefusesAllFiles()
+        UI.Run(Sub()
+                   Dim M = UI.Fresh()
+                   Said = ""
+                   AnswerFile(IO.Path.Combine(AppPath, "data", "drillhole2.plt"), 7, AddressOf Note)
+                   M.OpenToolStripMenuItem.PerformClick()
+                   Assert.Equal("Cannot Open", Said)
+                   Assert.Equal(1, M.MdiChildren.Length)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SaveAsWritesEachFormatAndRetitlesTheWindow()
+        UI.Run(Sub()
+                   Dim M = Sample(), Ext = {".flx", ".plt", ".txt", ".csv", ".xls", ".xml", ".pdf", ".html", ".csv"}
+                   For F = 1 To 9
+                       Dim P = IO.Path.Combine(Tmp, "w" & F & Ext(F - 1))
+                       AnswerFile(P, F)
+                       M.mnuSaveAs.PerformClick()
+                       Assert.True(IO.File.Exists(P))
+                       Assert.Equal("Plot-" & If(F = 7 Or F = 8, IO.Path.Combine(Tmp, "w6.xml"), P), M.ActiveMdiChild.Text)
+                   Next
+                   Assert.Equal("Hole" & vbTab & "Cu %" & vbTab, IO.File.ReadAllLines(IO.Path.Combine(Tmp, "w2.plt"))(0))
+                   Assert.Equal("DH-1,0.5,", IO.File.ReadAllLines(IO.Path.Combine(Tmp, "w9.csv"))(1))
+                   Assert.StartsWith("%PDF", IO.File.ReadAllText(IO.Path.Combine(Tmp, "w7.pdf")))
+                   Assert.Contains("<td>Cu %</td>", IO.File.ReadAllText(IO.Path.Combine(Tmp, "w8.html")))
+                   Assert.Equal(IO.Path.Combine(Tmp, "w9.csv"), Filen(1))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub RecentFileReopensAfterARestartAndAMissingOneIsReported()
+        UI.Run(Sub()
+                   Sample()
+                   Dim P = IO.Path.Combine(Tmp, "r.plt")
+                   Said = ""
+                   Module1.SaveAs1(P, 2)
+                   Dim M = UI.MainWindow()
+                   UI.Answer(DialogResult.Yes)
+                   M.Close()
+                   UI.Pump()
+                   M = UI.MainWindow()
+                   Assert.Equal(P, M.ToolStripMenuItem7.Text)
+                   M.ToolStripMenuItem7.PerformClick()
+                   Assert.Equal("Plot-" & P, M.ActiveMdiChild.Text)
+                   AssertSample(UI.ActiveGrid())
+                   IO.File.Delete(P)
+                   UI.Answer(AddressOf Note)
+                   M.ToolStripMenuItem7.PerformClick()
+                   Assert.Equal("Cannot Open", Said)
+                   Assert.Equal(2, M.MdiChildren.Length)
+                   UI.ClearSettings()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ImportSkipsLeadingLinesAndSplitsAtTheChosenDelimiter()
+        UI.Run(Sub()
+                   Dim M = UI.Fresh(), P = IO.Path.Combine(Tmp, "i.txt")
+                   IO.File.WriteAllLines(P, {"exported by a logger", "Hole;Cu %", "DH-1;0.5"})
+                   M.mnuImport.PerformClick()
+                   Dim I = CrossSectionMS.My.MyProject.Forms.Import1
+                   I.txtFile.Text = P
+                   I.cboDelimiter.SelectedIndex = 2
+                   I.txtSkip.Value = 1
+                   I.butOK.PerformClick()
+                   UI.Pump()
+                   Assert.Equal("Plot-" & P, M.ActiveMdiChild.Text)
+                   Assert.Equal({"Hole", "Cu %", "DH-1", "0.5"}, {UI.ActiveGrid().Cell(1, 1).Text, UI.ActiveGrid().Cell(1, 2).Text, UI.ActiveGrid().Cell(2, 1).Text, UI.ActiveGrid().Cell(2, 2).Text})
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub EachReportOpensItsTemplateAndFormatRestylesTheSheet()
+        UI.Run(Sub()
+                   Dim M = UI.Fresh()
+                   Dim Reports = {(M.NewToolStripMenuItem1, M.FormatToolStripMenuItem1, "Igneous", 44, 101, 36), (M.ToolStripMenuItem22, M.ToolStripMenuItem23, "Pyro/Epi", 26, 101, 20),
+                                  (M.ToolStripMenuItem25, M.ToolStripMenuItem26, "Metamorphic", 44, 101, 34), (M.ToolStripMenuItem28, M.ToolStripMenuItem29, "Sedimentary", 44, 10, 33),
+                                  (M.ToolStripMenuItem31, M.ToolStripMenuItem32, "Limestones", 41, 101, 35), (M.ToolStripMenuItem34, M.ToolStripMenuItem35, "Ore", 44, 11, 34)}
+                   For Each R In Reports
+                       R.Item1.PerformClick()
+                       Dim G = UI.ActiveGrid(), Bold As New List(Of String), Labels As New List(Of String)
+                       Assert.Equal({"Report-" & R.Item3, "Report-" & R.Item3, R.Item4 & "x" & R.Item5}, {FState(Val(M.ActiveMdiChild.Tag)).GraphType, M.ToolStripStatusLabel1.Text, G.Rows & "x" & G.Cols})
+                       For RR = 1 To G.Rows - 1
+                           For C = 1 To G.Cols - 1
+                               If G.Cell(RR, C).FontBold Then Bold.Add(RR & "," & C)
+                               If G.Cell(RR, C).Text <> "" Then Labels.Add(RR & "," & C)
+                           Next
+                       Next
+                       Assert.Equal(Labels, Bold)
+                       Assert.Contains(R.Item6 & ",7", Bold)
+                       M.NewToolStripMenuItem.PerformClick()
+                       R.Item2.PerformClick()
+                       G = UI.ActiveGrid()
+                       Assert.Equal("Report-" & R.Item3, FState(Val(M.ActiveMdiChild.Tag)).GraphType)
+                       Assert.True(Bold.All(Function(K) G.Cell(CInt(K.Split(","c)(0)), CInt(K.Split(","c)(1))).FontBold))
+                       Assert.Equal(101, G.Rows)
+                   Next
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DemoDataOpensTheDrillHoleFiles()
+        UI.Run(Sub()
+                   Dim M = UI.Fresh()
+                   For Each D In {(M.ToolStripMenuItem4, "drillhole2.plt"), (M.ToolStripMenuItem5, "drillhole1.plt")}
+                       D.Item1.PerformClick()
+                       Dim G = UI.ActiveGrid()
+                       Assert.EndsWith(D.Item2, M.ActiveMdiChild.Text)
+                       Assert.Equal({"Hole ID", "Easting", "Incl", "Cu %"}, {G.Cell(1, SampleCol).Text, G.Cell(1, XCol).Text, G.Cell(1, InclCol).Text, G.Cell(1, DataCol).Text})
+                       Assert.True(Val(G.Cell(7, ZCol).Text) > 0 And Val(G.Cell(7, LengthCol).Text) > 0)
+                   Next
+               End Sub)
+    End Sub
+End Class
