@@ -148,7 +148,13 @@ Partial Public Class Grid
                    End Sub
         AddHandler pv.Click, Sub() show(-1)
         AddHandler nx.Click, Sub() show(1)
-        AddHandler pr.Click, Sub() Print()
+        AddHandler pr.Click, Sub()
+                                 Try
+                                     Print()
+                                 Catch ex As Exception
+                                     MessageBox.Show(ex.Message, "Print")
+                                 End Try
+                             End Sub
         bar.Controls.AddRange({pv, nx, pr, cl})
         f.Controls.AddRange({pb, bar})
         f.CancelButton = cl
