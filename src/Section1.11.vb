@@ -234,8 +234,8 @@ handlersize:
 		ZoomXFact = 1
 		ZoomYFact = 1
 		bSetLeg = True	' Set the marks visibility
-		myFontColor = ColorTranslator.FromOle(FontColor1)
-		BackColorPat = Color.Black
+		myFontColor = ColorTranslator.FromOle(Module1.FontColor1)
+		BackColorPat = System.Drawing.Color.Black
 		bEln = False
 		SymbSizeold = SymbSize1
 		SymbolSetting = SymbolSolid
@@ -531,7 +531,7 @@ ErrorHandler:
 		Count = Points1.Count
 		' With no points, a transparent point at 33,33 keeps the series non-empty.
 		If UndoNumTotal = 0 Then
-			Points1.Add(33, 33, "", Color.Transparent)
+			Points1.Add(33, 33, "", System.Drawing.Color.Transparent)
 		End If
 		PlotTitle()
 	End Sub

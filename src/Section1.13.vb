@@ -82,10 +82,10 @@ Partial Public Class Section1
         AnnotCallout.PositionUnits = Steema.TeeChart.PositionUnits.Pixels 'Screen Pixels
         AnnotCallout.AllowEdit = False
         AnnotCallout.AutoSize = True
-        AnnotCallout.Shape.Color = Color.White
-        AnnotCallout.Shape.Pen.Color = Color.Black
+        AnnotCallout.Shape.Color = Drawing.Color.White
+        AnnotCallout.Shape.Pen.Color = Drawing.Color.Black
         AnnotCallout.Shape.Transparent = False   'Text background color should be white.
-        AnnotCallout.Shape.Font.Color = Color.Black
+        AnnotCallout.Shape.Font.Color = Drawing.Color.Black
         AnnotCallout.Shape.Font.Name = "MS SansSerif"
         AnnotCallout.Shape.Font.Size = 8
         AnnotCallout.Shape.Font.Bold = False
@@ -95,7 +95,7 @@ Partial Public Class Section1
         AnnotCallout.Shape.CustomPosition = True   'Keyword Custom Location for <Shape> IS KEY
         AnnotCallout.Callout.Visible = True   'Enable Annotation's Callout's properties:
         AnnotCallout.Callout.Arrow.Visible = True   'Enable the Callout's Arrow:
-        AnnotCallout.Callout.Arrow.Color = Color.Black   'Set the Callout's Arrow's color:
+        AnnotCallout.Callout.Arrow.Color = Drawing.Color.Black   'Set the Callout's Arrow's color:
         ' The arrow is set up first but stays hidden, and the annotation stays inactive until it
         ' is shown.
         AnnotCallout.Callout.Visible = False
@@ -267,7 +267,7 @@ Partial Public Class Section1
                         madeRectangle.Width = B
                         ' The transparent background lets only the hatch strokes cover the chart
                         ' underneath.
-                        Dim hatchBrush8 As New HatchBrush(LineFillStyle(i), LineFillColor(i), Color.Transparent)
+                        Dim hatchBrush8 As New HatchBrush(LineFillStyle(i), LineFillColor(i), Drawing.Color.Transparent)
 
                         mypath.AddEllipse(madeRectangle)
                         Dim madeRegion As Region = New Region(mypath)
@@ -275,7 +275,7 @@ Partial Public Class Section1
                     Case "FilledBox"
                         madeRectangle.Height = H
                         madeRectangle.Width = B
-                        Dim hatchBrush8 As New HatchBrush(LineFillStyle(i), LineFillColor(i), Color.Transparent)
+                        Dim hatchBrush8 As New HatchBrush(LineFillStyle(i), LineFillColor(i), Drawing.Color.Transparent)
                         mypath.AddRectangle(madeRectangle)
                         Dim madeRegion As Region = New Region(mypath)
                         e.FillRegion(hatchBrush8, madeRegion)
@@ -366,7 +366,7 @@ error_GetLegendText:
                     ' The text label is not removed. It ends with its pen hidden and its
                     ' background transparent.
                     TextLabels(SelectedObjectNumber).Shape.Pen.Visible = True
-                    TextLabels(SelectedObjectNumber).Shape.Pen.Color = Color.Black
+                    TextLabels(SelectedObjectNumber).Shape.Pen.Color = Drawing.Color.Black
                     TextLabels(SelectedObjectNumber).Shape.Pen.Visible = False
                     TextLabels(SelectedObjectNumber).Shape.Transparent = True  'This transparent is for removing the white background on which text is drawn.
                     DeleteText = False

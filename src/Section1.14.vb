@@ -47,7 +47,7 @@ Partial Public Class Section1
             textTools(textCount).AllowDrag = True
             textTools(textCount).AutoSize = True
             textTools(textCount).Shape.Transparent = True
-            textTools(textCount).Shape.Font.Color = textColor
+            textTools(textCount).Shape.Font.Color = FontColor1
             textTools(textCount).Shape.Font.Name = fontName
             textTools(textCount).Shape.Font.Size = fontSize
             textTools(textCount).Shape.Font.Bold = fontBold
@@ -79,7 +79,7 @@ Partial Public Class Section1
 
             textActive(textCount) = True
             textStrings(textCount) = "Enter Text"
-            textColors(textCount) = textColor
+            textColors(textCount) = FontColor1
             textFontNames(textCount) = fontName
             textFontSizes(textCount) = fontSize
             textBolds(textCount) = fontBold
@@ -137,7 +137,7 @@ Partial Public Class Section1
             symbolBolds(symbolCount) = fontBold
             symbolItalics(symbolCount) = fontItalic
             symbolUnderlines(symbolCount) = fontUnderline
-            symbolColors(symbolCount) = textColor
+            symbolColors(symbolCount) = FontColor1
             symbolActive(symbolCount) = True
             symbolSizes(symbolCount) = currentSymbolSize
             UndoDrawToolStripMenuItem.Enabled = True
@@ -162,7 +162,7 @@ Partial Public Class Section1
 
             ' DrawLine1's pen takes the current style before the user drags, so the shape on
             ' screen matches what is stored.
-            DrawLine1.Pen.Color = lineColor
+            DrawLine1.Pen.Color = PenColor
             DrawLine1.Pen.Width = lineWidth
             DrawLine1.Pen.Style = lineDashStyle
 
@@ -176,7 +176,7 @@ Partial Public Class Section1
             ' shape array.
             shapeHatchStyles(shapeCount) = hatchStyle
             ReDim Preserve shapeColors(shapeCount)
-            shapeColors(shapeCount) = lineColor
+            shapeColors(shapeCount) = PenColor
             ReDim Preserve shapeWidths(shapeCount)
             shapeWidths(shapeCount) = lineWidth
             ReDim Preserve shapeDashStyles(shapeCount)
@@ -197,7 +197,7 @@ Partial Public Class Section1
         If drawFilledBoxMode = True Then
 
 
-            DrawLine1.Pen.Color = lineColor
+            DrawLine1.Pen.Color = PenColor
             DrawLine1.Pen.Width = lineWidth
             DrawLine1.Pen.Style = lineDashStyle
 
@@ -214,7 +214,7 @@ Partial Public Class Section1
             ReDim Preserve shapeHatchStyles(shapeCount)
             shapeHatchStyles(shapeCount) = hatchStyle
             ReDim Preserve shapeColors(shapeCount)
-            shapeColors(shapeCount) = lineColor
+            shapeColors(shapeCount) = PenColor
             ReDim Preserve shapeWidths(shapeCount)
             shapeWidths(shapeCount) = lineWidth
             ReDim Preserve shapeDashStyles(shapeCount)
@@ -237,7 +237,7 @@ Partial Public Class Section1
 
             DrawLine1.Pen.Width = lineWidth
             DrawLine1.Pen.Style = lineDashStyle
-            DrawLine1.Pen.Color = lineColor
+            DrawLine1.Pen.Color = PenColor
 
             UndoDrawToolStripMenuItem.Enabled = True
 
@@ -250,7 +250,7 @@ Partial Public Class Section1
             ReDim Preserve shapeHatchStyles(shapeCount)
             shapeHatchStyles(shapeCount) = hatchStyle
             ReDim Preserve shapeColors(shapeCount)
-            shapeColors(shapeCount) = lineColor
+            shapeColors(shapeCount) = PenColor
             ReDim Preserve shapeWidths(shapeCount)
             shapeWidths(shapeCount) = lineWidth
             ReDim Preserve shapeDashStyles(shapeCount)
@@ -274,7 +274,7 @@ Partial Public Class Section1
 
             DrawLine1.Pen.Width = lineWidth
             DrawLine1.Pen.Style = lineDashStyle
-            DrawLine1.Pen.Color = lineColor
+            DrawLine1.Pen.Color = PenColor
 
             UndoDrawToolStripMenuItem.Enabled = True
 
@@ -287,7 +287,7 @@ Partial Public Class Section1
             ReDim Preserve shapeHatchStyles(shapeCount)
             shapeHatchStyles(shapeCount) = hatchStyle
             ReDim Preserve shapeColors(shapeCount)
-            shapeColors(shapeCount) = lineColor
+            shapeColors(shapeCount) = PenColor
             ReDim Preserve shapeWidths(shapeCount)
             shapeWidths(shapeCount) = lineWidth
             ReDim Preserve shapeDashStyles(shapeCount)
@@ -310,7 +310,7 @@ Partial Public Class Section1
 
             DrawLine1.Pen.Width = lineWidth
             DrawLine1.Pen.Style = lineDashStyle
-            DrawLine1.Pen.Color = lineColor
+            DrawLine1.Pen.Color = PenColor
 
             UndoDrawToolStripMenuItem.Enabled = True
 
@@ -323,7 +323,7 @@ Partial Public Class Section1
             ReDim Preserve shapeHatchStyles(shapeCount)
             shapeHatchStyles(shapeCount) = hatchStyle
             ReDim Preserve shapeColors(shapeCount)
-            shapeColors(shapeCount) = lineColor
+            shapeColors(shapeCount) = PenColor
             ReDim Preserve shapeWidths(shapeCount)
             shapeWidths(shapeCount) = lineWidth
             ReDim Preserve shapeDashStyles(shapeCount)

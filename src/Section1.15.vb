@@ -99,7 +99,7 @@ Partial Public Class Section1
         ' label that was hit shows a border.
         For n As Integer = 1 To ᣳ
             lv(n).Shape.Pen.Visible = True
-            lv(n).Shape.Pen.Color = Color.Black
+            lv(n).Shape.Pen.Color = System.Drawing.Color.Black
             lv(n).Shape.Pen.Visible = False
             lv(n).Shape.Transparent = True
             ᤈ = False
@@ -182,7 +182,7 @@ Partial Public Class Section1
                     ᤈ = True
                     hf = t
                     lv(t).Shape.Pen.Visible = True
-                    lv(t).Shape.Pen.Color = Color.Black
+                    lv(t).Shape.Pen.Color = System.Drawing.Color.Black
                     lv(t).Shape.Pen.Visible = True
                     lv(t).Shape.Transparent = False
                     Exit Sub

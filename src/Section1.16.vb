@@ -118,7 +118,7 @@ Partial Public Class Section1
             ReDim Preserve TemplateTitle(z)
             ReDim Preserve TemplateTop(z)
             ReDim Preserve TemplateBot(z)
-            ReDim Preserve TemplateColor(z)
+            ReDim Preserve TemplateColors(z)
             Line = srSource.ReadLine
             ' Each line must have at least four comma-separated fields, in the order title,
             ' bottom, top, colour. A shorter line raises an index error and ends in the Err1
@@ -127,7 +127,7 @@ Partial Public Class Section1
             TemplateTitle(z) = HLine(0)
             TemplateBot(z) = HLine(1)
             TemplateTop(z) = HLine(2)
-            TemplateColor(z) = HLine(3)
+            TemplateColors(z) = ColorTranslator.FromHtml(HLine(3))
         Loop
         TotalLevels1 = z
         srSource.Close()
@@ -327,9 +327,6 @@ Err:
 ' Any error ends the resize silently. Positioning may be left part done, and PlotTitle is then
 ' skipped.
 Err:
-    End Sub
-
-    Private Sub TChart1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles RectangleTool1.KeyDown
     End Sub
 
     Private Sub Annotation1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Annotation1.KeyDown

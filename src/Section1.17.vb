@@ -127,7 +127,7 @@ Partial Public Class Section1
             PrintLine(1, Ylinea(i))
             PrintLine(1, Xlineb(i))
             PrintLine(1, Ylineb(i))
-            PrintLine(1, Linewidth(i))
+            PrintLine(1, LineWidths(i))
             ' Colours are stored as ColorConverter text, for example "Red" for a named colour or
             ' "255, 128, 0" for an RGB one.
             PrintLine(1, converter.ConvertToString(Linecolor(i)))

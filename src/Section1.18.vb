@@ -144,7 +144,7 @@ Partial Public Class Section1
                 line1 = LineInput(1)
                 AxesTFontItalic1 = CBool(line1)
                 line1 = LineInput(1)
-                AxesTFontColor1 = DirectCast(oColorConverter.ConvertFromString(line1), Color)
+                AxesTFontColor1 = ColorTranslator.ToOle(DirectCast(oColorConverter.ConvertFromString(line1), Color))
                 'Title Fonts
                 line1 = LineInput(1)
                 line1 = LineInput(1)
@@ -158,7 +158,7 @@ Partial Public Class Section1
                 line1 = LineInput(1)
                 TitleFontItalic1 = CBool(line1)
                 line1 = LineInput(1)
-                TitleFontColor1 = DirectCast(oColorConverter.ConvertFromString(line1), Color)
+                TitleFontColor1 = ColorTranslator.ToOle(DirectCast(oColorConverter.ConvertFromString(line1), Color))
                 'Text Styles
                 line1 = LineInput(1)
                 line1 = LineInput(1)
@@ -231,7 +231,7 @@ Partial Public Class Section1
                     line1 = LineInput(1)
                     ThirdLabelStyle(Q) = line1
                     line1 = LineInput(1)
-                    FontStyle(Q) = CType(Val(line1), Single)
+                    LabelFontStyle(Q) = CType(Val(line1), Single)
                     line1 = LineInput(1)
                     FontColorStyle(Q) = DirectCast(oColorConverter.ConvertFromString(line1), Color)
                 Next Q

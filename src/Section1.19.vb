@@ -84,7 +84,7 @@ Error1:
         ' those must be set before the text they apply to.
         SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = (Chr(13))
         SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = (Chr(13))
-        SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = Color.Black
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = Drawing.Color.Black
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New Font("Arial", 12, FontStyle.Bold, GraphicsUnit.Pixel)
 
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionAlignment = HorizontalAlignment.Left

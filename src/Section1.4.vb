@@ -188,6 +188,7 @@ Err_:
         GetCoords()
         GetColors()
         GetTopo()
+        GetSectData()
 
         'calculate the plotting coordinates----------------------------
         CalcCoords()

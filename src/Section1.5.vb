@@ -60,7 +60,7 @@ Partial Public Class Section1
         GetWidth1()
         GetApparDip1()
         'sets line color
-        DrawLine2.Pen.Color = LineColor
+        DrawLine2.Pen.Color = c26
         ' This width is for the tool's own pen only. Every item added below sets its own pen,
         ' LineWidth for ground lines and 1 for end marks.
         DrawLine2.Pen.Width = 1

@@ -110,7 +110,7 @@ Partial Public Class Section1
             Points1.Pointer.Brush.Visible = True
         Else
             Points1.Pointer.Brush.Visible = False
-            Points1.Pointer.Brush.ForegroundColor = Color.Black
+            Points1.Pointer.Brush.ForegroundColor = Drawing.Color.Black
         End If
         Points1.Chart.Axes.Bottom.AxisPen.Color = TickMarkColor
         Points1.Chart.Axes.Left.AxisPen.Color = TickMarkColor
@@ -227,7 +227,6 @@ ErrHand:
         Dim v As String
         Dim CurCh As Boolean
         Dim Sr As Steema.TeeChart.Styles.Series
-        v = TextBold
         Points1.Chart.Axes.Bottom.Grid.DrawingPen.Width = 1
         Points1.Chart.Axes.Left.Grid.DrawingPen.Width = 1
         Points1.Chart.Axes.Right.Grid.DrawingPen.Width = 1

@@ -1,0 +1,90 @@
+' Section1 fields whose declarations were lost, typed from their uses.
+Partial Public Class Section1
+    ' Display and annotation state (Size_ChangedBU, InitVariables, GetPlotType, LogPlot)
+    Private Annotation(), Annotation2(), CenterAnnotation() As Steema.TeeChart.Tools.RectangleTool
+    Private bPV, AnotCallout, axeschanged, bclose, bEln, bFieldLines, bSectionLabels, bSetLeg, bSaveFontBold, bSaveFontItalic, bTickmarks, bChangeLim, isReversed, SymbolSetting, Undo As Boolean
+    Private ZoomXFact, ZoomYFact, NewXV0, NewYH0, FontSize, TitleFontSize, SymbolSize, MinXT, MaxXT, MinYT, MaxYT As Single
+    Private PlotWidth1, PlotHeight1, AnnotSize, SymbSizeold, iLine, NumBendSec, UndoArrayCount, UndoCount, UndoNumTotal As Integer
+    Private arrayAxisTitle(4) As String
+    Private AxTFont, AxlFont, GreekFont, TextOpFont, CalloutFont As Font
+    Private AxTFontcolor, AxlFontcolor, TitleTaFontcolor, myFontColor, BackColorPat, sc As System.Drawing.Color
+    Private DefaultLineStyle As Drawing2D.DashStyle
+    Private iHatchStyle As Drawing2D.HatchStyle
+    Private FontType, TitleFont, OldTitle, GraphType, Thisname As String
+    Private redoX1(), redoY1(), redotext1() As Boolean
+
+    ' Screen and paper (GetWidth1, GetPapSize1)
+    Private DpiX, DpiY, ScrWidth, ScrHeight, aspratio1, aspratio2, wi1, he1, MScale, scaleratio0 As Single
+    Private ChartSize As String
+    Private Npts As Integer
+
+    ' Ground line and apparent dip (PlotSurface1/PlotSurfaceElev, GetApparDip1, GetColors)
+    Private isurf, explo, ir86 As Boolean
+    Private cnv2, kacnt As Integer
+    Private x3, x4, y5, spd As Single
+    Private ex1(), ey0(), ey1(), ey(), az1(), dp1(), dp2() As Single
+    Private ptName() As String
+    Private tpcol, c26 As System.Drawing.Color
+    Private ColArr() As System.Drawing.Color
+
+    ' PlotSection inputs and outputs
+    Private nh As Integer
+    Private Suppress, SuppHolTic, ShowHoleLabels, procstop As Boolean
+    Private KS() As String
+    Private cKS() As System.Drawing.Color
+    Private ho(), hdist(), HeSubs(), Ldist(), bh(), junkiecover(), covx(), covy(), HoleX(), HoleY(), Yadj() As Single
+    Private HolWidth, xcen, YTop, kie, junkiecover1, ticlen, tictophole As Single
+    Private HoleLabel(), ClassLabel() As Steema.TeeChart.Tools.RectangleTool
+
+    ' PlotSectionElev inputs and outputs
+    Private ProfileCount As Integer
+    Private UseBearing, UseApparDip, ShowEndVertLines, ShowClassLines As Boolean
+    Private CrossSecID() As String
+    Private EastingOrig(), EastingEnd(), NorthingBeg(), NorthingEnd(), GroundElev(), AppDip(), LineY(), LabPtx(), LabPty(), LabPts(), LabPtv() As Single
+    Private SecColor() As System.Drawing.Color
+    Private VMax, VMin, ChartMax, YValueAllow, ExtentAllow, ProfileScale, OSHeight As Single
+    Private ALine1(), ALine2(), ALine3(), ALine4(), ALine5(), ALine6() As Steema.TeeChart.Tools.DrawLineItem
+
+    ' UnDoStatus flags
+    Private DrawTextOn, DrawLineOn, DrawArrowOn, MoveTextOn, MoveLineOn, DelTextOn, DelLineOn, EditTextOn, EditLineOn, ZoomOn, PanOn, MeasureOn, PickOn, SelectOn, ResizeOn, RotateOn, CopyOn, PasteOn, MarkOn, LabelOn As Boolean
+
+    ' Symbol legend
+    Private NumSymbol2 As Integer
+    Private SymbolLabel2() As Integer
+    Private SymbolFont2() As String
+    Private SymbolColor2() As System.Drawing.Color
+
+    ' Mouse drawing (TChart1_MouseDown)
+    Private mouseDownX, mouseDownY, shapeCount As Integer
+    Private selectObjectMode, addTextMode, addSymbolMode, drawLineMode, drawBoxMode, drawFilledBoxMode, drawEllipseMode, drawFilledEllipseMode, symbolPlaced, fontBold, fontItalic, fontUnderline As Boolean
+    Private currentSymbolCode, currentSymbolSize As Single
+    Private fontName As String
+    Private lineDashStyle As Drawing2D.DashStyle
+    Private hatchStyle As Drawing2D.HatchStyle
+    Private undoActions(), shapeKinds(), textFontNames(), symbolFontNames() As String
+    Private shapeActive(), textBolds(), textItalics(), textUnderlines(), symbolBolds(), symbolItalics(), symbolUnderlines() As Boolean
+    Private shapeColors() As System.Drawing.Color
+    Private shapeWidths(), textFontSizes(), symbolFontSizes(), symbolScreenX(), symbolScreenY() As Single
+    Private shapeDashStyles() As Drawing2D.DashStyle
+    Private shapeHatchStyles() As Drawing2D.HatchStyle
+    Private shapeStartX(), shapeStartY(), textLefts(), textTops() As Integer
+    Private shapeValuesX(), shapeValuesY(), textValuesX(), textValuesY(), symbolValuesX(), symbolValuesY() As Double
+
+    ' Targets of OpenSectionToolStripMenuItem_Click
+    Private NumberOfLineStyles, NumberOfAreaStyles, NumberOfScatters, NumberOfTextStyles, NumberOfInterPts, NumberLabelTypes As Integer
+    Private XLine(), YLine(), XUnitLine(), YUnitLine(), LineWidthStyles(), LineDash() As Single
+    Private LineColorStyles(), AreaFillColorStyles(), SymbolFillColorStyles(), TextColorStyles() As System.Drawing.Color
+    Private LineAnnotation(), LineHatchIndex(), AreaAnnotation(), AreaFillTextureStyles(), ScatterAnnotation(), TextAnnotation(), TextFontStyles(), TextTagStyles(), InterpolationLabel1() As String
+    Private AreaXStyles(), AreaYStyles(), AreaPenWidthStyles(), ScatterXStyles(), ScatterYStyles(), ScatterZStyles(), SymbolPenWidthStyles(), SymbolSizeStyles() As Single
+    Private AreaStyleSelected(), AreaHatchStyle(), SymbolSelected(), SymbolHatchStyle() As Boolean
+    Private TextXStyles(), TextYStyles(), TextSizeStyles(), TextShape1Styles(), TextAngleStyles(), TextXScreenLabelStyles(), TextYScreenLabelStyles(), TextShadowWidthStyles(), TextXOffsetStyles(), TextYOffsetStyles(), TextBorderStyles(), TextTransparencyStyles() As Single
+    Private InterpolationX(), InterpolationY(), InterpolationShape1() As Single
+    Private TemplateColors() As System.Drawing.Color
+    Private FirstLabelStyle(100), SecondLabelStyle(100), ThirdLabelStyle(100) As String
+    Private LabelFontStyle(100) As Single
+    Private FontColorStyle(100) As System.Drawing.Color
+    Private TitlesTitle1 As String
+    Private ManualX, ManualY, ManualZ, EraseOpt1, FormulaIn, VerticalX, VerticalY, VerticalText, DrawBackground As Boolean
+    Private ExplanationFontSize As Short
+    Private ExplanationForeColorX, ExplanationForeColorY, ZoomPointSize, VerticalXDistance, BackgroundIntensity As Single
+End Class
