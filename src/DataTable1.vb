@@ -99,7 +99,7 @@ Public Class DataTable1
                     endpt.X = Min1g(OldSelectedHole2)
                     endpt.Y = Min2g(OldSelectedHole2)
 
-                    XYGraph1.DrawLine7.Pen.Color = Color.Red
+                    XYGraph1.DrawLine7.Pen.Color = Drawing.Color.Red
                     XYGraph1.DrawLine7.Pen.Width = 1
                     XYGraph1.DrawLine7.Active = True
                     XYGraph1.DrawLine7.EnableSelect = False
@@ -134,7 +134,7 @@ err_handler:
         ' Restore the previous hole's own colour from ColorG before marking the new one red, so
         ' only one hole is highlighted.
         XYGraph1.Points1.Colors(OldUnselectedHole) = ColorG(OldUnselectedHole)
-        XYGraph1.Points1.Colors(OldSelectedHole) = Color.Red
+        XYGraph1.Points1.Colors(OldSelectedHole) = Drawing.Color.Red
         XYGraph1.Points1.Repaint()
         Exit Sub
 err_handler:

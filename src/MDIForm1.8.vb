@@ -507,7 +507,7 @@ ErrHandler:
     End Sub
     Private Sub mnuCore_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCore.Click
     End Sub
-    Private Sub ClassificationPlotToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub ClassificationPlotToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ClassificationPlotToolStripMenuItem.Click
         XYOpt.Show()
     End Sub
     Private Sub InsertDiamindHeadingsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles InsertDiamindHeadingsToolStripMenuItem.Click
