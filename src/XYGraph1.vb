@@ -74,7 +74,7 @@ Public Class XYGraph1
         Table1 = DataTable1
         Table1.MdiParent = MDIForm1
         Table1.Show()
-        Table1.Location = New Point(Right, Top)
+        Table1.SetBounds(Right, Top, 560, Height)
     End Sub
 
     Private Sub Points1_GetPointerStyle(sender As Object, e As Steema.TeeChart.Styles.GetPointerStyleEventArgs) Handles Points1.GetPointerStyle
