@@ -52,17 +52,17 @@ Partial Class Section1
     Dim SymbolUnderline() As Boolean
     Dim SymbolColors() As Color
     Dim SymbolStrikes() As Single
-    Dim FontName1 As String
-    Dim FontSize1 As Single
+    Dim FontName1 As String = "Arial"
+    Dim FontSize1 As Single = 10
     Dim FontBold1 As Boolean
     Dim FontItalic1 As Boolean
     Dim FontUnderline1 As Boolean
     Dim FontStrike1 As Single
     Dim AxesColor As Color
-    Dim PenColor As Color
-    Dim FontColor1 As Color
+    Dim PenColor As Color = Drawing.Color.Black
+    Dim FontColor1 As Color = ColorTranslator.FromOle(Module1.FontColor1)
     Dim FillIndex As Integer
-    Dim SelectedColor As Color
+    Dim SelectedColor As Color = Drawing.Color.Black
     Dim LastAction As Integer
     Dim SymbolIndex As Integer
     Dim EditMode As Boolean
@@ -95,6 +95,7 @@ Partial Class Section1
         ' got.
         On Error GoTo UndoTrap
         CompactObjects()
+        ToolStripMenuItem11.Enabled = True
         ' With nothing left to undo, the menu item is disabled and the index is held at 0.
         If UndoIndex <= 0 Then
             UndoDrawToolStripMenuItem.Enabled = False
@@ -103,21 +104,21 @@ Partial Class Section1
         End If
         ' Each loop skips undo entries whose newest object is already inactive, so one click
         ' removes a visible item instead of doing nothing.
-        While UndoList(UndoIndex) = "UndoText" And TextTools(TextCount).Active = False
+        While UndoList(UndoIndex) = "UndoText" AndAlso TextTools(TextCount).Active = False
             UndoIndex = UndoIndex - 1
             If UndoIndex <= 0 Then
                 UndoDrawToolStripMenuItem.Enabled = False
                 UndoIndex = 0
             End If
         End While
-        While UndoList(UndoIndex) = "UndoLine" And LineActive(LineCount) = False
+        While UndoList(UndoIndex) = "UndoLine" AndAlso LineActive(LineCount) = False
             UndoIndex = UndoIndex - 1
             If UndoIndex <= 0 Then
                 UndoDrawToolStripMenuItem.Enabled = False
                 UndoIndex = 0
             End If
         End While
-        While UndoList(UndoIndex) = "UndoSymbol" And SymbolActive(SymbolCount) = False
+        While UndoList(UndoIndex) = "UndoSymbol" AndAlso SymbolActive(SymbolCount) = False
             UndoIndex = UndoIndex - 1
             If UndoIndex <= 0 Then
                 UndoDrawToolStripMenuItem.Enabled = False
@@ -133,6 +134,7 @@ Partial Class Section1
             ' Lines.Item is zero-based while LineCount is a count, so LineCount - 1 picks the
             ' newest line; with 3 lines this deletes Item(2) and leaves LineCount at 2.
             DrawLine1.Selected = DrawLine1.Lines.Item(LineCount - 1)
+            RedoLine = DrawLine1.Selected : RedoKind = LineTypes(LineCount) : RedoFill = LineHatchStyles(LineCount)
             DrawLine1.DeleteSelected()
 
 
@@ -201,6 +203,7 @@ Partial Class Section1
             ' The newest symbol is flagged inactive before the count drops, then the trim below
             ' removes its slot from every symbol array.
             SymbolActive(SymbolCount) = False
+            RedoSymbol = Array.ConvertAll(SymbolLists(), Function(A) A.GetValue(SymbolCount))
             SymbolCount = SymbolCount - 1
             UndoIndex = UndoIndex - 1
             ReDim Preserve SymbolXPix(SymbolCount)
@@ -399,6 +402,7 @@ GetTrap:
         FreeDraw = False
         DrawLine7.Active = False
         DrawCount = 0
+        UndoIndex = 0 : UndoDrawToolStripMenuItem.Enabled = False
         Exit Sub
 DeleteTrap:
     End Sub
@@ -419,7 +423,7 @@ DeleteTrap:
     Public Sub ChangeFonts()
         On Error GoTo ChangeTrapU
         FontDialog1.ShowColor = True
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then CancelSelect = -1
 
         ' Cancellation is read from CancelSelect, not from the ShowDialog result, and the flag is
         ' reset to 0 so the next dialog starts clear.
@@ -470,17 +474,19 @@ SymbolTrapU:
 
     Public Sub PenDraw1()
         UnDoStatus()
+        EditMode = True : DrawLine1.EnableSelect = True
     End Sub
 
     Public Sub Color1()
         On Error GoTo ColorTrapU
-        ColorDialog1.ShowDialog()
+        If ColorDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then CancelSelect = -1
 
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
         End If
         SelectedColor = ColorDialog1.Color
+        PenColor = SelectedColor
         ' A chosen colour also becomes the colour for new text and symbols.
         FontColor1 = SelectedColor
         Exit Sub

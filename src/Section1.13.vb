@@ -44,31 +44,33 @@ Partial Public Class Section1
     Private lLabelTopPosition() As Single  'To store text label start chart values
 
     Public Sub Redo1()   'Added Redo
+        PutBack()
         ' The undone line is still in Lines and only hidden. Redo raises the count and shows it
-        ' again, so it needs a hidden line past Numberofgraphs.
-        If LabelType = "UndoLine" Then
-            NumberofUndoLabels = NumberofUndoLabels + 1 'for making it last label number
-            Numberofgraphs = Numberofgraphs + 1
-            DrawLine1.Lines(Numberofgraphs - 1).Pen.Visible = True
+        ' again, so it needs a hidden line past LineCount.
+        If LastUndo = "UndoLine" Then
+            UndoIndex = UndoIndex + 1 'for making it last label number
+            LineCount = LineCount + 1
+            DrawLine1.Lines(LineCount - 1).Pen.Visible = True
 
             ' The entry records the kind of the newest action so a later undo reverses the right
             ' one.
-            ReDim Preserve Undotext(NumberofUndoLabels)
+            ReDim Preserve UndoList(UndoIndex)
 
-            Undotext(NumberofUndoLabels) = "UndoLine" 'For undoing the same kind of undo
+            UndoList(UndoIndex) = "UndoLine" 'For undoing the same kind of undo
         End If
 
-        If LabelType = "UndoText" Then
-            LabelNumber = LabelNumber + 1
-            NumberofUndoLabels = NumberofUndoLabels + 1 'for making,it last label number
-            TextLabels(LabelNumber).Active = True
+        If LastUndo = "UndoText" Then
+            TextCount = TextCount + 1
+            UndoIndex = UndoIndex + 1 'for making,it last label number
+            TextTools(TextCount).Active = True
 
-            ReDim Preserve Undotext(NumberofUndoLabels)
-            Undotext(NumberofUndoLabels) = "UndoText" 'For Replacing the same kind of undo
+            ReDim Preserve UndoList(UndoIndex)
+            UndoList(UndoIndex) = "UndoText" 'For Replacing the same kind of undo
         End If
 
         ' The redo item is disabled after one use.
         ToolStripMenuItem11.Enabled = False
+        LastUndo = ""
         Exit Sub
     End Sub
 
@@ -147,16 +149,16 @@ Partial Public Class Section1
         ' Pixel units make label sizes, DrawingFont.Height and TextWidth all pixel counts,
         ' matching the CalcXPosValue and CalcYPosValue results.
         e.Font.Unit = GraphicsUnit.Pixel 'for Fontheight and width
-        ' Label arrays are read from index 1 up to NumberTotalLabel, so each one needs at least
-        ' NumberTotalLabel + 1 elements.
-        For i = 1 To NumberTotalLabel Step 1
-            If PointWithLabel(i) Then
-                e.Font.Name = lLabelFontName(i)
-                e.Font.Size = llLabelFontSize(i)
-                e.Font.Italic = lLabelFontItalic(i)
-                e.Font.Bold = lLabelFontBold(i)
+        ' Label arrays are read from index 1 up to SymbolCount, so each one needs at least
+        ' SymbolCount + 1 elements.
+        For i = 1 To SymbolCount Step 1
+            If SymbolActive(i) Then
+                e.Font.Name = SymbolFonts(i)
+                e.Font.Size = SymbolSizes(i)
+                e.Font.Italic = SymbolItalic(i)
+                e.Font.Bold = SymbolBold(i)
                 e.Font.Underline = False
-                e.Font.Color = LLabelFontColor(i)
+                e.Font.Color = SymbolColors(i)
                 Dim ln3 As Single
                 Dim ln4 As Single
                 Dim ln3rotation As Single
@@ -166,9 +168,9 @@ Partial Public Class Section1
                 Dim font1 As Font
                 Dim F1 As FontFamily
                 Dim LabelOrientation As Single
-                F1 = New FontFamily(lLabelFontName(i))
+                F1 = New FontFamily(SymbolFonts(i))
 
-                font1 = New Font(F1, llLabelFontSize(i), FontStyle.Regular, GraphicsUnit.Pixel)
+                font1 = New Font(F1, SymbolSizes(i), FontStyle.Regular, GraphicsUnit.Pixel)
                 Dim xx As PointF = New PointF(10.0F, 10.0F)
                 ' Design units are scaled to pixels, e.g. line spacing 2355, em height 2048 and
                 ' size 12 give 2355 * 12 / 2048 = 13.8, rounded to 14.
@@ -181,9 +183,9 @@ Partial Public Class Section1
                 DefaultHeight = e.Font.DrawingFont.Height
                 Dim FontHeight1 As Single
                 FontHeight1 = e.Font.DrawingFont.Height
-                ' ULabelNewSeq holds a character code, so each label draws exactly one character.
-                CharWidth = e.TextWidth(Chr(ULabelNewSeq(i))) 'Added for variable topographic text Label Orientation
-                LabelOrientation = lLabelOrientation(i)    'Modified after V 3.1/4 for uniform text dimenstion 
+                ' SymbolCodes holds a character code, so each label draws exactly one character.
+                CharWidth = e.TextWidth(Chr(SymbolCodes(i))) 'Added for variable topographic text Label Orientation
+                LabelOrientation = SymbolStrikes(i)    'Modified after V 3.1/4 for uniform text dimenstion 
                 Dim Pi As Single
                 ' Orientation in degrees becomes negated radians, e.g. 90 gives -1.5708. PPi is a
                 ' quarter turn minus that angle.
@@ -200,8 +202,8 @@ Partial Public Class Section1
                 Dim LabelTopY As Single
                 ' Positions are stored as axis values and converted to pixels on every paint, so
                 ' labels follow zoom and resize.
-                LabelTopX = Points1.CalcXPosValue(lLabelLeftPosition(i))
-                LabelTopY = Points1.CalcYPosValue(lLabelTopPosition(i))
+                LabelTopX = Points1.CalcXPosValue(SymbolX(i))
+                LabelTopY = Points1.CalcYPosValue(SymbolY(i))
                 LabelTopX = LabelTopX - (ln3 / 2)
                 LabelTopY = LabelTopY + (ln4 / 2)
                 ' At orientation 0, the steps above and this one give a net upward shift of half
@@ -226,15 +228,15 @@ Partial Public Class Section1
 
 
                 ' The angle is negated to match the sign flip used in the offsets above.
-                e.RotateLabel(Convert.ToInt32(LabelTopX), Convert.ToInt32(LabelTopY), Chr(ULabelNewSeq(i)), -lLabelOrientation(i))
+                e.RotateLabel(Convert.ToInt32(LabelTopX), Convert.ToInt32(LabelTopY), Chr(SymbolCodes(i)), -SymbolStrikes(i))
 
             End If
         Next i
 
         If DrawLine1.Lines.Count > 0 Then
             ' Lines is 0-based while the style arrays are 1-based, so Lines(i - 1) pairs with
-            ' entry i. Numberofgraphs must not exceed Lines.Count.
-            For i = 1 To Numberofgraphs Step 1
+            ' entry i. LineCount must not exceed Lines.Count.
+            For i = 1 To LineCount Step 1
                 LinePoint.X = DrawLine1.Lines(i - 1).StartHandle.X
                 LinePoint.Y = DrawLine1.Lines(i - 1).StartHandle.Y
                 EndPoint.X = DrawLine1.Lines(i - 1).EndHandle.X
@@ -261,13 +263,13 @@ Partial Public Class Section1
                 End If
                 Dim mypath As New System.Drawing.Drawing2D.GraphicsPath
                 ' Line styles other than these two get no fill here.
-                Select Case (sSelSeriesLineStyle(i))
+                Select Case (LineTypes(i))
                     Case "FilledEllipse"
                         madeRectangle.Height = H
                         madeRectangle.Width = B
                         ' The transparent background lets only the hatch strokes cover the chart
                         ' underneath.
-                        Dim hatchBrush8 As New HatchBrush(LineFillStyle(i), LineFillColor(i), Drawing.Color.Transparent)
+                        Dim hatchBrush8 As New HatchBrush(LineHatchStyles(i), LineColors(i), Drawing.Color.Transparent)
 
                         mypath.AddEllipse(madeRectangle)
                         Dim madeRegion As Region = New Region(mypath)
@@ -275,7 +277,7 @@ Partial Public Class Section1
                     Case "FilledBox"
                         madeRectangle.Height = H
                         madeRectangle.Width = B
-                        Dim hatchBrush8 As New HatchBrush(LineFillStyle(i), LineFillColor(i), Drawing.Color.Transparent)
+                        Dim hatchBrush8 As New HatchBrush(LineHatchStyles(i), LineColors(i), Drawing.Color.Transparent)
                         mypath.AddRectangle(madeRectangle)
                         Dim madeRegion As Region = New Region(mypath)
                         e.FillRegion(hatchBrush8, madeRegion)
@@ -356,23 +358,24 @@ error_GetLegendText:
                 If DeleteLine = True Then
                     DrawLine1.DeleteSelected()
                     UndoDrawToolStripMenuItem.Enabled = False
-                    PointWithSymbol(SelectedObjectNumber) = False
+                    LineActive(SelectedObjectNumber) = False
                     Call CompactObjects()
-                    NumberofUndoLabels = NumberofUndoLabels - 1 'After Deleting the object Numberoflabels reduce by one
+                    UndoIndex = UndoIndex - 1 'After Deleting the object Numberoflabels reduce by one
                     DeleteLine = False
                 End If
                 If DeleteText = True Then
                     UndoDrawToolStripMenuItem.Enabled = False
                     ' The text label is not removed. It ends with its pen hidden and its
                     ' background transparent.
-                    TextLabels(SelectedObjectNumber).Shape.Pen.Visible = True
-                    TextLabels(SelectedObjectNumber).Shape.Pen.Color = Drawing.Color.Black
-                    TextLabels(SelectedObjectNumber).Shape.Pen.Visible = False
-                    TextLabels(SelectedObjectNumber).Shape.Transparent = True  'This transparent is for removing the white background on which text is drawn.
+                    TextTools(SelectedObjectNumber).Shape.Pen.Visible = True
+                    TextTools(SelectedObjectNumber).Shape.Pen.Color = Drawing.Color.Black
+                    TextTools(SelectedObjectNumber).Shape.Pen.Visible = False
+                    TextTools(SelectedObjectNumber).Shape.Transparent = True  'This transparent is for removing the white background on which text is drawn.
                     DeleteText = False
-                    lLabelDeleted(SelectedObjectNumber) = False  'For the text label it is done for its repective number
+                    TextTools(SelectedObjectNumber).Dispose()
+                    TextActive(SelectedObjectNumber) = False  'For the text label it is done for its repective number
                     Call CompactObjects()
-                    NumberofUndoLabels = NumberofUndoLabels - 1 'After Deleting the object Numberoflabels reduce by one
+                    UndoIndex = UndoIndex - 1 'After Deleting the object Numberoflabels reduce by one
                     DeleteText = False 'Shape deletion needed no more.
                 End If
                 If DrawLine7.Active = True Then
@@ -381,7 +384,7 @@ error_GetLegendText:
                     PointWithLabel(SelectedObjectNumber) = False
 
                     Call CompactObjects()
-                    NumberofUndoLabels = NumberofUndoLabels - 1 'After Deleting the object Numberoflabels reduce by one
+                    UndoIndex = UndoIndex - 1 'After Deleting the object Numberoflabels reduce by one
                     Exit Sub
                 End If
         End Select

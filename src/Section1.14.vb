@@ -18,23 +18,23 @@ Partial Public Class Section1
         ' already ran stay done.
         On Error GoTo er
 
-        mouseDownX = e.X
-        mouseDownY = e.Y
+        ᣥ = e.X
+        ᣦ = e.Y
 
         ' Selection is checked first, but the drawing modes below are still tested on the same
         ' click.
-        If selectObjectMode = True Then CheckObject1(e.X, e.Y)
+        If EditMode = True Then CheckObject1(e.X, e.Y)
 
         ' Each mode is tested on its own, so one click adds one item for every mode that is set.
-        If addTextMode = True Then
+        If TextMode = True Then
 
 
             ' Every counter is raised before its ReDim Preserve, so items start at index 1 and
             ' index 0 is never filled. Each parallel array is resized to the same count, so one
             ' index refers to one item across all of them.
-            undoCount = undoCount + 1
-            ReDim Preserve undoActions(undoCount)
-            undoActions(undoCount) = "UndoText"
+            UndoIndex = UndoIndex + 1
+            ReDim Preserve UndoList(UndoIndex)
+            UndoList(UndoIndex) = "UndoText"
 
             textCount = textCount + 1
             ReDim Preserve textTools(textCount)
@@ -48,11 +48,11 @@ Partial Public Class Section1
             textTools(textCount).AutoSize = True
             textTools(textCount).Shape.Transparent = True
             textTools(textCount).Shape.Font.Color = FontColor1
-            textTools(textCount).Shape.Font.Name = fontName
-            textTools(textCount).Shape.Font.Size = fontSize
-            textTools(textCount).Shape.Font.Bold = fontBold
-            textTools(textCount).Shape.Font.Italic = fontItalic
-            textTools(textCount).Shape.Font.Underline = fontUnderline
+            textTools(textCount).Shape.Font.Name = FontName1
+            textTools(textCount).Shape.Font.Size = FontSize1
+            textTools(textCount).Shape.Font.Bold = FontBold1
+            textTools(textCount).Shape.Font.Italic = FontItalic1
+            textTools(textCount).Shape.Font.Underline = FontUnderline1
             textTools(textCount).Shape.CustomPosition = True
             ' The text, font and AutoSize are set before Bounds is read below, so the height used
             ' is the one Bounds reports for this label.
@@ -65,34 +65,34 @@ Partial Public Class Section1
             textTools(textCount).Shape.Visible = True
 
             ReDim Preserve textColors(textCount)
-            ReDim Preserve textFontNames(textCount)
-            ReDim Preserve textFontSizes(textCount)
-            ReDim Preserve textBolds(textCount)
-            ReDim Preserve textItalics(textCount)
-            ReDim Preserve textUnderlines(textCount)
+            ReDim Preserve TextFonts(textCount)
+            ReDim Preserve TextSizes(textCount)
+            ReDim Preserve TextBold(textCount)
+            ReDim Preserve TextItalic(textCount)
+            ReDim Preserve TextUnderline(textCount)
             ReDim Preserve textStrings(textCount)
-            ReDim Preserve textLefts(textCount)
-            ReDim Preserve textTops(textCount)
-            ReDim Preserve textValuesX(textCount)
-            ReDim Preserve textValuesY(textCount)
+            ReDim Preserve TextLeft(textCount)
+            ReDim Preserve TextTop(textCount)
+            ReDim Preserve TextX(textCount)
+            ReDim Preserve TextY(textCount)
             ReDim Preserve textActive(textCount)
 
             textActive(textCount) = True
             textStrings(textCount) = "Enter Text"
             textColors(textCount) = FontColor1
-            textFontNames(textCount) = fontName
-            textFontSizes(textCount) = fontSize
-            textBolds(textCount) = fontBold
-            textItalics(textCount) = fontItalic
-            textUnderlines(textCount) = fontUnderline
+            TextFonts(textCount) = FontName1
+            TextSizes(textCount) = FontSize1
+            TextBold(textCount) = FontBold1
+            TextItalic(textCount) = FontItalic1
+            TextUnderline(textCount) = FontUnderline1
             ' Screen positions are read back from the tool, after it has been placed.
-            textLefts(textCount) = textTools(textCount).Left
-            textTops(textCount) = textTools(textCount).Top
+            TextLeft(textCount) = textTools(textCount).Left
+            TextTop(textCount) = textTools(textCount).Top
             ' X comes from the left edge, which equals e.X. Y comes from the click point rather
             ' than Top, so it is the label's vertical centre. Both depend on Points1's axis scale
             ' at the moment of the click.
-            textValuesX(textCount) = Points1.XScreenToValue(textLefts(textCount))
-            textValuesY(textCount) = Points1.YScreenToValue(e.Y)
+            TextX(textCount) = Points1.XScreenToValue(TextLeft(textCount))
+            TextY(textCount) = Points1.YScreenToValue(e.Y)
 
             textTools(textCount).Active = True
             textTools(textCount).Shape.Visible = True
@@ -102,242 +102,242 @@ Partial Public Class Section1
         End If
 
 
-        If addSymbolMode = True Then
+        If SymbolTextMode = True Then
 
 
             ' Symbol mode is not cleared here, so each further click places another symbol.
             symbolPlaced = True
-            undoCount = undoCount + 1
-            ReDim Preserve undoActions(undoCount)
-            undoActions(undoCount) = "UndoSymbol"
+            UndoIndex = UndoIndex + 1
+            ReDim Preserve UndoList(UndoIndex)
+            UndoList(UndoIndex) = "UndoSymbol"
 
             ' The symbol's style is a snapshot of the current font settings, so later changes to
             ' those settings do not alter symbols already placed.
             symbolCount = symbolCount + 1
-            ReDim Preserve symbolScreenX(symbolCount)
-            ReDim Preserve symbolScreenY(symbolCount)
-            ReDim Preserve symbolValuesX(symbolCount)
-            ReDim Preserve symbolValuesY(symbolCount)
+            ReDim Preserve SymbolXPix(symbolCount)
+            ReDim Preserve SymbolYPix(symbolCount)
+            ReDim Preserve SymbolX(symbolCount)
+            ReDim Preserve SymbolY(symbolCount)
             ReDim Preserve symbolCodes(symbolCount)
-            ReDim Preserve symbolFontSizes(symbolCount)
+            ReDim Preserve SymbolSizes(symbolCount)
             ReDim Preserve symbolColors(symbolCount)
-            ReDim Preserve symbolFontNames(symbolCount)
-            ReDim Preserve symbolUnderlines(symbolCount)
-            ReDim Preserve symbolItalics(symbolCount)
-            ReDim Preserve symbolBolds(symbolCount)
+            ReDim Preserve SymbolFonts(symbolCount)
+            ReDim Preserve SymbolUnderline(symbolCount)
+            ReDim Preserve SymbolItalic(symbolCount)
+            ReDim Preserve SymbolBold(symbolCount)
             ReDim Preserve symbolActive(symbolCount)
-            ReDim Preserve symbolSizes(symbolCount)
-            symbolScreenX(symbolCount) = e.X
-            symbolScreenY(symbolCount) = e.Y
-            symbolValuesX(symbolCount) = Points1.XScreenToValue(symbolScreenX(symbolCount))
-            symbolValuesY(symbolCount) = Points1.YScreenToValue(symbolScreenY(symbolCount))
-            symbolCodes(symbolCount) = currentSymbolCode
-            symbolFontNames(symbolCount) = fontName
-            symbolFontSizes(symbolCount) = fontSize
-            symbolBolds(symbolCount) = fontBold
-            symbolItalics(symbolCount) = fontItalic
-            symbolUnderlines(symbolCount) = fontUnderline
+            ReDim Preserve SymbolStrikes(symbolCount)
+            SymbolXPix(symbolCount) = e.X
+            SymbolYPix(symbolCount) = e.Y
+            SymbolX(symbolCount) = Points1.XScreenToValue(SymbolXPix(symbolCount))
+            SymbolY(symbolCount) = Points1.YScreenToValue(SymbolYPix(symbolCount))
+            symbolCodes(symbolCount) = SelectedSymbol
+            SymbolFonts(symbolCount) = FontName1
+            SymbolSizes(symbolCount) = FontSize1
+            SymbolBold(symbolCount) = FontBold1
+            SymbolItalic(symbolCount) = FontItalic1
+            SymbolUnderline(symbolCount) = FontUnderline1
             symbolColors(symbolCount) = FontColor1
             symbolActive(symbolCount) = True
-            symbolSizes(symbolCount) = currentSymbolSize
+            SymbolStrikes(symbolCount) = FontStrike1
             UndoDrawToolStripMenuItem.Enabled = True
 
         End If
 
         ' Text placement is one-shot. Later clicks add no more labels until the mode is set again.
-        addTextMode = False
+        TextMode = False
 
-        If drawLineMode = True Then
+        If LineMode = True Then
 
 
-            undoCount = undoCount + 1
-            ReDim Preserve undoActions(undoCount)
-            undoActions(undoCount) = "UndoLine"
+            UndoIndex = UndoIndex + 1
+            ReDim Preserve UndoList(UndoIndex)
+            UndoList(UndoIndex) = "UndoLine"
 
-            ' Lines, boxes and ellipses share the shape arrays. shapeKinds tells them apart, and
+            ' Lines, boxes and ellipses share the shape arrays. LineTypes tells them apart, and
             ' only the start point is recorded on mouse down.
-            shapeCount = shapeCount + 1
+            LineCount = LineCount + 1
 
             UndoDrawToolStripMenuItem.Enabled = True
 
             ' DrawLine1's pen takes the current style before the user drags, so the shape on
             ' screen matches what is stored.
             DrawLine1.Pen.Color = PenColor
-            DrawLine1.Pen.Width = lineWidth
-            DrawLine1.Pen.Style = lineDashStyle
+            DrawLine1.Pen.Width = LineWidth1
+            DrawLine1.Pen.Style = LineStyle1
 
-            ReDim Preserve shapeDashStyles(shapeCount)
+            ReDim Preserve LineDashStyles(LineCount)
             ' Selection of existing drawn lines is turned off while a new one is being placed.
             DrawLine1.EnableSelect = False
-            ReDim Preserve shapeKinds(shapeCount)
-            shapeKinds(shapeCount) = "Line"
-            ReDim Preserve shapeHatchStyles(shapeCount)
+            ReDim Preserve LineTypes(LineCount)
+            LineTypes(LineCount) = "Line"
+            ReDim Preserve LineHatchStyles(LineCount)
             ' A hatch style is stored even for lines, so every shape kind has an entry in every
             ' shape array.
-            shapeHatchStyles(shapeCount) = hatchStyle
-            ReDim Preserve shapeColors(shapeCount)
-            shapeColors(shapeCount) = PenColor
-            ReDim Preserve shapeWidths(shapeCount)
-            shapeWidths(shapeCount) = lineWidth
-            ReDim Preserve shapeDashStyles(shapeCount)
-            shapeDashStyles(shapeCount) = lineDashStyle
-            ReDim Preserve shapeStartX(shapeCount)
-            shapeStartX(shapeCount) = e.X
-            ReDim Preserve shapeStartY(shapeCount)
-            shapeStartY(shapeCount) = e.Y
-            ReDim Preserve shapeValuesX(shapeCount)
-            shapeValuesX(shapeCount) = Points1.XScreenToValue(e.X)
-            ReDim Preserve shapeValuesY(shapeCount)
-            shapeValuesY(shapeCount) = Points1.YScreenToValue(e.Y)
-            ReDim Preserve shapeActive(shapeCount)
-            shapeActive(shapeCount) = True
+            LineHatchStyles(LineCount) = FillPat
+            ReDim Preserve LineColors(LineCount)
+            LineColors(LineCount) = PenColor
+            ReDim Preserve LineWidths(LineCount)
+            LineWidths(LineCount) = LineWidth1
+            ReDim Preserve LineDashStyles(LineCount)
+            LineDashStyles(LineCount) = LineStyle1
+            ReDim Preserve LineStartXPix(LineCount)
+            LineStartXPix(LineCount) = e.X
+            ReDim Preserve LineStartYPix(LineCount)
+            LineStartYPix(LineCount) = e.Y
+            ReDim Preserve LineStartX(LineCount)
+            LineStartX(LineCount) = Points1.XScreenToValue(e.X)
+            ReDim Preserve LineStartY(LineCount)
+            LineStartY(LineCount) = Points1.YScreenToValue(e.Y)
+            ReDim Preserve LineActive(LineCount)
+            LineActive(LineCount) = True
         End If
 
 
-        If drawFilledBoxMode = True Then
+        If FilledBoxDraw = True Then
 
 
             DrawLine1.Pen.Color = PenColor
-            DrawLine1.Pen.Width = lineWidth
-            DrawLine1.Pen.Style = lineDashStyle
+            DrawLine1.Pen.Width = LineWidth1
+            DrawLine1.Pen.Style = LineStyle1
 
             UndoDrawToolStripMenuItem.Enabled = True
 
             ' Boxes and ellipses record the same undo tag as lines. Their kind is known only from
-            ' shapeKinds at the same shape index.
-            undoCount = undoCount + 1
-            shapeCount = shapeCount + 1
-            ReDim Preserve undoActions(undoCount)
-            undoActions(undoCount) = "UndoLine"
-            ReDim Preserve shapeKinds(shapeCount)
-            shapeKinds(shapeCount) = "FilledBox"
-            ReDim Preserve shapeHatchStyles(shapeCount)
-            shapeHatchStyles(shapeCount) = hatchStyle
-            ReDim Preserve shapeColors(shapeCount)
-            shapeColors(shapeCount) = PenColor
-            ReDim Preserve shapeWidths(shapeCount)
-            shapeWidths(shapeCount) = lineWidth
-            ReDim Preserve shapeDashStyles(shapeCount)
-            shapeDashStyles(shapeCount) = lineDashStyle
-            ReDim Preserve shapeStartX(shapeCount)
-            shapeStartX(shapeCount) = e.X
-            ReDim Preserve shapeStartY(shapeCount)
-            shapeStartY(shapeCount) = e.Y
-            ReDim Preserve shapeValuesX(shapeCount)
-            shapeValuesX(shapeCount) = Points1.XScreenToValue(e.X)
-            ReDim Preserve shapeValuesY(shapeCount)
-            shapeValuesY(shapeCount) = Points1.YScreenToValue(e.Y)
-            ReDim Preserve shapeActive(shapeCount)
-            shapeActive(shapeCount) = True
+            ' LineTypes at the same shape index.
+            UndoIndex = UndoIndex + 1
+            LineCount = LineCount + 1
+            ReDim Preserve UndoList(UndoIndex)
+            UndoList(UndoIndex) = "UndoLine"
+            ReDim Preserve LineTypes(LineCount)
+            LineTypes(LineCount) = "FilledBox"
+            ReDim Preserve LineHatchStyles(LineCount)
+            LineHatchStyles(LineCount) = FillPat
+            ReDim Preserve LineColors(LineCount)
+            LineColors(LineCount) = PenColor
+            ReDim Preserve LineWidths(LineCount)
+            LineWidths(LineCount) = LineWidth1
+            ReDim Preserve LineDashStyles(LineCount)
+            LineDashStyles(LineCount) = LineStyle1
+            ReDim Preserve LineStartXPix(LineCount)
+            LineStartXPix(LineCount) = e.X
+            ReDim Preserve LineStartYPix(LineCount)
+            LineStartYPix(LineCount) = e.Y
+            ReDim Preserve LineStartX(LineCount)
+            LineStartX(LineCount) = Points1.XScreenToValue(e.X)
+            ReDim Preserve LineStartY(LineCount)
+            LineStartY(LineCount) = Points1.YScreenToValue(e.Y)
+            ReDim Preserve LineActive(LineCount)
+            LineActive(LineCount) = True
         End If
 
         ' This block follows the same steps as the filled box, with the kind "Box".
-        If drawBoxMode = True Then
+        If BoxDraw = True Then
 
 
-            DrawLine1.Pen.Width = lineWidth
-            DrawLine1.Pen.Style = lineDashStyle
+            DrawLine1.Pen.Width = LineWidth1
+            DrawLine1.Pen.Style = LineStyle1
             DrawLine1.Pen.Color = PenColor
 
             UndoDrawToolStripMenuItem.Enabled = True
 
-            undoCount = undoCount + 1
-            shapeCount = shapeCount + 1
-            ReDim Preserve undoActions(undoCount)
-            undoActions(undoCount) = "UndoLine"
-            ReDim Preserve shapeKinds(shapeCount)
-            shapeKinds(shapeCount) = "Box"
-            ReDim Preserve shapeHatchStyles(shapeCount)
-            shapeHatchStyles(shapeCount) = hatchStyle
-            ReDim Preserve shapeColors(shapeCount)
-            shapeColors(shapeCount) = PenColor
-            ReDim Preserve shapeWidths(shapeCount)
-            shapeWidths(shapeCount) = lineWidth
-            ReDim Preserve shapeDashStyles(shapeCount)
-            shapeDashStyles(shapeCount) = lineDashStyle
-            ReDim Preserve shapeStartX(shapeCount)
-            shapeStartX(shapeCount) = e.X
-            ReDim Preserve shapeStartY(shapeCount)
-            shapeStartY(shapeCount) = e.Y
-            ReDim Preserve shapeValuesX(shapeCount)
-            shapeValuesX(shapeCount) = Points1.XScreenToValue(e.X)
-            ReDim Preserve shapeValuesY(shapeCount)
-            shapeValuesY(shapeCount) = Points1.YScreenToValue(e.Y)
-            ReDim Preserve shapeActive(shapeCount)
-            shapeActive(shapeCount) = True
+            UndoIndex = UndoIndex + 1
+            LineCount = LineCount + 1
+            ReDim Preserve UndoList(UndoIndex)
+            UndoList(UndoIndex) = "UndoLine"
+            ReDim Preserve LineTypes(LineCount)
+            LineTypes(LineCount) = "Box"
+            ReDim Preserve LineHatchStyles(LineCount)
+            LineHatchStyles(LineCount) = FillPat
+            ReDim Preserve LineColors(LineCount)
+            LineColors(LineCount) = PenColor
+            ReDim Preserve LineWidths(LineCount)
+            LineWidths(LineCount) = LineWidth1
+            ReDim Preserve LineDashStyles(LineCount)
+            LineDashStyles(LineCount) = LineStyle1
+            ReDim Preserve LineStartXPix(LineCount)
+            LineStartXPix(LineCount) = e.X
+            ReDim Preserve LineStartYPix(LineCount)
+            LineStartYPix(LineCount) = e.Y
+            ReDim Preserve LineStartX(LineCount)
+            LineStartX(LineCount) = Points1.XScreenToValue(e.X)
+            ReDim Preserve LineStartY(LineCount)
+            LineStartY(LineCount) = Points1.YScreenToValue(e.Y)
+            ReDim Preserve LineActive(LineCount)
+            LineActive(LineCount) = True
 
         End If
 
         ' This block follows the same steps as the box, with the kind "Ellipse".
-        If drawEllipseMode = True Then
+        If EllipseDraw = True Then
 
 
-            DrawLine1.Pen.Width = lineWidth
-            DrawLine1.Pen.Style = lineDashStyle
+            DrawLine1.Pen.Width = LineWidth1
+            DrawLine1.Pen.Style = LineStyle1
             DrawLine1.Pen.Color = PenColor
 
             UndoDrawToolStripMenuItem.Enabled = True
 
-            undoCount = undoCount + 1
-            shapeCount = shapeCount + 1
-            ReDim Preserve undoActions(undoCount)
-            undoActions(undoCount) = "UndoLine"
-            ReDim Preserve shapeKinds(shapeCount)
-            shapeKinds(shapeCount) = "Ellipse"
-            ReDim Preserve shapeHatchStyles(shapeCount)
-            shapeHatchStyles(shapeCount) = hatchStyle
-            ReDim Preserve shapeColors(shapeCount)
-            shapeColors(shapeCount) = PenColor
-            ReDim Preserve shapeWidths(shapeCount)
-            shapeWidths(shapeCount) = lineWidth
-            ReDim Preserve shapeDashStyles(shapeCount)
-            shapeDashStyles(shapeCount) = lineDashStyle
-            ReDim Preserve shapeStartX(shapeCount)
-            shapeStartX(shapeCount) = e.X
-            ReDim Preserve shapeStartY(shapeCount)
-            shapeStartY(shapeCount) = e.Y
-            ReDim Preserve shapeValuesX(shapeCount)
-            shapeValuesX(shapeCount) = Points1.XScreenToValue(e.X)
-            ReDim Preserve shapeValuesY(shapeCount)
-            shapeValuesY(shapeCount) = Points1.YScreenToValue(e.Y)
-            ReDim Preserve shapeActive(shapeCount)
-            shapeActive(shapeCount) = True
+            UndoIndex = UndoIndex + 1
+            LineCount = LineCount + 1
+            ReDim Preserve UndoList(UndoIndex)
+            UndoList(UndoIndex) = "UndoLine"
+            ReDim Preserve LineTypes(LineCount)
+            LineTypes(LineCount) = "Ellipse"
+            ReDim Preserve LineHatchStyles(LineCount)
+            LineHatchStyles(LineCount) = FillPat
+            ReDim Preserve LineColors(LineCount)
+            LineColors(LineCount) = PenColor
+            ReDim Preserve LineWidths(LineCount)
+            LineWidths(LineCount) = LineWidth1
+            ReDim Preserve LineDashStyles(LineCount)
+            LineDashStyles(LineCount) = LineStyle1
+            ReDim Preserve LineStartXPix(LineCount)
+            LineStartXPix(LineCount) = e.X
+            ReDim Preserve LineStartYPix(LineCount)
+            LineStartYPix(LineCount) = e.Y
+            ReDim Preserve LineStartX(LineCount)
+            LineStartX(LineCount) = Points1.XScreenToValue(e.X)
+            ReDim Preserve LineStartY(LineCount)
+            LineStartY(LineCount) = Points1.YScreenToValue(e.Y)
+            ReDim Preserve LineActive(LineCount)
+            LineActive(LineCount) = True
 
         End If
 
         ' This block follows the same steps as the ellipse, with the kind "FilledEllipse".
-        If drawFilledEllipseMode = True Then
+        If FilledEllipseDraw = True Then
 
-            DrawLine1.Pen.Width = lineWidth
-            DrawLine1.Pen.Style = lineDashStyle
+            DrawLine1.Pen.Width = LineWidth1
+            DrawLine1.Pen.Style = LineStyle1
             DrawLine1.Pen.Color = PenColor
 
             UndoDrawToolStripMenuItem.Enabled = True
 
-            undoCount = undoCount + 1
-            shapeCount = shapeCount + 1
-            ReDim Preserve undoActions(undoCount)
-            undoActions(undoCount) = "UndoLine"
-            ReDim Preserve shapeKinds(shapeCount)
-            shapeKinds(shapeCount) = "FilledEllipse"
-            ReDim Preserve shapeHatchStyles(shapeCount)
-            shapeHatchStyles(shapeCount) = hatchStyle
-            ReDim Preserve shapeColors(shapeCount)
-            shapeColors(shapeCount) = PenColor
-            ReDim Preserve shapeWidths(shapeCount)
-            shapeWidths(shapeCount) = lineWidth
-            ReDim Preserve shapeDashStyles(shapeCount)
-            shapeDashStyles(shapeCount) = lineDashStyle
-            ReDim Preserve shapeStartX(shapeCount)
-            shapeStartX(shapeCount) = e.X
-            ReDim Preserve shapeStartY(shapeCount)
-            shapeStartY(shapeCount) = e.Y
-            ReDim Preserve shapeValuesX(shapeCount)
-            shapeValuesX(shapeCount) = Points1.XScreenToValue(e.X)
-            ReDim Preserve shapeValuesY(shapeCount)
-            shapeValuesY(shapeCount) = Points1.YScreenToValue(e.Y)
-            ReDim Preserve shapeActive(shapeCount)
-            shapeActive(shapeCount) = True
+            UndoIndex = UndoIndex + 1
+            LineCount = LineCount + 1
+            ReDim Preserve UndoList(UndoIndex)
+            UndoList(UndoIndex) = "UndoLine"
+            ReDim Preserve LineTypes(LineCount)
+            LineTypes(LineCount) = "FilledEllipse"
+            ReDim Preserve LineHatchStyles(LineCount)
+            LineHatchStyles(LineCount) = FillPat
+            ReDim Preserve LineColors(LineCount)
+            LineColors(LineCount) = PenColor
+            ReDim Preserve LineWidths(LineCount)
+            LineWidths(LineCount) = LineWidth1
+            ReDim Preserve LineDashStyles(LineCount)
+            LineDashStyles(LineCount) = LineStyle1
+            ReDim Preserve LineStartXPix(LineCount)
+            LineStartXPix(LineCount) = e.X
+            ReDim Preserve LineStartYPix(LineCount)
+            LineStartYPix(LineCount) = e.Y
+            ReDim Preserve LineStartX(LineCount)
+            LineStartX(LineCount) = Points1.XScreenToValue(e.X)
+            ReDim Preserve LineStartY(LineCount)
+            LineStartY(LineCount) = Points1.YScreenToValue(e.Y)
+            ReDim Preserve LineActive(LineCount)
+            LineActive(LineCount) = True
 
         End If
         Exit Sub

@@ -62,7 +62,7 @@ Partial Public Class Section1
     Private ᙥᙂ() As Single 'array to store Y position of points in screen coordinates 
     Private ᙦᙂ As Integer  'variable to hold number of series points 
     Private ᝂᙂ As Single
-    Private ᝃᙂ As Single
+    Private ᝃᙂ As Single = 1
     Private ᝄᙂ As Single
     Private ᝅᙂ As Single
     Private ih As Boolean   'Flag indicating selection of Text mode
@@ -77,7 +77,7 @@ Partial Public Class Section1
     Private iw As Integer  'Counter for number of rectanglebuttons visible 
     Private jb As Single  'Minimum Y value of the section for data
     Private jq As Single  'Specified element value in profile
-    Private kb As Single  'x value set by user in profile
+    Private kb As Single = 1 'x value set by user in profile
     Private kd As Single  'y value set by user profile
     Private lb As Single  'Factor used in SetSectionElevation
     Private lv() As RectangleTool 'Rectangletoolobject required for label 
@@ -411,35 +411,36 @@ L0:
         ' mode it discards the item begun at mouse down by dropping the counter and shrinking the
         ' arrays.
         If ᣥ = e.X And ᣦ = e.Y Then
-            If ᣖ Or ᣕ Or ᤘ Or ih Or ᤋ Then
-                ᣚ = ᣚ - 1
-                ReDim Preserve ដᙂ(ឋᙂ)
-                ReDim Preserve ᤅ(ᣚ)
-                ReDim Preserve ᤉ(ᣚ)
-                ReDim Preserve ᤊ(ᣚ)
-                ReDim Preserve ᣰ(ᣚ)
-                ReDim Preserve ᤄ(ᣚ)
-                ReDim Preserve ᣩ(ᣚ)
-                ReDim Preserve ᣫ(ᣚ)
-                ReDim Preserve ᣱ(ᣚ)
-                ReDim Preserve gg(ᣚ)
-                ReDim Preserve ᤏ(ᣚ)
+            If RectangleMode Or EllipseMode Or LineMode Or ih Or ᤋ Then
+                LineCount = LineCount - 1
+                UndoIndex = UndoIndex - 1
+                ReDim Preserve UndoList(UndoIndex)
+                ReDim Preserve LineTypes(LineCount)
+                ReDim Preserve LineHatchStyles(LineCount)
+                ReDim Preserve LineColors(LineCount)
+                ReDim Preserve LineWidths(LineCount)
+                ReDim Preserve LineDashStyles(LineCount)
+                ReDim Preserve LineStartXPix(LineCount)
+                ReDim Preserve LineStartYPix(LineCount)
+                ReDim Preserve LineStartX(LineCount)
+                ReDim Preserve LineStartY(LineCount)
+                ReDim Preserve LineActive(LineCount)
                 TChart1.Draw()
                 Exit Sub
             End If
             TChart1.Draw()
         End If
-        ' After a drag, stores the end point in pixels and in world units at index ᣚ. The world
+        ' After a drag, stores the end point in pixels and in world units at index LineCount. The world
         ' values are what later redraws use.
-        If ᣖ Or ᣕ Or ᤘ Or ih Or ᤋ Then
-            ReDim Preserve ᣪ(ᣚ)
-            ᣪ(ᣚ) = e.X
-            ReDim Preserve ᣬ(ᣚ)
-            ᣬ(ᣚ) = e.Y
-            ReDim Preserve ᣲ(ᣚ)
-            ᣲ(ᣚ) = Points1.XScreenToValue(ᣪ(ᣚ))
-            ReDim Preserve ᤂ(ᣚ)
-            ᤂ(ᣚ) = Points1.YScreenToValue(ᣬ(ᣚ))
+        If RectangleMode Or EllipseMode Or LineMode Or ih Or ᤋ Then
+            ReDim Preserve LineEndXPix(LineCount)
+            LineEndXPix(LineCount) = e.X
+            ReDim Preserve LineEndYPix(LineCount)
+            LineEndYPix(LineCount) = e.Y
+            ReDim Preserve LineEndX(LineCount)
+            LineEndX(LineCount) = Points1.XScreenToValue(LineEndXPix(LineCount))
+            ReDim Preserve LineEndY(LineCount)
+            LineEndY(LineCount) = Points1.YScreenToValue(LineEndYPix(LineCount))
         End If
 L0:
     End Sub

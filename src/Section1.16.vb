@@ -697,6 +697,10 @@ Err:
     End Sub
 
     Private Sub DrawLine1_ItemSelected(sender As Tools.DrawLine) Handles DrawLine1.Select
+        DeleteLine = True
+        For i As Integer = 1 To DrawLine1.Lines.Count
+            If DrawLine1.Lines(i - 1) Is DrawLine1.Selected Then SelectedObjectNumber = i
+        Next
     End Sub
 
     Private Sub DrawLine1_ItemSelecting(sender As Tools.DrawLine, e As Tools.DrawLineItem, ByRef Cancel As Boolean) Handles DrawLine1.Selecting

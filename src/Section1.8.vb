@@ -438,7 +438,7 @@ Oops:
     Private Sub ToolStripButton2_Click(sender As Object, e As EventArgs) Handles ToolStripButton2.Click
         Undo1()
     End Sub
-    Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click
+    Private Sub ToolStripButton3_Click(sender As Object, e As EventArgs) Handles ToolStripButton3.Click, SymbolPenToolStripMenuItem.Click
         PenDraw1()
     End Sub
 

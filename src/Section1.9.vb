@@ -62,6 +62,7 @@ Partial Public Class Section1
         ' Any runtime error jumps to Out1 and ends the routine with no redraw. Counts and arrays
         ' may then be only partly shifted.
         On Error GoTo Out1
+        CompactDrawn()
         Dim I As Integer
         Dim ObjectNum1 As Integer
         Dim ObjectNum2 As Integer
@@ -237,7 +238,7 @@ Partial Public Class Section1
         Exit Sub
 Out1:
     End Sub
-    Private Sub ToolStripButton4_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click
+    Private Sub ToolStripButton4_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton4.Click, BoxDraToolStripMenuItem.Click
         ' This gives the dialog the current box line width as its starting value.
         LineWidth1 = BoxLineWidth1
         BoxOptions1.ShowDialog()
@@ -254,7 +255,7 @@ Out1:
     ''' <summary>
     ''' This is the same options dialog as the box button, but on accept it starts line drawing.
     ''' </summary>
-    Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click
+    Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click, LineDrawToolStripMenuItem.Click
         LineWidth1 = BoxLineWidth1
         BoxOptions1.ShowDialog()
         If Cancel1 = -1 Then
@@ -268,14 +269,14 @@ Out1:
     ''' <summary>
     ''' The font is chosen before the label is inserted, so the new text uses it.
     ''' </summary>
-    Private Sub ToolStripButton7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click
+    Private Sub ToolStripButton7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click, InsertTextToolStripMenuItem.Click
         ChangeFonts()
         InsertText1()
     End Sub
-    Private Sub ToolStripButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton8.Click
+    Private Sub ToolStripButton8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton8.Click, FontsToolStripMenuItem.Click
         ChangeFonts()
     End Sub
-    Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click
+    Private Sub ToolStripButton6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton6.Click, SymbolToolStripMenuItem.Click
         SymbolText()
     End Sub
     Public Sub LineDraw1()
@@ -284,6 +285,7 @@ Out1:
         UnDoStatus()
         DoneErasing = True
         BoxDraw20 = True
+        LineMode = True
         ' This arms the DrawLine tool so mouse drags on the chart draw straight lines in
         ' LineColor1.
         DrawLine1.Active = True

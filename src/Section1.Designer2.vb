@@ -24,8 +24,8 @@ Partial Public Class Section1
         ToolStripButton3 = New ToolStripButton("Pen") : ToolStripButton4 = New ToolStripButton("Box")
         ToolStripButton5 = New ToolStripButton("Line") : ToolStripButton6 = New ToolStripButton("Symbol")
         ToolStripButton7 = New ToolStripButton("Text") : ToolStripButton8 = New ToolStripButton("Font")
-        ToolStripButton9 = New ToolStripButton("9") : ToolStripButton10 = New ToolStripButton("10")
-        ToolStripButton11 = New ToolStripButton("11") : ToolStripButton12 = New ToolStripButton("Filled Box")
+        ToolStripButton9 = New ToolStripButton("Ellipse") : ToolStripButton10 = New ToolStripButton("Redo")
+        ToolStripButton11 = New ToolStripButton("Delete All") : ToolStripButton12 = New ToolStripButton("Filled Box")
         ToolStripButton13 = New ToolStripButton("Filled Ellipse") : ToolStripButton14 = New ToolStripButton("Strike")
         XToolStripLabel1 = New ToolStripLabel("X:") : XToolStripTextBox1 = New ToolStripLabel
         YToolStripLabel1 = New ToolStripLabel("Y:") : YToolStripTextBox1 = New ToolStripLabel
@@ -34,7 +34,6 @@ Partial Public Class Section1
         ToolStripLabel5 = New ToolStripLabel : ToolStripLabel6 = New ToolStripLabel
         ToolStripSeparator1 = New ToolStripSeparator : ToolStripSeparator2 = New ToolStripSeparator
         ToolStripSeparator4 = New ToolStripSeparator : ToolStripSeparator5 = New ToolStripSeparator
-        ToolStripButton9.Visible = False : ToolStripButton10.Visible = False : ToolStripButton11.Visible = False
         ToolStrip1.Items.AddRange(New ToolStripItem() {ToolStripButton1, ToolStripButton2, ToolStripSeparator1, ToolStripButton3, ToolStripButton5, ToolStripButton4, ToolStripButton12, ToolStripButton13, ToolStripButton9, ToolStripButton10, ToolStripButton11, ToolStripButton7, ToolStripButton8, ToolStripButton6, ToolStripButton14, ToolStripSeparator2, XToolStripLabel1, XToolStripTextBox1, YToolStripLabel1, YToolStripTextBox1, ToolStripSeparator4, ToolStripLabel2, PointsToolStripLabel3, ToolStripSeparator5, ToolStripLabel1, ToolStripLabel3, ToolStripLabel4, ToolStripLabel5, ToolStripLabel6})
 
         ' File

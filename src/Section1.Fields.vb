@@ -55,20 +55,7 @@ Partial Public Class Section1
     Private SymbolColor2() As System.Drawing.Color
 
     ' Mouse drawing (TChart1_MouseDown)
-    Private mouseDownX, mouseDownY, shapeCount As Integer
-    Private selectObjectMode, addTextMode, addSymbolMode, drawLineMode, drawBoxMode, drawFilledBoxMode, drawEllipseMode, drawFilledEllipseMode, symbolPlaced, fontBold, fontItalic, fontUnderline As Boolean
-    Private currentSymbolCode, currentSymbolSize As Single
-    Private fontName As String
-    Private lineDashStyle As Drawing2D.DashStyle
-    Private hatchStyle As Drawing2D.HatchStyle
-    Private undoActions(), shapeKinds(), textFontNames(), symbolFontNames() As String
-    Private shapeActive(), textBolds(), textItalics(), textUnderlines(), symbolBolds(), symbolItalics(), symbolUnderlines() As Boolean
-    Private shapeColors() As System.Drawing.Color
-    Private shapeWidths(), textFontSizes(), symbolFontSizes(), symbolScreenX(), symbolScreenY() As Single
-    Private shapeDashStyles() As Drawing2D.DashStyle
-    Private shapeHatchStyles() As Drawing2D.HatchStyle
-    Private shapeStartX(), shapeStartY(), textLefts(), textTops() As Integer
-    Private shapeValuesX(), shapeValuesY(), textValuesX(), textValuesY(), symbolValuesX(), symbolValuesY() As Double
+    Private symbolPlaced As Boolean
 
     ' Targets of OpenSectionToolStripMenuItem_Click
     Private NumberOfLineStyles, NumberOfAreaStyles, NumberOfScatters, NumberOfTextStyles, NumberOfInterPts, NumberLabelTypes As Integer

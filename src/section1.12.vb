@@ -360,7 +360,7 @@ ErrHand:
     ''' <summary>
     ''' The menu command redraws the chart through Redo1.
     ''' </summary>
-    Private Sub ToolStripMenuItem11_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem11.Click
+    Private Sub ToolStripMenuItem11_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem11.Click, ToolStripButton10.Click
         Redo1()
     End Sub
 End Class
