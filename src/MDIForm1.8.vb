@@ -534,7 +534,7 @@ ErrHandler:
             End If
         End If
     End Sub
-    Private Sub CrossSectionToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub CrossSectionToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles CrossSectionToolStripMenuItem.Click
         PlotFile1 = True
         SectOpt1.Show()
     End Sub

@@ -1,3 +1,2 @@
-' Placeholders until issues 8 and 9 bring the real ones.
+' Placeholders until issue 8 brings the real ones.
 Public Class XYOpt : Inherits Form : End Class
-Public Class SectOpt1 : Inherits Form : End Class

@@ -408,7 +408,7 @@ Err:
         ' Rows with the same name as the previous row belong to the same hole and get the same
         ' coordinate. HoleNum must be at least 1, or index -1 raises and the handler exits without
         ' storing anything.
-        If THoleNames(HoleNum) = THoleNames(HoleNum - 1) Then
+        If ActualHoleID(HoleNum) = ActualHoleID(HoleNum - 1) Then
         Else
             ' Straight-line distance between consecutive hole collars, added to a running total.
             ' Example: (0,0) to (3,4) adds 5.
@@ -416,7 +416,7 @@ Err:
                              + (SectHoleY2 - SectHoleY1) * (SectHoleY2 - SectHoleY1))
             Eastings = Eastings + XValue
         End If
-        SectPtCoord(HoleNum) = Eastings
+        NewElevX3(HoleNum) = Eastings
         Exit Sub
 Err:
     End Sub
@@ -424,7 +424,7 @@ Err:
         On Error GoTo Err
         Dim XValue As Single
         XValue = 0
-        If THoleNames(HoleNum) = THoleNames(HoleNum - 1) Then
+        If ActualHoleID(HoleNum) = ActualHoleID(HoleNum - 1) Then
         Else
             XValue = Math.Sqrt((SectHoleX2 - SectHoleX1) * (SectHoleX2 - SectHoleX1) _
                              + (SectHoleY2 - SectHoleY1) * (SectHoleY2 - SectHoleY1))
@@ -432,7 +432,7 @@ Err:
             ' both methods mixes their distances into one sum.
             Eastings = Eastings + XValue
         End If
-        SectPtCoord1(HoleNum) = Eastings
+        NewElevY3(HoleNum) = Eastings
         Exit Sub
 Err:
     End Sub

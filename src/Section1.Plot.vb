@@ -1,7 +1,99 @@
 ' Section1 routines the other files call but whose bodies were lost.
 Partial Public Class Section1
     ' Turns what GetCoords and GetTopo produce into the inputs of CalcCoords, PlotSection and PlotSectionElev.
+    ' Each point (sheet row or picked hole) is one entry; a new hole ID starts a trace at the collar, placed at
+    ' its distance along the section (from the section start, 10% before the first hole), and the entry
+    ' runs down its length at its inclination (bearing projected on the section with UseBear). Depths
+    ' go down from the highest collar (with the topographic scale) or from 0; elevations are the datums.
+    ' Vertical values are divided by the vertical scale (BothScales).
     Sub GetSectData()
+        Dim i, k As Integer, f, s, d, ys, w, x0, top, bot, span As Single
+        Dim Xa(NumSets), Xe(NumSets), Ye(NumSets), Yc(NumSets) As Single
+        ncol = NumSets
+        GetColors()
+        BothScales = VertScale1
+        f = IIf(Strings.Left(BothScales, 1) = "/", 1 / Val(Mid(BothScales, 2, 3)), Val(Mid(BothScales, 2, 3)))
+        kie = 9.9E+21
+        For i = 1 To NumSets
+            kie = Math.Min(kie, OrigDatum(i) * f)
+        Next
+        x0 = 9.9E+21 : w = -9.9E+21 : top = -9.9E+21 : bot = 9.9E+21
+        For i = 1 To NumSets
+            If ActualHoleID(i) <> ActualHoleID(i - 1) Then
+                k = k + 1
+                Xa(i) = IIf(UseEasting, NewElevX(i), NewElevY(i))
+                Yc(i) = IIf(UseElev, IIf(TopoScaleSect, LabelZ(k), 0) * f, OrigDatum(i) * f - kie)
+                ys = Yc(i)
+            Else
+                Xa(i) = Xe(i - 1) : Yc(i) = Yc(i - 1) : ys = Ye(i - 1)
+            End If
+            s = 1
+            If UseBear Then s = IIf(UseEasting, Math.Sin(Bear(i) * Math.PI / 180), Math.Cos(Bear(i) * Math.PI / 180))
+            If UseBear And UseTrueDip Then s = Math.Sign(s)
+            d = Incl(i) * Math.PI / 180
+            Xe(i) = Xa(i) + Length(i) * Math.Cos(d) * s
+            Ye(i) = ys + Length(i) * Math.Sin(d) * f * IIf(UseElev, -1, 1)
+            x0 = Math.Min(x0, Math.Min(Xa(i), Xe(i))) : w = Math.Max(w, Math.Max(Xa(i), Xe(i)))
+            top = Math.Max(top, Math.Max(Yc(i), Ye(i))) : bot = Math.Min(bot, Math.Min(Yc(i), Ye(i)))
+        Next
+        ' Axes (PlotXY / PlotXYElev): distance 0 .. MaxRight; depth MaxTop .. MinBot, or elevation CLow - MinBot .. CLow
+        w = w - x0
+        If w <= 0 Then w = 100
+        x0 = x0 - w * 0.1
+        MinLeft = 0 : MaxRight = w * 1.2 : MaxTop = 0
+        span = top - bot
+        If span <= 0 Then span = 1
+        If UseElev Then
+            CLow = top + span * 0.12
+            MinBot = CLow - bot + span * 0.05
+        Else
+            MinBot = top + span * 0.05
+        End If
+        ReDim TextTitle(2)
+        TextTitle(1) = IIf(UseElev, "Elevation", "Depth") & " (" & GlobUnit1 & ")"
+        TextTitle(2) = "Distance along " & IIf(UseEasting, "Easting", "Northing") & " (" & GlobUnit1 & ")"
+
+        ' CalcCoords stations, PlotSection traces (ho/HeSubs, bh below the collar junkiecover - kie), PlotSectionElev
+        ' traces (collar ChartMax - AppDip, GroundElev below it), labels, ground line through the collars
+        NumStns = NumSets : nh = NumSets : ProfileCount = NumSets : cnv2 = k : kacnt = k
+        ReDim StnEast(nh), StnNorth(nh), StnElev(nh), SectLen(nh), ElevLine(nh), startd(nh), Azimuth(nh), StnNum(nh)
+        ReDim KS(nh), cKS(nh), ho(nh), hdist(nh), HeSubs(nh), Ldist(nh), bh(nh), junkiecover(nh), covx(nh), covy(nh), HoleX(nh), HoleY(nh)
+        ReDim CrossSecID(nh), SecColor(nh), EastingOrig(nh), EastingEnd(nh), NorthingBeg(nh), NorthingEnd(nh), AppDip(nh), GroundElev(nh), LabPtx(nh), LabPty(nh), LabPts(nh), LabPtv(nh)
+        ReDim ex1(k), ey0(k), ey1(k), ptName(k), az1(k), dp1(k)
+        If ClassLabel IsNot Nothing Then
+            For Each T As Steema.TeeChart.Tools.RectangleTool In ClassLabel
+                If T IsNot Nothing Then T.Dispose()
+            Next
+        End If
+        ReDim ClassLabel(nh)
+        HoleLabel = ClassLabel
+        Suppress = TopoScaleSect : SuppHolTic = True : ShowHoleLabels = True : procstop = False
+        UseApparDip = True : UseBearing = True : ShowEndVertLines = True : ShowClassLines = True
+        xcen = 0 : YTop = 0 : junkiecover1 = 0 : ExtentAllow = 0 : YValueAllow = 0
+        HolWidth = 2 : c26 = Drawing.Color.Black : tpcol = Drawing.Color.SaddleBrown
+        ticlen = MaxRight : ProfileScale = MaxRight : tictophole = MinBot * 0.5 : OSHeight = span * 0.5
+        ChartMax = CLow : VMax = CLow : VMin = CLow - MinBot
+        isurf = True : explo = True : spd = 0 : x3 = 0 : x4 = MaxRight : ir86 = UseTrueDip
+        k = 0
+        For i = 1 To nh
+            KS(i) = ActualHoleID(i) : CrossSecID(i) = KS(i) : StnNum(i) = KS(i)
+            cKS(i) = ColArr(i) : SecColor(i) = ColArr(i)
+            ho(i) = Xa(i) - x0 : hdist(i) = ho(i) : EastingOrig(i) = ho(i) : NorthingBeg(i) = ho(i)
+            HeSubs(i) = Xe(i) - x0 : Ldist(i) = HeSubs(i) : EastingEnd(i) = HeSubs(i) : NorthingEnd(i) = HeSubs(i)
+            junkiecover(i) = Yc(i) + kie
+            bh(i) = Ye(i) - IIf(UseBear, Yc(i), 0)
+            AppDip(i) = ChartMax - Yc(i) : GroundElev(i) = Yc(i) - Ye(i)
+            StnEast(i) = NewElevX(i) : StnNorth(i) = NewElevY(i) : StnElev(i) = Math.Abs(Ye(i) - Yc(i))
+            SectLen(i) = Length(i) : ElevLine(i) = OrigDatum(i) : startd(i) = Incl(i) : Azimuth(i) = Bear(i)
+            ClassLabel(i) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
+            ClassLabel(i).Active = False
+            If KS(i) <> KS(i - 1) Then
+                k = k + 1
+                ex1(k) = ho(i) : ey0(k) = ho(i) : ey1(k) = Yc(i) : ptName(k) = KS(i) : az1(k) = Bear(i) : dp1(k) = Incl(i)
+            End If
+        Next
+        SortXTopo()
+        ey = ey1
     End Sub
 
     ' The section title above the chart.
@@ -11,7 +103,6 @@ Partial Public Class Section1
 
     ' Puts the label of hole or section Index centred above the pixel (X, Y).
     Sub InitClassLabel(ByVal Index As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal Text As String)
-        If ClassLabel(Index) Is Nothing Then ClassLabel(Index) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
         With ClassLabel(Index)
             .PositionUnits = Steema.TeeChart.PositionUnits.Pixels
             .Shape.Transparent = True

@@ -1,0 +1,156 @@
+Imports Steema.TeeChart.Tools
+
+Public Class SectionTests
+    Implements IDisposable
+
+    ' Section windows left open would ask "Close Cross Section?" when the next test restarts the program.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        UI.Run(Sub()
+                   For Each F In CrossSectionMS.My.MyProject.Forms.MDIForm1.MdiChildren.OfType(Of Section1)
+                       F.Dispose()
+                   Next
+               End Sub)
+    End Sub
+
+    ' Four holes: ID, name, symbol, colour code, X, Y, top, bottom, length, datum, bearing, inclination.
+    Private ReadOnly Holes() As String = {"ID #,Name,Symbol,Color,Easting,Northing,Top,Bottom,Length,Datum,Bearing,Incl",
+        "DH1,Granite,1,3,1000,5000,0,100,100,350,0,90", "DH2,Basalt,1,13,1100,5020,0,80,80,340,90,60",
+        "DH3,Granite,1,3,1200,4990,0,120,120,360,270,45", "DH4,Basalt,1,13,1300,5010,0,50,50,330,0,90"}
+
+    ' Types the sheet, runs Plot > Cross Section and OK with the options: along easting, elevation, topographic scale, bearing.
+    Private Function Plot(East As Boolean, Elev As Boolean, Topo As Boolean, Bear As Boolean) As Section1
+        Dim M = UI.Fresh()
+        Dim G = UI.ActiveGrid()
+        G.Focus()
+        For r = 0 To Holes.Length - 1
+            Dim C = Holes(r).Split(","c)
+            For k = 0 To C.Length - 1
+                G.Row = r + 1 : G.Col = k + 1
+                UI.Type(C(k) & "~")
+            Next
+        Next
+        Return OK(M, East, Elev, Topo, Bear)
+    End Function
+
+    Private Function OK(M As MDIForm1, East As Boolean, Elev As Boolean, Topo As Boolean, Bear As Boolean, Optional Map As Boolean = False) As Section1
+        Dim D = CrossSectionMS.My.MyProject.Forms.SectOpt1
+        If Map Then D.Show() Else M.CrossSectionToolStripMenuItem.PerformClick()
+        CType(D.Box(1), ComboBox).SelectedIndex = If(East, 0, 1)
+        Dim V = {Elev, Topo, Bear}
+        For i = 0 To 2
+            CType(D.Chk(i), CheckBox).Checked = V(i)
+        Next
+        D.cmdOK.PerformClick()
+        UI.Pump(200)
+        Return TryCast(M.ActiveMdiChild, Section1)
+    End Function
+
+    ' The hole labels shown on the chart.
+    Private Function Labels(F As Section1) As String
+        Dim L As New List(Of String)
+        Try
+            For i = 0 To 999
+                Dim T = TryCast(F.TChart1.Tools(i), RectangleTool)
+                If T IsNot Nothing AndAlso T.Active AndAlso T.Text <> "" Then L.Add(T.Text)
+            Next
+        Catch ex As ArgumentOutOfRangeException
+        End Try
+        Return String.Join(",", L)
+    End Function
+
+    Private Sub Line(F As Section1, i As Integer, x1 As Double, y1 As Double, x2 As Double, y2 As Double)
+        Dim L = F.DrawLine2.Lines(i)
+        Assert.Equal({x1, y1, x2, y2}, {L.StartPos.X, L.StartPos.Y, L.EndPos.X, L.EndPos.Y}, New Comparer)
+    End Sub
+
+    Private Class Comparer : Implements IEqualityComparer(Of Double)
+        Public Function Equals1(a As Double, b As Double) As Boolean Implements IEqualityComparer(Of Double).Equals
+            Return Math.Abs(a - b) < 0.01
+        End Function
+        Public Function GetHashCode1(a As Double) As Integer Implements IEqualityComparer(Of Double).GetHashCode
+            Return 0
+        End Function
+    End Class
+
+    <Fact>
+    Public Sub EastingDepthSectionDrawsEachHoleFromItsCollar()
+        UI.Run(Sub()
+                   Dim F = Plot(True, False, False, False)
+                   Assert.Equal("Section-UNNAMED 1", F.Text)
+                   Assert.Equal("DH1,DH2,DH3,DH4", Labels(F))
+                   ' ends x 1000, 1140, 1284.85, 1300: section start 1000 - 30; no topography, so collars at depth 0
+                   Line(F, 1, 130, 0, 170, 69.28)
+                   Line(F, 2, 230, 0, 314.85, 84.85)
+                   ' 4 traces, 4 collar ticks each, ground line in 5 pieces
+                   Assert.Equal(25, F.DrawLine2.Lines.Count)
+                   Assert.True(F.TChart1.Axes.Left.Inverted)
+                   Assert.Equal(0, F.TChart1.Axes.Bottom.Minimum) : Assert.Equal(360, F.TChart1.Axes.Bottom.Maximum, 2)
+                   Assert.Equal("Depth (m)", F.TChart1.Axes.Left.Title.Text)
+                   Assert.Equal("Distance along Easting (m)", F.TChart1.Axes.Bottom.Title.Text)
+                   F.Width = F.Width + 100
+                   UI.Pump()
+                   Assert.Equal(F.Width, F.TChart1.Width)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub NorthingElevationSectionProjectsTheBearing()
+        UI.Run(Sub()
+                   Dim F = Plot(False, True, True, True)
+                   Assert.Equal("DH1,DH2,DH3,DH4", Labels(F))
+                   ' collars along northing from 4990 - 3; DH2 dips east, so it drops straight down in this section
+                   Line(F, 0, 13, 350, 13, 250)
+                   Line(F, 1, 33, 340, 33, 270.72)
+                   Assert.False(F.TChart1.Axes.Left.Inverted)
+                   Assert.Equal("Elevation (m)", F.TChart1.Axes.Left.Title.Text)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HolesPickedOnTheMapPlotTheSameWay()
+        UI.Run(Sub()
+                   Dim M = UI.Fresh()
+                   GlobNumHoles = 3 : GlobSelHoles = 2
+                   GlobHoleID = {"", "A", "B", "C"} : GlobSelHoleID = {"", "C", "A"}
+                   GlobSectX = {0, 10, 20, 40} : GlobSectY = {0, 0, 0, 0} : GlobSEctZ = {0, 0, 0, 0}
+                   GlobBear = {0, 0, 0, 0} : GlobIncl = {0, 90, 90, 90} : GlobLength = {0, 30, 30, 60}
+                   GlobDatum = {0, 0, 0, 0} : GlobColor = {0, 1, 2, 3} : GlobName = {"", "", "", ""}
+                   Module1.Color = New Integer(3) {}
+                   PlotFile1 = False
+                   Dim F = OK(M, True, False, False, False, True)
+                   Assert.Equal("C,A", Labels(F))
+                   Line(F, 0, 33, 0, 33, 60)
+                   Line(F, 1, 3, 0, 3, 30)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub OptionsSayWhenThereIsNothingToPlot()
+        UI.Run(Sub()
+                   Dim M = UI.Fresh()
+                   UI.Answer(DialogResult.OK)
+                   Assert.Null(OK(M, True, False, False, False))
+                   Assert.Equal(0, Num)
+                   M.ActiveMdiChild.Close()
+                   UI.Pump()
+                   UI.Answer(DialogResult.OK)
+                   OK(M, True, False, False, False)
+                   Assert.Empty(M.MdiChildren)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CloseAsksFirst()
+        UI.Run(Sub()
+                   Dim F = Plot(True, False, True, False)
+                   UI.Answer(DialogResult.No)
+                   F.CloseToolStripMenuItem.PerformClick()
+                   UI.Pump()
+                   Assert.False(F.IsDisposed)
+                   UI.Answer(DialogResult.Yes)
+                   F.CloseToolStripMenuItem.PerformClick()
+                   UI.Pump()
+                   Assert.True(F.IsDisposed)
+               End Sub)
+    End Sub
+End Class
