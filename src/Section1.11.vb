@@ -223,6 +223,7 @@ handlersize:
 		bclose = False
 		bFieldLines = Fieldlines1 <> 0
 		sc = ColorTranslator.FromOle(DefaultColor)
+		TickMarkColor = ColorTranslator.FromOle(AxesColor1)
 		' -1 is True in VB, so bTickmarks is True and the tick-mark menu item is checked below.
 		Tickmarks1 = -1	'The X tick marks appear
 		bTickmarks = Tickmarks1 <> 0

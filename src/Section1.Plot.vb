@@ -44,10 +44,10 @@ Partial Public Class Section1
         span = top - bot
         If span <= 0 Then span = 1
         If UseElev Then
-            CLow = top + span * 0.12
-            MinBot = CLow - bot + span * 0.05
+            MinBot = RoundUp(span * 1.3)
+            CLow = Math.Ceiling((top + span * 0.12) / MinBot * 10) * MinBot / 10
         Else
-            MinBot = top + span * 0.05
+            MinBot = RoundUp(top + span * 0.05)
         End If
         ReDim TextTitle(2)
         TextTitle(1) = IIf(UseElev, "Elevation", "Depth") & " (" & GlobUnit1 & ")"
@@ -71,7 +71,7 @@ Partial Public Class Section1
         UseApparDip = True : UseBearing = True : ShowEndVertLines = True : ShowClassLines = True
         xcen = 0 : YTop = 0 : junkiecover1 = 0 : ExtentAllow = 0 : YValueAllow = 0
         HolWidth = 2 : c26 = Drawing.Color.Black : tpcol = Drawing.Color.SaddleBrown
-        ticlen = MaxRight : ProfileScale = MaxRight : tictophole = MinBot * 0.5 : OSHeight = span * 0.5
+        ticlen = MaxRight : ProfileScale = MaxRight : tictophole = MinBot * 0.3 : OSHeight = span * 0.5
         ChartMax = CLow : VMax = CLow : VMin = CLow - MinBot
         isurf = True : explo = True : spd = 0 : x3 = 0 : x4 = MaxRight : ir86 = UseTrueDip
         k = 0
@@ -95,6 +95,12 @@ Partial Public Class Section1
         SortXTopo()
         ey = ey1
     End Sub
+
+    ' X rounded up to a multiple of half its power of ten (190.1 -> 200, 123 -> 150), so a tenth of it is a round step.
+    Private Function RoundUp(ByVal X As Single) As Single
+        Dim U As Double = 10 ^ Math.Floor(Math.Log10(Math.Max(X, 0.01))) / 2
+        Return Math.Ceiling(X / U) * U
+    End Function
 
     ' The section title above the chart.
     Sub PlotTitle()
