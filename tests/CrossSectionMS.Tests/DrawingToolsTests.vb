@@ -75,6 +75,8 @@ Public Class DrawingToolsTests
     Public Sub EachShapeIsDrawnFromItsButtonOrMenuItemUntilThePointer()
         Section(Sub(S)
                    Dim Items() As ToolStripItem = {S.ToolStripButton5, S.BoxDraToolStripMenuItem, S.ToolStripButton12, S.ToolStripMenuItem15, S.ToolStripButton9}
+                   Dim Dark As Func(Of Color, Boolean) = Function(C) C.GetBrightness() < 0.5
+                   Dim Filled = Pixels(S, New Rectangle(310, 120, 50, 60), Dark), Hollow = Pixels(S, New Rectangle(190, 120, 50, 60), Dark)
                    For i = 0 To 4
                        BoxOK(i + 1, 3)
                        Items(i).PerformClick()
@@ -84,8 +86,8 @@ Public Class DrawingToolsTests
                    Assert.Equal({"Line", "Box", "FilledBox", "FilledEllipse", "Ellipse"}, CType(V(S, "LineTypes"), String()).Skip(1))
                    Assert.Equal(DrawLineStyle.Ellipse, S.DrawLine1.Lines(4).Style) : Assert.Equal(4, S.DrawLine1.Lines(3).Pen.Width)
                    Assert.Equal(S.Points1.XScreenToValue(150), CType(V(S, "LineEndX"), Double())(1), 6)
-                   Assert.True(Pixels(S, New Rectangle(310, 120, 50, 60), Function(C) C.GetBrightness() < 0.5) > 100)
-                   Assert.Equal(0, Pixels(S, New Rectangle(190, 120, 50, 60), Function(C) C.GetBrightness() < 0.5))
+                   Assert.True(Pixels(S, New Rectangle(310, 120, 50, 60), Dark) > Filled + 100)
+                   Assert.Equal(Hollow, Pixels(S, New Rectangle(190, 120, 50, 60), Dark))
                    S.ToolStripButton3.PerformClick()
                    Drag(S, 100, 300, 200, 400)
                    Assert.Equal(5, S.DrawLine1.Lines.Count) : Assert.Equal(5, V(S, "LineCount"))
