@@ -98,7 +98,7 @@ Public Module UI
             Pump()
         End If
         ClearSettings()
-        NewFile = 0
+        NewFile = 0 : GlobSelHoles = 0
         Return MainWindow()
     End Function
 
