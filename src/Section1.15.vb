@@ -81,7 +81,7 @@ Partial Public Class Section1
     Private kd As Single  'y value set by user profile
     Private lb As Single  'Factor used in SetSectionElevation
     Private lv() As RectangleTool 'Rectangletoolobject required for label 
-    Private ᠠᙂ() As RectangleTool
+    Private ᠠᙂ(0) As RectangleTool
     Private ᡅᙂ() As Single   'Array storing X position of points in worldunits 
     Private ᡆᙂ() As Single   'Array storing Y position of points in worldunits 
 

@@ -26,7 +26,7 @@ Partial Public Class Section1
     ''' <summary>
     ''' Filled from index 1 by the template loader; TotalLevels1 holds the count.
     ''' </summary>
-    Dim TemplateTitle() As Single
+    Dim TemplateTitle() As String
     Dim TemplateTop() As Single
     Dim TemplateBot() As Single
     Dim TotalLevels1 As Integer
@@ -130,6 +130,8 @@ Partial Public Class Section1
             TemplateColors(z) = ColorTranslator.FromHtml(HLine(3))
         Loop
         TotalLevels1 = z
+        TemplateNumLines = z : ReDim TemplateX1(z), TemplateY1(z), TemplateX2(z), TemplateY2(z)
+        For z = 1 To TemplateNumLines : TemplateX1(z) = Points1.Chart.Axes.Bottom.Minimum : TemplateX2(z) = Points1.Chart.Axes.Bottom.Maximum : TemplateY1(z) = TemplateTop(z) : TemplateY2(z) = TemplateTop(z) : Next
         srSource.Close()
         fsSource.Close()
         PlotTemplate()

@@ -106,6 +106,7 @@ Partial Public Class Section1
         ' name is not yet truncated by Output mode.
         GetPositions()
         CompactObjects()
+        FillSection()
         FileOpen(1, fileName, OpenMode.Output)
         Cursor.Current = Cursors.WaitCursor
 

@@ -55,83 +55,83 @@ Partial Public Class Section1
                 line1 = LineInput(1)
                 ' Val returns 0 for text that is not numeric. A count of 0 skips the loop, and the
                 ' style arrays keep whatever size and contents they already had.
-                NumberOfLineStyles = Val(line1)
+                Nolines = Val(line1)
                 Dim I As Integer
-                For I = 1 To NumberOfLineStyles
+                For I = 1 To Nolines
                     ' The arrays grow one element per record and index 0 is unused. For example, 3
                     ' line styles give an upper bound of 3 with data in elements 1 to 3.
-                    ReDim Preserve XLine(I), YLine(I), XUnitLine(I), YUnitLine(I), LineWidthStyles(I), LineColorStyles(I), LineDash(I), LineAnnotation(I), LineHatchIndex(I)
+                    ReDim Preserve Xlinea(I), Ylinea(I), Xlineb(I), Ylineb(I), LineWidths(I), Linecolor(I), LinePatt(I), LineType(I), LineBrush(I)
                     Line1 = Microsoft.VisualBasic.FileSystem.LineInput(1)
-                    XLine(I) = Val(Line1)
+                    Xlinea(I) = Val(Line1)
                     Line1 = Microsoft.VisualBasic.FileSystem.LineInput(1)
-                    YLine(I) = Val(Line1)
+                    Ylinea(I) = Val(Line1)
                     line1 = LineInput(1)
-                    XUnitLine(I) = Val(line1)
+                    Xlineb(I) = Val(line1)
                     line1 = LineInput(1)
-                    YUnitLine(I) = Val(line1)
+                    Ylineb(I) = Val(line1)
                     line1 = LineInput(1)
-                    LineWidthStyles(I) = Val(line1)
+                    LineWidths(I) = Val(line1)
                     line1 = LineInput(1)
                     ' ColorConverter needs a colour name or a numeric colour string here. Any
                     ' other text throws and ends the load.
-                    LineColorStyles(I) = DirectCast(oColorConverter.ConvertFromString(line1), Color)
+                    Linecolor(I) = DirectCast(oColorConverter.ConvertFromString(line1), Color)
                     line1 = LineInput(1)
-                    LineDash(I) = Val(line1)
+                    LinePatt(I) = Val(line1)
                     line1 = LineInput(1)
-                    LineAnnotation(I) = line1
+                    LineType(I) = line1
                     line1 = LineInput(1)
-                    LineHatchIndex(I) = line1
+                    LineBrush(I) = line1
                 Next I
                 '---------------------Area Style
                 line1 = LineInput(1)
                 line1 = LineInput(1)
-                NumberOfAreaStyles = Val(line1)
+                NoText = Val(line1)
                 Dim J As Integer
-                For J = 1 To NumberOfAreaStyles
-                    ReDim Preserve AreaXStyles(J), AreaYStyles(J), AreaAnnotation(J), AreaFillTextureStyles(J), AreaFillColorStyles(J), AreaStyleSelected(J), AreaPenWidthStyles(J), AreaHatchStyle(J)
+                For J = 1 To NoText
+                    ReDim Preserve TextX(J), TextY(J), TextString(J), TextFont(J), TextColor(J), TextBold(J), TextFontSize(J), TextItalic(J)
                     line1 = LineInput(1)
-                    AreaXStyles(J) = Val(line1)
+                    TextX(J) = Val(line1)
                     line1 = LineInput(1)
-                    AreaYStyles(J) = Val(line1)
+                    TextY(J) = Val(line1)
                     line1 = LineInput(1)
-                    AreaAnnotation(J) = line1
+                    TextString(J) = line1
                     line1 = LineInput(1)
-                    AreaFillColorStyles(J) = DirectCast(oColorConverter.ConvertFromString(line1), Color)
+                    TextColor(J) = DirectCast(oColorConverter.ConvertFromString(line1), Color)
                     line1 = LineInput(1)
-                    AreaFillTextureStyles(J) = line1
+                    TextFont(J) = line1
                     line1 = LineInput(1)
                     ' CBool accepts "True", "False" or a number. Any other text throws.
-                    AreaStyleSelected(J) = CBool(line1)
+                    TextBold(J) = CBool(line1)
                     line1 = LineInput(1)
-                    AreaPenWidthStyles(J) = Val(line1)
+                    TextFontSize(J) = Val(line1)
                     line1 = LineInput(1)
-                    AreaHatchStyle(J) = CBool(line1)
+                    TextItalic(J) = CBool(line1)
                 Next J
                 '---------------------Scatter Style
                 line1 = LineInput(1)
                 line1 = LineInput(1)
-                NumberOfScatters = Val(line1)
+                Nosymb = Val(line1)
                 Dim K As Integer
-                For K = 1 To NumberOfScatters
-                    ReDim Preserve ScatterXStyles(K), ScatterYStyles(K), ScatterZStyles(K), ScatterAnnotation(K), SymbolFillColorStyles(K), SymbolSelected(K), SymbolPenWidthStyles(K), SymbolHatchStyle(K), SymbolSizeStyles(K)
+                For K = 1 To Nosymb
+                    ReDim Preserve TX(K), TY(K), SymbSize(K), SymbStyle(K), SymbColor(K), SymbVisible(K), SymbDim(K), SymbVisible_Dim(K), SymbAngle(K)
                     line1 = LineInput(1)
-                    ScatterXStyles(K) = Val(line1)
+                    TX(K) = Val(line1)
                     line1 = LineInput(1)
-                    ScatterYStyles(K) = Val(line1)
+                    TY(K) = Val(line1)
                     line1 = LineInput(1)
-                    ScatterZStyles(K) = Val(line1)
+                    SymbSize(K) = Val(line1)
                     line1 = LineInput(1)
-                    SymbolFillColorStyles(K) = DirectCast(oColorConverter.ConvertFromString(line1), Color)
+                    SymbColor(K) = DirectCast(oColorConverter.ConvertFromString(line1), Color)
                     line1 = LineInput(1)
-                    ScatterAnnotation(K) = line1
+                    SymbStyle(K) = line1
                     line1 = LineInput(1)
-                    SymbolSelected(K) = CBool(line1)
+                    SymbVisible(K) = CBool(line1)
                     line1 = LineInput(1)
-                    SymbolPenWidthStyles(K) = Val(line1)
+                    SymbDim(K) = Val(line1)
                     line1 = LineInput(1)
-                    SymbolHatchStyle(K) = CBool(line1)
+                    SymbVisible_Dim(K) = CBool(line1)
                     line1 = LineInput(1)
-                    SymbolSizeStyles(K) = Val(line1)
+                    SymbAngle(K) = Val(line1)
                 Next K
                 'Axes Fonts and Titles
                 line1 = LineInput(1)
@@ -148,7 +148,7 @@ Partial Public Class Section1
                 'Title Fonts
                 line1 = LineInput(1)
                 line1 = LineInput(1)
-                TitlesTitle1 = line1
+                TitleText = line1
                 line1 = LineInput(1)
                 TitleFont1 = line1
                 line1 = LineInput(1)
@@ -162,118 +162,117 @@ Partial Public Class Section1
                 'Text Styles
                 line1 = LineInput(1)
                 line1 = LineInput(1)
-                NumberOfTextStyles = Val(line1)
+                Chart10No = Val(line1)
                 Dim L As Integer
-                For L = 1 To NumberOfTextStyles
-                    ReDim Preserve TextAnnotation(L), TextXStyles(L), TextYStyles(L), TextSizeStyles(L), TextColorStyles(L), TextShape1Styles(L), TextAngleStyles(L), TextXScreenLabelStyles(L), TextYScreenLabelStyles(L), TextShadowWidthStyles(L), TextXOffsetStyles(L), TextYOffsetStyles(L), TextBorderStyles(L), TextTransparencyStyles(L), TextFontStyles(L), TextTagStyles(L)
+                For L = 1 To Chart10No
+                    ReDim Preserve SectionString(L), X1info(L), Y1info(L), Z1info(L), ColorSection(L), FileData(L), DNAinfo(L), Col1section(L), Col2section(L), Col3section(L), StartPoint(L), EndPoint(L), OriginOfEndPoint(L), SectionOrientation(L), CoordinateLabels(L), Operation(L)
                     line1 = LineInput(1)
-                    TextAnnotation(L) = line1
+                    SectionString(L) = line1
                     line1 = LineInput(1)
-                    TextXStyles(L) = Val(line1)
+                    X1info(L) = Val(line1)
                     line1 = LineInput(1)
-                    TextYStyles(L) = Val(line1)
+                    Y1info(L) = Val(line1)
                     line1 = LineInput(1)
-                    TextSizeStyles(L) = Val(line1)
+                    Z1info(L) = Val(line1)
                     line1 = LineInput(1)
-                    TextAngleStyles(L) = Val(line1)
+                    DNAinfo(L) = Val(line1)
                     line1 = LineInput(1)
-                    TextColorStyles(L) = DirectCast(oColorConverter.ConvertFromString(line1), Color)
+                    ColorSection(L) = DirectCast(oColorConverter.ConvertFromString(line1), Color)
                     line1 = LineInput(1)
-                    TextShape1Styles(L) = Val(line1)
+                    FileData(L) = line1
                     line1 = LineInput(1)
-                    TextXScreenLabelStyles(L) = Val(line1)
+                    Col1section(L) = Val(line1)
                     line1 = LineInput(1)
-                    TextYScreenLabelStyles(L) = Val(line1)
+                    Col2section(L) = Val(line1)
                     line1 = LineInput(1)
-                    TextShadowWidthStyles(L) = Val(line1)
+                    Col3section(L) = Val(line1)
                     line1 = LineInput(1)
-                    TextXOffsetStyles(L) = Val(line1)
+                    StartPoint(L) = Val(line1)
                     line1 = LineInput(1)
-                    TextYOffsetStyles(L) = Val(line1)
+                    EndPoint(L) = Val(line1)
                     line1 = LineInput(1)
-                    TextBorderStyles(L) = Val(line1)
+                    OriginOfEndPoint(L) = Val(line1)
                     line1 = LineInput(1)
-                    TextTransparencyStyles(L) = Val(line1)
+                    SectionOrientation(L) = Val(line1)
                     line1 = LineInput(1)
-                    TextFontStyles(L) = line1
+                    CoordinateLabels(L) = line1
                     line1 = LineInput(1)
-                    TextTagStyles(L) = line1
+                    Operation(L) = line1
                 Next L
                 'Interpolation
                 line1 = LineInput(1)
                 line1 = LineInput(1)
-                NumberOfInterPts = Val(line1)
+                SymbolNo = Val(line1)
                 Dim O As Single
-                For O = 1 To NumberOfInterPts
-                    ReDim Preserve InterpolationX(O), InterpolationY(O), InterpolationShape1(O), InterpolationLabel1(O)
+                For O = 1 To SymbolNo
+                    ReDim Preserve X1symbol(O), Y1symbol(O), Z1symbol(O), SSymbolS(O)
                     line1 = LineInput(1)
-                    InterpolationX(O) = Val(line1)
+                    X1symbol(O) = Val(line1)
                     line1 = LineInput(1)
-                    InterpolationY(O) = Val(line1)
+                    Y1symbol(O) = Val(line1)
                     line1 = LineInput(1)
-                    InterpolationShape1(O) = CType(Val(line1), Single)
+                    Z1symbol(O) = CType(Val(line1), Single)
                     line1 = LineInput(1)
-                    InterpolationLabel1(O) = line1
+                    SSymbolS(O) = line1
                 Next O
                 ' erase labels options
                 line1 = LineInput(1)
                 line1 = LineInput(1)
-                NumberLabelTypes = Val(line1)
+                NoLegend = Val(line1)
                 Dim Q As Integer
-                ' The range is inclusive from 0, so a count of 2 reads 3 records. These arrays are
-                ' not resized, so they must already be long enough, or the read fails into
-                ' LError2.
-                For Q = 0 To NumberLabelTypes
+                ' The range is inclusive from 0, so a count of 2 reads 3 records.
+                For Q = 0 To NoLegend
+                    ReDim Preserve LegendString(Q), LegendText(Q), LegendDNAstring(Q), LegendFatDNA(Q), LegendDNAcolor(Q)
                     line1 = LineInput(1)
-                    FirstLabelStyle(Q) = line1
+                    LegendString(Q) = line1
                     line1 = LineInput(1)
-                    SecondLabelStyle(Q) = line1
+                    LegendText(Q) = line1
                     line1 = LineInput(1)
-                    ThirdLabelStyle(Q) = line1
+                    LegendDNAstring(Q) = line1
                     line1 = LineInput(1)
-                    LabelFontStyle(Q) = CType(Val(line1), Single)
+                    LegendFatDNA(Q) = CType(Val(line1), Single)
                     line1 = LineInput(1)
-                    FontColorStyle(Q) = DirectCast(oColorConverter.ConvertFromString(line1), Color)
+                    LegendDNAcolor(Q) = DirectCast(oColorConverter.ConvertFromString(line1), Color)
                 Next Q
                 'erase options
                 line1 = LineInput(1)
-                EraseOpt1 = CBool(line1)
+                LegendExist = CBool(line1)
                 'general options
                 line1 = LineInput(1)
                 line1 = LineInput(1)
-                ExplanationFontSize = CType(Val(line1), Short)
+                LNCheckBox = CType(Val(line1), Short)
                 ' This line is read and discarded to keep the position in step.
                 line1 = LineInput(1)
                 line1 = LineInput(1)
-                ExplanationForeColorX = CType(Val(line1), Single)
+                ScaleX = CType(Val(line1), Single)
                 line1 = LineInput(1)
-                ExplanationForeColorY = CType(Val(line1), Single)
+                ScaleY = CType(Val(line1), Single)
                 line1 = LineInput(1)
-                ZoomPointSize = CType(Val(line1), Single)
+                GridsScale1 = CType(Val(line1), Single)
                 line1 = LineInput(1)
                 ManualX = CBool(line1)
                 line1 = LineInput(1)
-                ManualY = CBool(line1)
+                Checkbox1check = CBool(line1)
                 line1 = LineInput(1)
-                ManualZ = CBool(line1)
+                OriginCheck = CBool(line1)
                 ' This line is read and discarded to keep the position in step.
                 line1 = LineInput(1)
                 line1 = LineInput(1)
-                FormulaIn = CBool(line1)
+                ShowSymbolString1 = CBool(line1)
                 line1 = LineInput(1)
-                VerticalX = CBool(line1)
+                CheckBox3check = CBool(line1)
                 line1 = LineInput(1)
-                VerticalXDistance = CType(Val(line1), Single)
+                GridWidth = CType(Val(line1), Single)
                 line1 = LineInput(1)
-                VerticalY = CBool(line1)
+                GridsCheck = CBool(line1)
                 line1 = LineInput(1)
-                VerticalText = CBool(line1)
+                CheckBox2check = CBool(line1)
                 line1 = LineInput(1)
-                DrawBackground = CBool(line1)
+                LogarithmicScale = CBool(line1)
                 line1 = LineInput(1)
                 ' Unlike Val, CType parses with the current culture's decimal separator and throws
                 ' on text that is not numeric.
-                BackgroundIntensity = CType(line1, Single)
+                ograde = CType(line1, Single)
                 ' A trailing line closes each block and is read before EOF is tested again.
                 line1 = LineInput(1)
             End While
@@ -283,6 +282,7 @@ Partial Public Class Section1
             FileClose(1)
             Cursor.Current = Cursors.Default
             RedrawSection()
+            BuildSection()
             Me.Text = "Section-" & filename
             Exit Sub
         End If

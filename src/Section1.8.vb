@@ -52,7 +52,7 @@ Partial Public Class Section1
         Dim DlineX1, DlineX2, dLineY1, dLineY2 As Single
         Dim i As Integer
         ' Only this plot type gets template lines; otherwise DrawLine5 is left active but empty.
-        If PlotType = "XY Plot" Then
+        If GraphType = "XY Plot" Then
             ' Template arrays are read from index 1 through TemplateNumLines; zero lines leaves
             ' the tool empty.
             For i = 1 To TemplateNumLines
@@ -62,6 +62,7 @@ Partial Public Class Section1
                 DlineX2 = TemplateX2(i)
                 dLineY2 = TemplateY2(i)
 
+                DrawLine5.Pen.Color = TemplateColors(i)
                 gDrawItem(i) = New Steema.TeeChart.Tools.DrawLineItem(Me.DrawLine5)
                 gDrawItem(i).StartPos = New Steema.TeeChart.Drawing.PointDouble(DlineX1, dLineY1)
                 gDrawItem(i).EndPos = New Steema.TeeChart.Drawing.PointDouble(DlineX2, dLineY2)

@@ -70,21 +70,7 @@ Partial Public Class Section1
     Private shapeStartX(), shapeStartY(), textLefts(), textTops() As Integer
     Private shapeValuesX(), shapeValuesY(), textValuesX(), textValuesY(), symbolValuesX(), symbolValuesY() As Double
 
-    ' Targets of OpenSectionToolStripMenuItem_Click
-    Private NumberOfLineStyles, NumberOfAreaStyles, NumberOfScatters, NumberOfTextStyles, NumberOfInterPts, NumberLabelTypes As Integer
-    Private XLine(), YLine(), XUnitLine(), YUnitLine(), LineWidthStyles(), LineDash() As Single
-    Private LineColorStyles(), AreaFillColorStyles(), SymbolFillColorStyles(), TextColorStyles() As System.Drawing.Color
-    Private LineAnnotation(), LineHatchIndex(), AreaAnnotation(), AreaFillTextureStyles(), ScatterAnnotation(), TextAnnotation(), TextFontStyles(), TextTagStyles(), InterpolationLabel1() As String
-    Private AreaXStyles(), AreaYStyles(), AreaPenWidthStyles(), ScatterXStyles(), ScatterYStyles(), ScatterZStyles(), SymbolPenWidthStyles(), SymbolSizeStyles() As Single
-    Private AreaStyleSelected(), AreaHatchStyle(), SymbolSelected(), SymbolHatchStyle() As Boolean
-    Private TextXStyles(), TextYStyles(), TextSizeStyles(), TextShape1Styles(), TextAngleStyles(), TextXScreenLabelStyles(), TextYScreenLabelStyles(), TextShadowWidthStyles(), TextXOffsetStyles(), TextYOffsetStyles(), TextBorderStyles(), TextTransparencyStyles() As Single
-    Private InterpolationX(), InterpolationY(), InterpolationShape1() As Single
+    ' Open Template's colours; the section file's ManualX
     Private TemplateColors() As System.Drawing.Color
-    Private FirstLabelStyle(100), SecondLabelStyle(100), ThirdLabelStyle(100) As String
-    Private LabelFontStyle(100) As Single
-    Private FontColorStyle(100) As System.Drawing.Color
-    Private TitlesTitle1 As String
-    Private ManualX, ManualY, ManualZ, EraseOpt1, FormulaIn, VerticalX, VerticalY, VerticalText, DrawBackground As Boolean
-    Private ExplanationFontSize As Short
-    Private ExplanationForeColorX, ExplanationForeColorY, ZoomPointSize, VerticalXDistance, BackgroundIntensity As Single
+    Private ManualX As Boolean
 End Class
