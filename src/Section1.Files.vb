@@ -41,7 +41,8 @@ Partial Public Class Section1
             TextTools(i).Dispose()
         Next
         LineCount = Nolines : TextCount = NoText : SymbolCount = Nosymb : UndoIndex = 0
-        ReDim LineTypes(Nolines), LineColors(Nolines), LineDashStyles(Nolines), LineActive(Nolines), TextTools(NoText), TextActive(NoText)
+        ReDim LineTypes(Nolines), LineColors(Nolines), LineDashStyles(Nolines), LineActive(Nolines), TextTools(NoText), TextActive(NoText), TextUnderline(NoText), TextLeft(NoText), TextTop(NoText)
+        ReDim LineStartX(Nolines), LineStartY(Nolines), LineEndX(Nolines), LineEndY(Nolines), LineStartXPix(Nolines), LineStartYPix(Nolines), LineEndXPix(Nolines), LineEndYPix(Nolines)
         LineHatchStyles = LineBrush
         For i = 1 To Nolines
             DrawLine1.Pen.Color = Linecolor(i) : DrawLine1.Pen.Width = LineWidths(i) : DrawLine1.Pen.Style = LinePatt(i)
@@ -65,6 +66,8 @@ Partial Public Class Section1
             TextActive(i) = True
         Next
         SymbolX = TX : SymbolY = TY : SymbolSizes = SymbSize : SymbolColors = SymbColor : SymbolFonts = SymbStyle : SymbolActive = SymbVisible : SymbolCodes = SymbDim : SymbolStrikes = SymbAngle
+        ReDim Preserve SymbolBold(Nosymb), SymbolItalic(Nosymb), SymbolUnderline(Nosymb), SymbolXPix(Nosymb), SymbolYPix(Nosymb)
+        GetPositions()
         TChart1.Draw()
     End Sub
 
