@@ -525,6 +525,10 @@ ColorTrapU:
     End Sub
 
     Public Sub DisplayGrid()
+        ShowG = Not ShowG
+        ShowGridToolStripMenuItem.Checked = ShowG
+        InitXY()
+        Size_ChangedBU()
     End Sub
 
     Public Sub InsertText1()
@@ -541,13 +545,13 @@ ColorTrapU:
         On Error GoTo AxesTrap
         ' Colour is hidden in this dialog because the axes colour is taken from PenColor.
         FontDialog1.ShowColor = False
-        FontDialog1.ShowDialog()
+        If FontDialog1.ShowDialog() = DialogResult.Cancel Then CancelSelect = -1
 
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
         End If
-        SelectedAnnotation.Active = False
+        AnnotCallout.Active = False
         AxesColor = PenColor
         AxesTFont1 = FontDialog1.Font.Name
         AxesTFontSize1 = FontDialog1.Font.Size

@@ -210,6 +210,7 @@ Err1:
             Cancel1 = 0
             Exit Sub
         End If
+        GetResizeFactors()
         ResizePlots1()
         ' Redraw whichever plot type is current: the elevation plot or the plain section.
         If SecLevelPlot1 = True Then

@@ -12,8 +12,8 @@ Partial Public Class Section1
     Private StrikeVal As Single
     Private GlobStrikeColor As Color
     Private StrikePatClr As Color
-    Private ReducX As Single
-    Private ReducY As Single
+    Private ReducX As Single = 1
+    Private ReducY As Single = 1
     Private Symbcn2() As Single
     Private StrikePat As Single
     Private numpts As Integer
@@ -21,10 +21,10 @@ Partial Public Class Section1
     Private StrikeFlag As Boolean
     Private XplotSizeB As Single
     Private YplotSizeB As Single
-    Private AutosizeMap As Boolean
+    Private AutosizeMap As Boolean = True
     Private NumTicks As Integer
     Private ReducOFlag As Boolean
-    Private TickLabels1 As Boolean
+    Private TickLabels1 As Boolean = True
     Private TicksFlag As Boolean
     Private PixelsPerInchX As Single
     Private PixelsPerInchY As Single
@@ -64,6 +64,7 @@ Error1:
     End Sub
 
     Private Sub ToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem4.Click
+        Call GetSymbData()
         Call GetNumSymbols2()
         Call DisplaySymbols()
     End Sub
@@ -154,9 +155,9 @@ Error1:
             If Not ThereB Then
                 NumSymbol2 += 1
                 ReDim Preserve SymbolLabel2(NumSymbol2), SymbolFont2(NumSymbol2), SymbolColor2(NumSymbol2)
-                SymbolLabel2(NumSymbol2) = CInt(Symbcn2(j + 1))
-                SymbolFont2(NumSymbol2) = SymbName(j + 1)
-                SymbolColor2(NumSymbol2) = Symbclr(j + 1)
+                SymbolLabel2(NumSymbol2) = CInt(Symbcn2(j))
+                SymbolFont2(NumSymbol2) = SymbName(j)
+                SymbolColor2(NumSymbol2) = Symbclr(j)
             End If
 
         Next j       ' end of j loop

@@ -388,6 +388,7 @@ Err_:
 
     Public Sub CalcCoords()
         Dim i As Integer
+        If ChangeDepthFlag Then VertScale1 = ChangeDepth : GetSectData()
         XMinSect = 9.9E+21
         YMinSect = XMinSect
         LowestPt = XMinSect

@@ -1,0 +1,95 @@
+' Section window, Options menu: the view and axes items that had no handler, and the inputs of
+' the symbol legend and of Resize Plots.
+Partial Public Class Section1
+    Private Sub ToolStripMenuItem6_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem6.Click
+        ToolStripMenuItem5.Checked = False
+        ToolStripMenuItem6.Checked = True
+        ToolStripMenuItem7.Checked = False
+        ToolStripMenuItem8.Checked = False
+        ToolStripMenuItem9.Checked = False
+        Module1.BordSize1 = 2
+        InitXY()
+        Size_ChangedBU()
+    End Sub
+
+    Private Sub ToolStripMenuItem8_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem8.Click
+        ToolStripMenuItem5.Checked = False
+        ToolStripMenuItem6.Checked = False
+        ToolStripMenuItem7.Checked = False
+        ToolStripMenuItem8.Checked = True
+        ToolStripMenuItem9.Checked = False
+        Module1.BordSize1 = 4
+        InitXY()
+        Size_ChangedBU()
+    End Sub
+
+    Private Sub ToolStripMenuItem9_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem9.Click
+        ToolStripMenuItem5.Checked = False
+        ToolStripMenuItem6.Checked = False
+        ToolStripMenuItem7.Checked = False
+        ToolStripMenuItem8.Checked = False
+        ToolStripMenuItem9.Checked = True
+        Module1.BordSize1 = 5
+        InitXY()
+        Size_ChangedBU()
+    End Sub
+
+    ' InitXY shows the ticks and tick labels of the vertical axes by this item's check mark.
+    Private Sub TickMarksToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TickMarksToolStripMenuItem.Click
+        TickMarksToolStripMenuItem.Checked = Not TickMarksToolStripMenuItem.Checked
+        InitXY()
+        Size_ChangedBU()
+    End Sub
+
+    Private Sub ShowGridToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ShowGridToolStripMenuItem.Click
+        DisplayGrid()
+    End Sub
+
+    ' The font of the axes' numbers (AxesFont*, which InitXY applies); Axes Font sets the titles' font.
+    Private Sub AxesLabelFontToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AxesLabelFontToolStripMenuItem.Click
+        FontDialog1.ShowColor = False
+        If FontDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
+        AxesFont1 = FontDialog1.Font.Name
+        AxesFontSize1 = FontDialog1.Font.Size
+        AxesFontItalic1 = FontDialog1.Font.Italic
+        AxesFontBold1 = FontDialog1.Font.Bold
+        AxesFontUnderline1 = FontDialog1.Font.Underline
+        AxesFontStrikeOut1 = FontDialog1.Font.Strikeout
+        InitXY()
+        Size_ChangedBU()
+    End Sub
+
+    Private Sub SetTitleToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SetTitleToolStripMenuItem.Click
+        Dim T As String = InputBox("Title of the section:", "Set Title", SectTitle)
+        If T = "" Then Exit Sub
+        SectTitle = T
+        PlotTitle()
+    End Sub
+
+    Private Sub ChartEditorToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ChartEditorToolStripMenuItem.Click
+        Dim F As New Form With {.Text = "Chart Editor", .ClientSize = New Size(320, 480)}
+        F.Controls.Add(New PropertyGrid With {.Dock = DockStyle.Fill, .SelectedObject = TChart1})
+        F.Show()
+    End Sub
+
+    ' The legend's inputs from the plotted points, from index 0 as GetNumSymbols2 reads them: the
+    ' character of the sheet's symbol code (ConvertSymbol) in the symbol font, and the point's colour.
+    Sub GetSymbData()
+        numpts = NumSets
+        ReDim SymbNo(numpts), Symb(numpts), Symbcn2(numpts), SymbName(numpts), Symbclr(numpts)
+        For i As Integer = 1 To numpts
+            If PlotFile1 Then SymbNo(i) = Val(DataB(SymbolCol, i))
+            ConvertSymbol(i)
+            Symbcn2(i - 1) = Symb(i) : SymbName(i - 1) = GlobPatFont : Symbclr(i - 1) = ColArr(i)
+        Next
+    End Sub
+
+    ' The factors ResizePlots1 sizes the chart by, set so that it takes the size given in ResizePlot1
+    ' (XplotSize x YplotSize cm) in a normal and in a maximized window.
+    Sub GetResizeFactors()
+        Dim H As Single = ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
+        GetPapsize5()
+        AspectRatio = ClientSize.Height / XplotSizeB : ResizeXFactor = 1 : YPercent = XplotSizeB / H * 100
+        ResizeYFactor = YplotSizeB / H / 0.9 : ZPercent = 90
+    End Sub
+End Class
