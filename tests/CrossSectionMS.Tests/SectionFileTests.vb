@@ -21,9 +21,10 @@ Public Class SectionFileTests : Implements IDisposable
         Return S
     End Function
 
-    ' Answers the next (Mono) file dialog with the file type entry and the name; Then answers the dialog after it.
+    ' Answers the next (Mono) file dialog, once it has listed its folder, with the file type entry and the name; Th answers the dialog after it.
     Private Shared Sub AnswerFile(Path As String, Index As Integer, Optional Th As Action(Of Form) = Nothing)
         UI.Answer(Sub(F)
+                      UI.Pump(300)
                       If Th IsNot Nothing Then UI.Answer(Th)
                       Dim Boxes = F.Controls.OfType(Of ComboBox)().ToList()
                       Boxes(0).SelectedIndex = Index - 1
