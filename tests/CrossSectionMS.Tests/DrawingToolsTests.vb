@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports CrossSectionMS
-Imports Steema.TeeChart.Tools
 
 ' The section window's drawing tools, driven through the chart's own mouse and key handling.
 Public Class DrawingToolsTests

@@ -1,4 +1,3 @@
-Imports Steema.TeeChart.Tools
 
 Public Class SectionTests
     Implements IDisposable

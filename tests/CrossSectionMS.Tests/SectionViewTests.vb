@@ -1,4 +1,3 @@
-Imports Steema.TeeChart
 
 ' The section window's Options items: view, vertical scale, borders, axes, plot size, legend, editor.
 Public Class SectionViewTests

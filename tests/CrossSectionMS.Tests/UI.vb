@@ -1,10 +1,10 @@
-Imports System.Threading
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ' Runs every test body on one UI thread with a message loop, as the program runs its forms.
 Public Module UI
     Private Ctl As Control
     Private ReadOnly Started As New ManualResetEvent(False)
+    Private ReadOnly Pending As New List(Of System.Windows.Forms.Timer)
 
     Public Sub Run(Body As Action)
         If Ctl Is Nothing Then
@@ -20,6 +20,16 @@ Public Module UI
             Started.WaitOne()
         End If
         Dim Err As Exception = Nothing
+        For Each T In Pending.ToArray()
+            T.Dispose()
+        Next
+        Pending.Clear()
+        ' A dialog nobody answers within a minute is cancelled, so the test fails instead of hanging.
+        Dim Watch As New Threading.Timer(Sub() Ctl.BeginInvoke(Sub()
+                                                                   For Each F As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                                                       If F.Modal Then F.DialogResult = DialogResult.Cancel
+                                                                   Next
+                                                               End Sub), Nothing, 60000, 10000)
         Ctl.Invoke(Sub()
                        Try
                            Body()
@@ -27,6 +37,7 @@ Public Module UI
                            Err = ex
                        End Try
                    End Sub)
+        Watch.Dispose()
         If Err IsNot Nothing Then Throw New Exception(Err.Message, Err)
     End Sub
 
@@ -42,6 +53,7 @@ Public Module UI
     ' Answers the next modal dialog (message box or ShowDialog form) as a user would: Act gets the dialog form.
     Public Sub Answer(Act As Action(Of Form))
         Dim Tm As New System.Windows.Forms.Timer With {.Interval = 100}
+        Pending.Add(Tm)
         AddHandler Tm.Tick, Sub()
                                 For Each F As Form In Application.OpenForms
                                     If F.Modal Then
