@@ -105,9 +105,17 @@ Public Module UI
     Public Function Fresh() As MDIForm1
         Dim Old = CrossSectionMS.My.MyProject.Forms.MDIForm1
         If Old.Visible Then
-            Answer(DialogResult.Yes)
+            ' Every question on the way out (a section window's, then "Close Down Now?") is answered Yes.
+            Dim Tm As New System.Windows.Forms.Timer With {.Interval = 100}
+            AddHandler Tm.Tick, Sub()
+                                    For Each F As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                        If F.Modal Then F.DialogResult = DialogResult.Yes
+                                    Next
+                                End Sub
+            Tm.Start()
             Old.Close()
             Pump()
+            Tm.Dispose()
         End If
         ClearSettings()
         NewFile = 0 : GlobSelHoles = 0
