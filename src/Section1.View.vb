@@ -1,35 +1,13 @@
 ' Section window, Options menu: the view and axes items that had no handler, and the inputs of
 ' the symbol legend and of Resize Plots.
 Partial Public Class Section1
-    Private Sub ToolStripMenuItem6_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem6.Click
-        ToolStripMenuItem5.Checked = False
-        ToolStripMenuItem6.Checked = True
-        ToolStripMenuItem7.Checked = False
-        ToolStripMenuItem8.Checked = False
-        ToolStripMenuItem9.Checked = False
-        Module1.BordSize1 = 2
-        InitXY()
-        Size_ChangedBU()
-    End Sub
-
-    Private Sub ToolStripMenuItem8_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem8.Click
-        ToolStripMenuItem5.Checked = False
-        ToolStripMenuItem6.Checked = False
-        ToolStripMenuItem7.Checked = False
-        ToolStripMenuItem8.Checked = True
-        ToolStripMenuItem9.Checked = False
-        Module1.BordSize1 = 4
-        InitXY()
-        Size_ChangedBU()
-    End Sub
-
-    Private Sub ToolStripMenuItem9_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem9.Click
-        ToolStripMenuItem5.Checked = False
-        ToolStripMenuItem6.Checked = False
-        ToolStripMenuItem7.Checked = False
-        ToolStripMenuItem8.Checked = False
-        ToolStripMenuItem9.Checked = True
-        Module1.BordSize1 = 5
+    ' Border sizes 2, 4 and 5, like items 5 and 7: the clicked item is ticked and its place is the size.
+    Private Sub ToolStripMenuItem6_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem6.Click, ToolStripMenuItem8.Click, ToolStripMenuItem9.Click
+        Dim Items() As ToolStripMenuItem = {ToolStripMenuItem5, ToolStripMenuItem6, ToolStripMenuItem7, ToolStripMenuItem8, ToolStripMenuItem9}
+        For Each Item In Items
+            Item.Checked = Item Is sender
+        Next
+        Module1.BordSize1 = Array.IndexOf(Items, sender) + 1
         InitXY()
         Size_ChangedBU()
     End Sub
