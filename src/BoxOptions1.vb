@@ -25,7 +25,7 @@ Public Class BoxOptions1
     End Sub
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
-        LineWidth1 = CType(Box(0), NumericUpDown).Value
+        LineWidth1 = BoxValue(Box(0))
         LineStyle1 = CType(Box(1), ComboBox).SelectedIndex
         FillPat1 = CType(Box(2), ComboBox).SelectedIndex
         Cancel1 = 0

@@ -57,8 +57,8 @@ Public Class Font2
     End Sub
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
-        NewSymbolFont = New Font(CStr(CType(Box(0), ComboBox).SelectedItem), CType(Box(1), NumericUpDown).Value, FontStyle.Regular, GraphicsUnit.Pixel)
-        SelSymbol = Code : NewSymbolColor = Clr : GlobStrike = CType(Box(2), NumericUpDown).Value
+        NewSymbolFont = New Font(CStr(CType(Box(0), ComboBox).SelectedItem), BoxValue(Box(1)), FontStyle.Regular, GraphicsUnit.Pixel)
+        SelSymbol = Code : NewSymbolColor = Clr : GlobStrike = BoxValue(Box(2))
         Cancel1 = 0
         Close()
     End Sub

@@ -8,6 +8,13 @@ Partial Module Module1
         Return Box
     End Function
 
+    ' The number a number box shows, as typed or set, within the box's range.
+    Function BoxValue(Box As Control) As Decimal
+        Dim N As NumericUpDown = Box
+        N.Value = Math.Max(N.Minimum, Math.Min(N.Maximum, CDec(Val(N.Text))))
+        Return N.Value
+    End Function
+
     ' OK and Cancel (or Close alone) below line Row; the dialog is Cols columns wide.
     Sub OptButtons(F As Form, Row As Integer, Cols As Integer, cmdOK As Button, cmdCancel As Button)
         F.ClientSize = New Size(Cols * 250, Row * 28 + 50)

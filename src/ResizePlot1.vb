@@ -22,8 +22,9 @@ Public Class ResizePlot1
     End Sub
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
-        XplotSize = Val(Box(0).Text)
-        YplotSize = Val(Box(1).Text)
+        ' A size that is not a number above 0 keeps the old one.
+        If Val(Box(0).Text) > 0 Then XplotSize = Val(Box(0).Text)
+        If Val(Box(1).Text) > 0 Then YplotSize = Val(Box(1).Text)
         AutosizeMap1 = CType(Box(2), CheckBox).Checked
         Cancel1 = 0
         Close()

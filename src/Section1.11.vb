@@ -168,14 +168,20 @@ Partial Public Class Section1
 			End If
 		End If
 		If Not AutosizeMap Then TChart1.Width = XplotSizeB : TChart1.Height = YplotSizeB
+		KeepPlotSize()
 		If ReducOFlag Then TChart1.Width = TChart1.Width * ReducX : TChart1.Height = TChart1.Height * ReducY
-		If TrueCoordRead And VertScale1 <> "/1" Then VertScale1 = "/1" : GetSectData()
+		If TrueCoordRead And VertScale1 <> "/1" Then
+			VertScale1 = "/1"
+			GetSectData()
+			GetPlotType()
+		End If
 		If SectionSkip1 > 0 Then HolWidth = SectionSkip1
 		If bUncert Then
 			PlotSectionElev()
 		Else
 			PlotSection()
 		End If
+		PlaceTexts()
 		If bu = True Then
 			PlotTitle()
 		End If

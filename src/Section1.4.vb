@@ -204,6 +204,7 @@ Err_:
         End If
 
         Me.WindowState = System.Windows.Forms.FormWindowState.Normal
+        KeepPlotSize()
 
         TChart1.Draw()
 
@@ -388,7 +389,12 @@ Err_:
 
     Public Sub CalcCoords()
         Dim i As Integer
-        If ChangeDepthFlag Then VertScale1 = ChangeDepth : GetSectData()
+        ' A new vertical scale: the section data and the axes are worked out again from it, as for the first plot.
+        If ChangeDepthFlag Then
+            VertScale1 = ChangeDepth
+            GetSectData()
+            GetPlotType()
+        End If
         XMinSect = 9.9E+21
         YMinSect = XMinSect
         LowestPt = XMinSect

@@ -152,10 +152,12 @@ Partial Public Class Section1
         AxisScroll1.Active = False
 
         ' The form
-        ClientSize = New Size(640, 440)
+        ' Wide enough for every toolbar item.
+        ClientSize = New Size(960, 440)
         MenuStrip1.Dock = DockStyle.Top : ToolStrip1.Dock = DockStyle.Top
         HScrollBar1.Visible = False : VScrollBar1.Visible = False
-        Controls.Add(TChart1) : Controls.Add(HScrollBar1) : Controls.Add(VScrollBar1)
+        ' The scroll bars lie above the chart.
+        Controls.Add(HScrollBar1) : Controls.Add(VScrollBar1) : Controls.Add(TChart1)
         Controls.Add(ToolStrip1) : Controls.Add(MenuStrip1)
         TChart1.SetBounds(0, MenuStrip1.Height + ToolStrip1.Height, ClientSize.Width, ClientSize.Height - MenuStrip1.Height - ToolStrip1.Height)
         TChart1.Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Right Or AnchorStyles.Bottom

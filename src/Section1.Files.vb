@@ -61,10 +61,10 @@ Partial Public Class Section1
                 .AllowResize = True : .AllowEdit = True : .AllowDrag = True : .Shape.Transparent = True : .Shape.CustomPosition = True
                 .Shape.Font.Color = TextColor(i) : .Shape.Font.Name = TextFont(i) : .Shape.Font.Size = TextFontSize(i)
                 .Shape.Font.Bold = TextBold(i) : .Shape.Font.Italic = TextItalic(i) : .Text = TextString(i)
-                .Left = Points1.CalcXPosValue(TextX(i)) : .Top = Points1.CalcYPosValue(TextY(i)) - .Height / 2
             End With
             TextActive(i) = True
         Next
+        PlaceTexts()
         SymbolX = TX : SymbolY = TY : SymbolSizes = SymbSize : SymbolColors = SymbColor : SymbolFonts = SymbStyle : SymbolActive = SymbVisible : SymbolCodes = SymbDim : SymbolStrikes = SymbAngle
         ReDim Preserve SymbolBold(Nosymb), SymbolItalic(Nosymb), SymbolUnderline(Nosymb), SymbolXPix(Nosymb), SymbolYPix(Nosymb)
         GetPositions()

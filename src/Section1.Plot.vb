@@ -129,7 +129,18 @@ Partial Public Class Section1
     Sub PlusChart()
         TChart1.Width = TChart1.Width * 1.25
         TChart1.Height = TChart1.Height * 1.25
+        KeepPlotSize()
         If bUncert Then PlotSectionElev() Else PlotSection()
+        PlaceTexts()
+    End Sub
+
+    ' Puts the texts of the Text tool at their chart coordinates (TextX at the left edge, TextY at the middle).
+    Sub PlaceTexts()
+        TChart1.Draw()
+        For i As Integer = 1 To TextCount
+            TextTools(i).Left = Points1.CalcXPosValue(TextX(i))
+            TextTools(i).Top = Points1.CalcYPosValue(TextY(i)) - TextTools(i).Height / 2
+        Next
     End Sub
 
     ' The chart follows the window's size once the section is loaded.

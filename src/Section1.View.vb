@@ -62,6 +62,16 @@ Partial Public Class Section1
         Next
     End Sub
 
+    ' The chart's present size is the plot size Resize Plot starts from: XplotSizeB x YplotSizeB pixels,
+    ' XplotSize x YplotSize cm.
+    Sub KeepPlotSize()
+        GetPapsize5()
+        XplotSizeB = TChart1.Width
+        YplotSizeB = TChart1.Height
+        XplotSize = XplotSizeB / PixelsPerInchX * 2.54
+        YplotSize = YplotSizeB / PixelsPerInchY * 2.54
+    End Sub
+
     ' The factors ResizePlots1 sizes the chart by, set so that it takes the size given in ResizePlot1
     ' (XplotSize x YplotSize cm) in a normal and in a maximized window.
     Sub GetResizeFactors()

@@ -18,7 +18,7 @@ Public Class SetTicks1
     End Sub
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
-        NumTicks1 = Box.Value
+        NumTicks1 = BoxValue(Box)
         CancelSelect = 0
         Close()
     End Sub

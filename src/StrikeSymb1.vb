@@ -25,9 +25,9 @@ Public Class StrikeSymb1
     End Sub
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
-        GlobStrikeVal = CType(Box(0), NumericUpDown).Value
+        GlobStrikeVal = BoxValue(Box(0))
         GlobStrikePat = Codes(CType(Box(1), ComboBox).SelectedIndex)
-        GlobStrikeSize = CType(Box(2), NumericUpDown).Value
+        GlobStrikeSize = BoxValue(Box(2))
         Cancel1 = 0
         Close()
     End Sub

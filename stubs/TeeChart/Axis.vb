@@ -44,7 +44,8 @@ Namespace Steema.TeeChart
 
     Public Class Axis
         Private ReadOnly Chart As Chart
-        Private ReadOnly Horizontal As Boolean, Other As Boolean
+        Friend ReadOnly Horizontal As Boolean
+        Private ReadOnly Other As Boolean
         Private mMin As Double, mMax As Double, mDec As Integer
         Public Property AutomaticMaximum As Boolean = True
         Public Property AutomaticMinimum As Boolean = True

@@ -119,7 +119,7 @@ Namespace Steema.TeeChart
 
     Public Class Chart
         Friend ReadOnly Owner As TChart
-        Public ReadOnly Property Aspect As New Aspect
+        Public ReadOnly Property Aspect As Aspect
         Public ReadOnly Property Axes As Axes
         Public ReadOnly Property Header As New Title
         Public ReadOnly Property Legend As New Legend
@@ -133,6 +133,7 @@ Namespace Steema.TeeChart
 
         Friend Sub New(owner As TChart)
             Me.Owner = owner
+            Aspect = New Aspect(Me)
             Axes = New Axes(Me)
             Tools = New ToolsCollection(Me)
             Series = New SeriesCollection(Me)
@@ -154,7 +155,7 @@ Namespace Steema.TeeChart
             For Each s As Styles.Series In Series.Items
                 n += s.Count
             Next
-            Return Hash(Owner.ClientSize, Header.Text, Legend.Visible, n, Axes.Left.Key(), Axes.Right.Key(), Axes.Top.Key(), Axes.Bottom.Key())
+            Return Hash(Owner.ClientSize, Header.Text, Legend.Visible, n, Aspect.Zoom, Axes.Left.Key(), Axes.Right.Key(), Axes.Top.Key(), Axes.Bottom.Key())
         End Function
 
         Friend Sub Extent(horizontal As Boolean, ByRef lo As Double, ByRef hi As Double, ByRef pos As Double)
@@ -195,7 +196,25 @@ Namespace Steema.TeeChart
             l += Axes.Left.Extent(sz.Height - t - b)
             r += Axes.Right.Extent(sz.Height - t - b)
             mPlot = Rectangle.FromLTRB(l, t, Math.Max(l + 1, sz.Width - r), Math.Max(t + 1, sz.Height - b))
+            ' Aspect.Zoom scales the plot, and with it everything placed on the axes, about the centre of the panel.
+            Dim z As Double = Aspect.Zoom / 100
+            mPlot = Rectangle.FromLTRB(CInt(Zoomed(mPlot.Left, sz.Width, z)), CInt(Zoomed(mPlot.Top, sz.Height, z)), CInt(Zoomed(mPlot.Right, sz.Width, z)), CInt(Zoomed(mPlot.Bottom, sz.Height, z)))
         End Sub
+
+        ' The text boxes move with the plot when an axis is scrolled by dx, dy pixels.
+        Friend Sub MoveTexts(dx As Integer, dy As Integer)
+            For Each t As Global.Steema.TeeChart.Tools.Tool In Tools.Items
+                Dim a As Global.Steema.TeeChart.Tools.Annotation = TryCast(t, Global.Steema.TeeChart.Tools.Annotation)
+                If a Is Nothing Then Continue For
+                a.Left += dx
+                a.Top += dy
+            Next
+        End Sub
+
+        ' A pixel p of a panel side of the given size, moved towards or away from its centre by the factor z.
+        Friend Shared Function Zoomed(p As Double, size As Integer, z As Double) As Double
+            Return size / 2 + (p - size / 2) * z
+        End Function
 
         Friend Sub Paint(g As Graphics)
             g.Clear(Owner.BackColor)
@@ -298,10 +317,25 @@ Namespace Steema.TeeChart
     End Class
 
     Public Class Aspect
+        Private ReadOnly Chart As Chart
+        Private mZoom As Integer = 100
         Public Property View3D As Boolean
         Public Property Orthogonal As Boolean = True
         Public Property Chart3DPercent As Integer = 15
-        Public Property Zoom As Integer = 100
+
+        Friend Sub New(c As Chart)
+            Chart = c
+        End Sub
+
+        Public Property Zoom As Integer
+            Get
+                Return mZoom
+            End Get
+            Set(value As Integer)
+                mZoom = value
+                Chart.Invalidate()
+            End Set
+        End Property
     End Class
 
     Public Class Title

@@ -49,6 +49,38 @@ Namespace Steema.TeeChart.Tools
 
     Public Class AxisScroll
         Inherits Tool
+        Private mAxis As Axis, mFrom As Point
+
+        ' A press below the plot takes the bottom axis, one left of it the left axis.
+        Friend Overrides Function MouseDown(e As MouseEventArgs) As Boolean
+            Dim r As Rectangle = Chart.Plot
+            mAxis = Nothing
+            If e.Y > r.Bottom AndAlso e.X >= r.Left AndAlso e.X <= r.Right Then mAxis = Chart.Axes.Bottom
+            If e.X < r.Left AndAlso e.Y >= r.Top AndAlso e.Y <= r.Bottom Then mAxis = Chart.Axes.Left
+            mFrom = e.Location
+            Return mAxis IsNot Nothing
+        End Function
+
+        ' Dragging moves the axis's Minimum and Maximum by the distance dragged, in axis units, so the plot
+        ' and the text boxes on it follow the mouse.
+        Friend Overrides Sub MouseMove(e As MouseEventArgs)
+            Dim d As Double
+            If mAxis.Horizontal Then
+                d = mAxis.CalcValue(mFrom.X) - mAxis.CalcValue(e.X)
+                Chart.MoveTexts(e.X - mFrom.X, 0)
+            Else
+                d = mAxis.CalcValue(mFrom.Y) - mAxis.CalcValue(e.Y)
+                Chart.MoveTexts(0, e.Y - mFrom.Y)
+            End If
+            Dim lo As Double = mAxis.Minimum
+            Dim hi As Double = mAxis.Maximum
+            mAxis.AutomaticMinimum = False
+            mAxis.AutomaticMaximum = False
+            mAxis.Minimum = lo + d
+            mAxis.Maximum = hi + d
+            mFrom = e.Location
+            Invalidate()
+        End Sub
     End Class
 
     Public Class LegendScrollBar
@@ -239,13 +271,12 @@ Namespace Steema.TeeChart.Tools
         Public Property AllowResize As Boolean
         Public Property AutoSize As Boolean = True
         Public ReadOnly Property Callout As New AnnotationCallout
-        Public Property Left As Integer = 10
-        Public Property Top As Integer = 10
         Public Property PositionUnits As PositionUnits
         Public ReadOnly Property Shape As New Drawing.TextShape
         Public Property Text As String = ""
         Public Event KeyDown(sender As Object, e As KeyEventArgs)
         Private mW As Integer, mH As Integer, mGrab As Point, mResize As Boolean, mEdit As TextBox
+        Private mLeft As Double = 10, mTop As Double = 10
 
         Public Sub New()
         End Sub
@@ -253,6 +284,32 @@ Namespace Steema.TeeChart.Tools
         Public Sub New(chart As Chart)
             chart.Tools.Add(Me)
         End Sub
+
+        ' Left and Top are pixels of the chart as shown; they are kept as at a zoom of 100%, so that a zoomed
+        ' plot keeps its text boxes in place.
+        Public Property Left As Integer
+            Get
+                Return CInt(Shown(mLeft, True, 1))
+            End Get
+            Set(value As Integer)
+                mLeft = Shown(value, True, -1)
+            End Set
+        End Property
+
+        Public Property Top As Integer
+            Get
+                Return CInt(Shown(mTop, False, 1))
+            End Get
+            Set(value As Integer)
+                mTop = Shown(value, False, -1)
+            End Set
+        End Property
+
+        ' A place kept at 100% as shown at the chart's zoom (power 1), or a place shown turned back to 100% (power -1).
+        Private Function Shown(p As Double, horizontal As Boolean, power As Integer) As Double
+            If Chart Is Nothing Then Return p
+            Return Chart.Zoomed(p, If(horizontal, Chart.Owner.ClientSize.Width, Chart.Owner.ClientSize.Height), (Chart.Aspect.Zoom / 100) ^ power)
+        End Function
 
         Public ReadOnly Property Width As Integer
             Get

@@ -20,30 +20,18 @@ Public Class DrawingToolsTests
                End Sub)
     End Sub
 
-    ' Raises one of the chart's input events (OnMouseDown, OnKeyDown, ...) as the control does.
-    Private Shared Sub Raise(S As Section1, Name As String, E As EventArgs)
-        GetType(Control).GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(S.TChart1, {E})
-    End Sub
-
-    Private Shared Sub Drag(S As Section1, X1 As Integer, Y1 As Integer, X2 As Integer, Y2 As Integer)
-        Raise(S, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, X1, Y1, 0))
-        Raise(S, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, X2, Y2, 0))
-        Raise(S, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, X2, Y2, 0))
-    End Sub
-
-    Private Shared Sub Click(S As Section1, X As Integer, Y As Integer)
-        Drag(S, X, Y, X, Y)
-    End Sub
-
     Private Shared Function V(S As Section1, Name As String) As Object
         Return GetType(Section1).GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(S)
     End Function
 
-    ' Answers BoxOptions1 with a line width and a fill pattern.
+    ' Answers BoxOptions1 with a line width, typed into its box, and a fill pattern.
     Private Shared Sub BoxOK(W As Integer, Fill As Integer)
         UI.Answer(Sub(F)
                       Dim B = CType(F, BoxOptions1)
-                      CType(B.Box(0), NumericUpDown).Value = W : CType(B.Box(2), ComboBox).SelectedIndex = Fill
+                      B.Box(0).Focus()
+                      B.Box(0).Controls.OfType(Of TextBox).Single().SelectAll()
+                      UI.Type(CStr(W), B.Box(0))
+                      CType(B.Box(2), ComboBox).SelectedIndex = Fill
                       B.cmdOK.PerformClick()
                   End Sub)
     End Sub
@@ -71,13 +59,15 @@ Public Class DrawingToolsTests
     <Fact>
     Public Sub EachShapeIsDrawnFromItsButtonOrMenuItemUntilThePointer()
         Section(Sub(S)
+                   ' At the opening size every button of the toolbar is on the bar itself.
+                   Assert.All(S.ToolStrip1.Items.OfType(Of ToolStripButton), Sub(x) Assert.Equal(ToolStripItemPlacement.Main, x.Placement))
                    Dim Items() As ToolStripItem = {S.ToolStripButton5, S.BoxDraToolStripMenuItem, S.ToolStripButton12, S.ToolStripMenuItem15, S.ToolStripButton9}
                    Dim Dark As Func(Of Color, Boolean) = Function(C) C.GetBrightness() < 0.5
                    Dim Filled = Pixels(S, New Rectangle(310, 120, 50, 60), Dark), Hollow = Pixels(S, New Rectangle(190, 120, 50, 60), Dark)
                    For i = 0 To 4
                        BoxOK(i + 1, 3)
                        Items(i).PerformClick()
-                       Drag(S, 60 + 120 * i, 100, 150 + 120 * i, 200)
+                       UI.Drag(S.TChart1, 60 + 120 * i, 100, 150 + 120 * i, 200)
                    Next
                    Assert.Equal(5, V(S, "LineCount")) : Assert.Equal(5, S.DrawLine1.Lines.Count)
                    Assert.Equal({"Line", "Box", "FilledBox", "FilledEllipse", "Ellipse"}, CType(V(S, "LineTypes"), String()).Skip(1))
@@ -86,7 +76,7 @@ Public Class DrawingToolsTests
                    Assert.True(Pixels(S, New Rectangle(310, 120, 50, 60), Dark) > Filled + 100)
                    Assert.Equal(Hollow, Pixels(S, New Rectangle(190, 120, 50, 60), Dark))
                    S.ToolStripButton3.PerformClick()
-                   Drag(S, 100, 300, 200, 400)
+                   UI.Drag(S.TChart1, 100, 300, 200, 400)
                    Assert.Equal(5, S.DrawLine1.Lines.Count) : Assert.Equal(5, V(S, "LineCount"))
                End Sub)
     End Sub
@@ -96,7 +86,7 @@ Public Class DrawingToolsTests
         Section(Sub(S)
                    UI.Answer(DialogResult.Cancel)
                    S.ToolStripButton4.PerformClick()
-                   Drag(S, 100, 100, 200, 200)
+                   UI.Drag(S.TChart1, 100, 100, 200, 200)
                    Assert.Equal(0, Cancel1) : Assert.Equal(0, S.DrawLine1.Lines.Count) : Assert.Equal(0, V(S, "LineCount"))
                End Sub)
     End Sub
@@ -109,12 +99,18 @@ Public Class DrawingToolsTests
                                 S.FontDialog1.Color = Drawing.Color.Blue
                             End Sub)
                    S.InsertTextToolStripMenuItem.PerformClick()
-                   Click(S, 200, 150) : Click(S, 400, 300)
+                   UI.Drag(S.TChart1, 200, 150, 200, 150) : UI.Drag(S.TChart1, 400, 300, 400, 300)
                    Assert.Equal(1, V(S, "TextCount"))
                    Dim T = CType(V(S, "TextTools"), RectangleTool())(1)
                    Assert.Equal(200, T.Left) : Assert.Equal(16, T.Shape.Font.Size)
+                   ' "+" and Initialize re-plot the section: the text stays on its chart point.
+                   Dim X = S.Points1.XScreenToValue(200)
+                   S.ToolStripButton1.PerformClick()
+                   Assert.Equal(S.Points1.CalcXPosValue(X), T.Left)
+                   S.ToolStripMenuItem39.PerformClick()
+                   Assert.Equal(S.Points1.CalcXPosValue(X), T.Left)
                    Assert.Equal(Drawing.Color.Blue.ToArgb(), T.Shape.Font.Color.ToArgb())
-                   Raise(S, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, T.Left + 5, T.Top + 5, 0))
+                   UI.Raise(S.TChart1, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, T.Left + 5, T.Top + 5, 0))
                    S.TChart1.Controls.OfType(Of TextBox).Single().Text = "Granite contact"
                    T.EndEdit()
                    Assert.Equal("Granite contact", T.Text)
@@ -133,14 +129,14 @@ Public Class DrawingToolsTests
                                  D.cmdOK.PerformClick()
                              End Sub)
                    S.SymbolToolStripMenuItem.PerformClick()
-                   Click(S, 300, 200)
+                   UI.Drag(S.TChart1, 300, 200, 300, 200)
                    UI.Answer(Sub(F)
                                  Dim D = CType(F, StrikeSymb1)
                                  CType(D.Box(0), NumericUpDown).Value = 45 : CType(D.Box(1), ComboBox).SelectedIndex = 1
                                  D.cmdOK.PerformClick()
                              End Sub)
                    S.ToolStripMenuItem23.PerformClick()
-                   Click(S, 500, 200)
+                   UI.Drag(S.TChart1, 500, 200, 500, 200)
                    Assert.Equal(2, V(S, "SymbolCount"))
                    Assert.Equal({65.0F, 43.0F}, CType(V(S, "SymbolCodes"), Single()).Skip(1))
                    Assert.Equal({0.0F, 45.0F}, CType(V(S, "SymbolStrikes"), Single()).Skip(1))
@@ -163,7 +159,7 @@ Public Class DrawingToolsTests
                    S.DrawColorToolStripMenuItem.PerformClick()
                    BoxOK(2, 0)
                    S.ToolStripButton5.PerformClick()
-                   Drag(S, 100, 100, 200, 200)
+                   UI.Drag(S.TChart1, 100, 100, 200, 200)
                    Assert.Equal(Drawing.Color.Green.ToArgb(), CType(V(S, "LineColors"), Color())(1).ToArgb())
                    DialogOK(Sub() S.ColorDialog1.Color = Drawing.Color.Beige)
                    S.DiagramColorToolStripMenuItem.PerformClick()
@@ -176,7 +172,7 @@ Public Class DrawingToolsTests
     <Fact>
     Public Sub TheReadoutFollowsTheMouse()
         Section(Sub(S)
-                   Raise(S, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 250, 120, 0))
+                   UI.Raise(S.TChart1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 250, 120, 0))
                    Assert.Equal(CStr(CSng(Format(S.Points1.XScreenToValue(250), "#######.0"))), S.XToolStripTextBox1.Text)
                    Assert.Equal(CStr(CSng(Format(S.Points1.YScreenToValue(120), "#######.0"))), S.YToolStripTextBox1.Text)
                End Sub)
@@ -187,10 +183,10 @@ Public Class DrawingToolsTests
         Section(Sub(S)
                    BoxOK(1, 0)
                    S.LineDrawToolStripMenuItem.PerformClick()
-                   Drag(S, 100, 100, 200, 200)
+                   UI.Drag(S.TChart1, 100, 100, 200, 200)
                    DialogOK(Sub() S.FontDialog1.Font = New Font(FontFamily.GenericSansSerif, 12))
                    S.ToolStripButton7.PerformClick()
-                   Click(S, 300, 100)
+                   UI.Drag(S.TChart1, 300, 100, 300, 100)
                    S.ToolStripButton2.PerformClick()
                    Assert.Equal(0, V(S, "TextCount")) : Assert.Equal(1, V(S, "LineCount"))
                    S.UndoDrawToolStripMenuItem.PerformClick()
@@ -210,18 +206,18 @@ Public Class DrawingToolsTests
         Section(Sub(S)
                    BoxOK(1, 0)
                    S.ToolStripButton4.PerformClick()
-                   Drag(S, 100, 100, 200, 200)
-                   Drag(S, 300, 100, 400, 200)
+                   UI.Drag(S.TChart1, 100, 100, 200, 200)
+                   UI.Drag(S.TChart1, 300, 100, 400, 200)
                    DialogOK(Sub() S.FontDialog1.Font = New Font(FontFamily.GenericSansSerif, 12))
                    S.ToolStripButton7.PerformClick()
-                   Click(S, 500, 300)
+                   UI.Drag(S.TChart1, 500, 300, 500, 300)
                    S.SymbolPenToolStripMenuItem.PerformClick()
-                   Click(S, 150, 150)
-                   Raise(S, "OnKeyDown", New KeyEventArgs(Keys.Delete))
+                   UI.Drag(S.TChart1, 150, 150, 150, 150)
+                   UI.Raise(S.TChart1, "OnKeyDown", New KeyEventArgs(Keys.Delete))
                    Assert.Equal(1, V(S, "LineCount")) : Assert.Equal(1, S.DrawLine1.Lines.Count)
                    Assert.Equal(S.Points1.XScreenToValue(400), CType(V(S, "LineEndX"), Double())(1), 6)
-                   Click(S, 505, 300)
-                   Raise(S, "OnKeyDown", New KeyEventArgs(Keys.Delete))
+                   UI.Drag(S.TChart1, 505, 300, 505, 300)
+                   UI.Raise(S.TChart1, "OnKeyDown", New KeyEventArgs(Keys.Delete))
                    Assert.Equal(0, V(S, "TextCount")) : Assert.Equal(1, V(S, "LineCount"))
                End Sub)
     End Sub
@@ -232,10 +228,10 @@ Public Class DrawingToolsTests
                    Dim Holes = S.DrawLine2.Lines.Count
                    BoxOK(1, 0)
                    S.ToolStripButton5.PerformClick()
-                   Drag(S, 100, 100, 200, 200)
+                   UI.Drag(S.TChart1, 100, 100, 200, 200)
                    UI.Answer(Sub(F) CType(F, Font2).cmdOK.PerformClick())
                    S.ToolStripButton6.PerformClick()
-                   Click(S, 300, 200)
+                   UI.Drag(S.TChart1, 300, 200, 300, 200)
                    UI.Answer(DialogResult.No)
                    S.DeleteAllToolStripMenuItem.PerformClick()
                    Assert.Equal(1, V(S, "LineCount")) : Assert.Equal(1, V(S, "SymbolCount"))

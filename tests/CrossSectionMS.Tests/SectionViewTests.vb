@@ -45,13 +45,30 @@ Public Class SectionViewTests
         Return D
     End Function
 
+    ' The chart as drawn, as PNG bytes: equal bytes are equal pictures.
+    Private Function Picture(C As Control, Optional ByRef B As Bitmap = Nothing) As Byte()
+        B = New Bitmap(C.Width, C.Height)
+        C.DrawToBitmap(B, New Rectangle(0, 0, B.Width, B.Height))
+        Dim M As New IO.MemoryStream
+        B.Save(M, Imaging.ImageFormat.Png)
+        Return M.ToArray()
+    End Function
+
     <Fact>
     Public Sub ZoomReduceAndThreeD()
         UI.Run(Sub()
                    Dim F = Open()
-                   Dim C = F.TChart1
+                   Dim C = F.TChart1, B As Bitmap = Nothing
+                   Dim First = Picture(C), Cx = C.Width / 2, Right = F.Points1.CalcXPosValue(C.Axes.Bottom.Maximum)
                    F.ToolStripMenuItem26.PerformClick()
                    Assert.Equal(50, C.Aspect.Zoom)
+                   Assert.Equal(Cx + (Right - Cx) / 2, F.Points1.CalcXPosValue(C.Axes.Bottom.Maximum), 1)
+                   ' The first hole's trace is drawn where the conversions put its middle.
+                   Dim L = F.DrawLine2.Lines(0), X = F.Points1.CalcXPosValue(L.StartPos.X), Y = F.Points1.CalcYPosValue((L.StartPos.Y + L.EndPos.Y) / 2)
+                   Picture(C, B)
+                   Assert.Contains(Enumerable.Range(-1, 3), Function(d) B.GetPixel(X + d, Y).GetBrightness() < 0.9)
+                   F.ToolStripMenuItem28.PerformClick()
+                   Assert.Equal(First, Picture(C))
                    F.ToolStripMenuItem34.PerformClick()
                    Dim W = C.Width, H = C.Height
                    Assert.Equal(F.Width, W)
@@ -75,11 +92,20 @@ Public Class SectionViewTests
                    F.ToolStripButton1.PerformClick()
                    Assert.Equal(CInt(W * 1.25), C.Width)
                    Assert.True(F.HScrollBar1.Visible And F.VScrollBar1.Visible)
+                   Assert.Same(F.HScrollBar1, F.GetChildAtPoint(New Point(F.HScrollBar1.Left + 40, F.HScrollBar1.Top + 10)))
+                   Assert.Same(F.VScrollBar1, F.GetChildAtPoint(New Point(F.VScrollBar1.Left + 10, F.VScrollBar1.Top + 40)))
                    F.HScrollBar1.Value = 80
-                   GetType(ScrollBar).GetMethod("OnScroll", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(F.HScrollBar1, {New ScrollEventArgs(ScrollEventType.ThumbPosition, 80)})
+                   UI.Raise(F.HScrollBar1, "OnScroll", New ScrollEventArgs(ScrollEventType.ThumbPosition, 80))
                    Assert.Equal(F.Width \ 2 - CInt(C.Width * 0.8), C.Left, 1)
+                   ' Scroll Axes: a drag below the plot moves the bottom axis by the distance dragged.
                    F.TrueToolStripMenuItem5.PerformClick()
-                   Assert.True(F.AxisScroll1.Active)
+                   Dim A = C.Axes.Bottom, Lo = A.Minimum, D = F.Points1.XScreenToValue(400) - F.Points1.XScreenToValue(300)
+                   Dim Below = F.Points1.CalcYPosValue(C.Axes.Left.Maximum) + 5
+                   UI.Drag(C, 300, Below, 400, Below)
+                   Assert.Equal(Lo - D, A.Minimum, 3)
+                   F.FalseToolStripMenuItem4.PerformClick()
+                   UI.Drag(C, 300, Below, 400, Below)
+                   Assert.Equal(Lo - D, A.Minimum, 3)
                    F.ToolStripMenuItem39.PerformClick()
                    Assert.Equal(F.Width, C.Width)
                    Assert.False(F.HScrollBar1.Visible)
@@ -90,9 +116,10 @@ Public Class SectionViewTests
     Public Sub VerticalScaleAndTrueCoordinatesReplotTheHoles()
         UI.Run(Sub()
                    Dim F = Open()
-                   Dim D = Deepest(F)
+                   Dim D = Deepest(F), L = F.TChart1.Axes.Left
                    F.X2ToolStripMenuItem.PerformClick()
                    Assert.Equal(2 * D, Deepest(F), 3)
+                   Assert.InRange(Deepest(F), L.Minimum, L.Maximum)
                    F.ToolStripMenuItem20.PerformClick()
                    Assert.Equal(D / 2, Deepest(F), 3)
                    F.TrueToolStripMenuItem.PerformClick()
@@ -180,7 +207,15 @@ Public Class SectionViewTests
     Public Sub ResizePlotTakesTheSizeInCentimetres()
         UI.Run(Sub()
                    Dim F = Open()
-                   Dim C = F.TChart1, W = C.Width, Px = F.CreateGraphics().DpiX / 2.54
+                   Dim C = F.TChart1, W = C.Width, H = C.Height, Px = F.CreateGraphics().DpiX / 2.54, Shown() As String = Nothing
+                   ' It opens at the chart's size; a width that is not a number keeps it.
+                   Reply(Of ResizePlot1)(Sub(x)
+                                             Shown = {x.Box(0).Text, x.Box(1).Text}
+                                             x.Box(0).Text = "abc"
+                                         End Sub, True)
+                   F.ToolStripMenuItem40.PerformClick()
+                   Assert.Equal({Format(W / Px, "0.##"), Format(H / Px, "0.##")}, Shown)
+                   Assert.Equal({W, H}, {C.Width, C.Height})
                    Reply(Of ResizePlot1)(Sub(x)
                                              x.Box(0).Text = "10" : x.Box(1).Text = "5"
                                          End Sub, True)

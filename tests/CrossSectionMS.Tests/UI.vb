@@ -79,11 +79,23 @@ Public Module UI
         Return M
     End Function
 
-    ' Types keys into the focused control as the keyboard does ("~" is Enter).
-    Public Sub Type(Text As String)
+    ' Raises one of a control's input events (OnMouseDown, OnKeyDown, OnScroll, ...) as the control does.
+    Public Sub Raise(C As Control, Name As String, E As EventArgs)
+        C.GetType().GetMethod(Name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(C, {E})
+    End Sub
+
+    ' A drag with the left button from X1, Y1 to X2, Y2 (a click where both are the same).
+    Public Sub Drag(C As Control, X1 As Integer, Y1 As Integer, X2 As Integer, Y2 As Integer)
+        Raise(C, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, X1, Y1, 0))
+        Raise(C, "OnMouseMove", New MouseEventArgs(MouseButtons.Left, 0, X2, Y2, 0))
+        Raise(C, "OnMouseUp", New MouseEventArgs(MouseButtons.Left, 1, X2, Y2, 0))
+    End Sub
+
+    ' Types keys into the focused control (of Target, where given) as the keyboard does ("~" is Enter).
+    Public Sub Type(Text As String, Optional Target As Control = Nothing)
         Dim WndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
         For Each Ch As Char In Text
-            Dim C As Control = If(Form.ActiveForm, CrossSectionMS.My.MyProject.Forms.MDIForm1)
+            Dim C As Control = If(Target, If(Form.ActiveForm, CrossSectionMS.My.MyProject.Forms.MDIForm1))
             Do While TypeOf C Is ContainerControl AndAlso CType(C, ContainerControl).ActiveControl IsNot Nothing
                 C = CType(C, ContainerControl).ActiveControl
             Loop
