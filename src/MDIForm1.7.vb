@@ -541,7 +541,7 @@ Partial Class MDIForm1
         Module1.TitleFontSize1 = 16.0F
         Module1.TitleFontBold1 = True
         Module1.TitleFontItalic1 = False
-        Module1.TitleColor1 = QBColor(0)
+        Module1.TitleFontColor1 = QBColor(0)
         Module1.SpreadFont1 = "Arial"
         Module1.SpreadFontSize = 6.0F
         Module1.SpreadFontBold = True

@@ -91,7 +91,7 @@ Partial Public Class MDIForm1
         TitleFontSize1 = 16
         TitleFontBold1 = True
         TitleFontItalic1 = False
-        TitleColor1 = QBColor(0)
+        TitleFontColor1 = QBColor(0)
         ' The Filen entries must be filled before this point because the four recent-file menu
         ' items take their text from them.
         ToolStripMenuItem7.Text = Filen(1)

@@ -29,7 +29,8 @@ Partial Module Module1
             Case Else
                 OpenTextFile(FileName, Delimiter, Skip, Filter)
         End Select
-        AddRecent(FileName)
+        ' The recent-file items reopen a file as tab-delimited text, so only plt and txt files join their list.
+        If Filter = 2 Or Filter = 3 Then AddRecent(FileName)
     End Sub
 
     ' Reads a delimited text file, leaving out its first Skip lines, into a new spreadsheet window.
@@ -54,8 +55,9 @@ Partial Module Module1
     End Sub
 
     ' Saves the active spreadsheet in the save dialog's type (1 flx, 2 plt, 3 txt, 4 csv, 5 xls, 6 xml, 7 pdf, 8 html,
-    ' 9 the type its extension names, plt if none), then retitles it and puts it on the recent-file list. PDF and HTML
-    ' are exports that can't be opened again: the window keeps its title and the list stays.
+    ' 9 the type its extension names, plt if none), then retitles it and, as a tab-delimited plt or txt file that the
+    ' recent-file items reopen, puts it on the recent-file list. PDF and HTML are exports that can't be opened again:
+    ' the window keeps its title.
     Public Sub SaveAs1(FileName As String, Filter As Short)
         Dim Sheet As Spread1 = Main, Grid1 = Sheet.Grid1, L = SheetRows(Grid1), r, c As Integer
         If Filter = 9 Then Filter = Math.Max(2, Array.IndexOf({".flx", ".plt", ".txt", ".csv", ".xls", ".xml", ".pdf", ".html"}, LCase(IO.Path.GetExtension(FileName))) + 1)
@@ -110,7 +112,7 @@ Partial Module Module1
                 Exit Sub
         End Select
         Sheet.Text = "Plot-" & FileName
-        AddRecent(FileName)
+        If Filter = 2 Or Filter = 3 Then AddRecent(FileName)
     End Sub
 
     ' The used block of a sheet (rows and columns from 1 to the last that holds text) as rows of cell texts.

@@ -19,7 +19,7 @@ Partial Module Module1
     Public Prec1, Cycles1 As Short
     Public GraphSize1 As String
     Public DisplayLabels1, Fieldlines1, Tickmarks1, SymbolSolid, AutoColor, AutoSymbol As Boolean
-    Public DefaultColor, FontColor1, AxesColor1, AxesTColor1, TitleColor1 As Integer
+    Public DefaultColor, FontColor1, AxesColor1, AxesTColor1 As Integer
     Public AxesFontColor1, AxesTFontColor1, TitleFontColor1 As Integer
     Public AxesFont1, AxesTFont1, TitleFont1, SpreadFont1 As String
     Public AxesFontSize1, AxesTFontSize1, TitleFontSize1, SpreadFontSize As Single

@@ -29,7 +29,7 @@ Partial Public Class Section1
             End If
             s = 1
             If UseBear Then s = IIf(UseEasting, Math.Sin(Bear(i) * Math.PI / 180), Math.Cos(Bear(i) * Math.PI / 180))
-            If UseBear And UseTrueDip Then s = Math.Sign(s)
+            If UseBear And UseTrueDip Then s = IIf(Math.Abs(s) < 0.000001, 0, Math.Sign(s))
             d = Incl(i) * Math.PI / 180
             Xe(i) = Xa(i) + Length(i) * Math.Cos(d) * s
             Ye(i) = ys + Length(i) * Math.Sin(d) * f * IIf(UseElev, -1, 1)

@@ -115,10 +115,10 @@ Public Class OptionsTests
     Public Sub RestoreAllSettingsResetsOnOK()
         UI.Run(Sub()
                    Dim M = UI.Fresh()
-                   SymbSize1 = 30 : SampleCol = 7 : ColSet1(3) = 1
+                   SymbSize1 = 30 : SampleCol = 7 : ColSet1(3) = 1 : TitleFontColor1 = &HFF
                    UI.Answer(DialogResult.OK)
                    M.RestoreAllSettingsToolStripMenuItem.PerformClick()
-                   Assert.Equal(12.0F, SymbSize1) : Assert.Equal(1S, SampleCol) : Assert.Equal(&HFF0000, ColSet1(3))
+                   Assert.Equal(12.0F, SymbSize1) : Assert.Equal(1S, SampleCol) : Assert.Equal(&HFF0000, ColSet1(3)) : Assert.Equal(0, TitleFontColor1)
                End Sub)
     End Sub
 

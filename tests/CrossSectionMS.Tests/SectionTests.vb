@@ -11,13 +11,15 @@ Public Class SectionTests
                End Sub)
     End Sub
 
-    ' Four holes: ID, name, symbol, colour code, X, Y, top, bottom, length, datum, bearing, inclination.
+    ' Four holes, DH4 in two intervals: ID, name, symbol, colour code, X, Y, top, bottom, length, datum, bearing, inclination.
     Private ReadOnly Holes() As String = {"ID #,Name,Symbol,Color,Easting,Northing,Top,Bottom,Length,Datum,Bearing,Incl",
         "DH1,Granite,1,3,1000,5000,0,100,100,350,0,90", "DH2,Basalt,1,13,1100,5020,0,80,80,340,90,60",
-        "DH3,Granite,1,3,1200,4990,0,120,120,360,270,45", "DH4,Basalt,1,13,1300,5010,0,50,50,330,0,90"}
+        "DH3,Granite,1,3,1200,4990,0,120,120,360,270,45", "DH4,Basalt,1,13,1300,5010,0,50,50,330,0,90",
+        "DH4,Basalt,1,13,1300,5010,50,100,50,330,0,90"}
 
-    ' Types the sheet, runs Plot > Cross Section and OK with the options: along easting, elevation, topographic scale, bearing.
-    Private Function Plot(East As Boolean, Elev As Boolean, Topo As Boolean, Bear As Boolean) As Section1
+    ' Types the sheet, runs Plot > Cross Section and OK with the options: along easting, then elevation, topographic
+    ' scale, bearing, true dip.
+    Private Function Plot(East As Boolean, ParamArray Checks() As Boolean) As Section1
         Dim M = UI.Fresh()
         Dim G = UI.ActiveGrid()
         G.Focus()
@@ -28,20 +30,7 @@ Public Class SectionTests
                 UI.Type(C(k) & "~")
             Next
         Next
-        Return OK(M, East, Elev, Topo, Bear)
-    End Function
-
-    Private Function OK(M As MDIForm1, East As Boolean, Elev As Boolean, Topo As Boolean, Bear As Boolean, Optional Map As Boolean = False) As Section1
-        Dim D = CrossSectionMS.My.MyProject.Forms.SectOpt1
-        If Map Then D.Show() Else M.CrossSectionToolStripMenuItem.PerformClick()
-        CType(D.Box(1), ComboBox).SelectedIndex = If(East, 0, 1)
-        Dim V = {Elev, Topo, Bear}
-        For i = 0 To 2
-            CType(D.Chk(i), CheckBox).Checked = V(i)
-        Next
-        D.cmdOK.PerformClick()
-        UI.Pump(200)
-        Return TryCast(M.ActiveMdiChild, Section1)
+        Return UI.PlotSection(M, East, False, Checks)
     End Function
 
     ' The hole labels shown on the chart.
@@ -74,14 +63,14 @@ Public Class SectionTests
     <Fact>
     Public Sub EastingDepthSectionDrawsEachHoleFromItsCollar()
         UI.Run(Sub()
-                   Dim F = Plot(True, False, False, False)
+                   Dim F = Plot(True)
                    Assert.Equal("Section-UNNAMED 1", F.Text)
                    Assert.Equal("DH1,DH2,DH3,DH4", Labels(F))
                    ' ends x 1000, 1140, 1284.85, 1300: section start 1000 - 30; no topography, so collars at depth 0
                    Line(F, 1, 130, 0, 170, 69.28)
                    Line(F, 2, 230, 0, 314.85, 84.85)
-                   ' 4 traces, 4 collar ticks each, ground line in 5 pieces
-                   Assert.Equal(25, F.DrawLine2.Lines.Count)
+                   ' 5 traces, 4 collar ticks a hole, ground line in 5 pieces
+                   Assert.Equal(26, F.DrawLine2.Lines.Count)
                    Assert.True(F.TChart1.Axes.Left.Inverted)
                    Assert.Equal(0, F.TChart1.Axes.Bottom.Minimum) : Assert.Equal(360, F.TChart1.Axes.Bottom.Maximum, 2)
                    Assert.Equal("Depth (m)", F.TChart1.Axes.Left.Title.Text)
@@ -102,6 +91,15 @@ Public Class SectionTests
                    Line(F, 1, 33, 340, 33, 270.72)
                    Assert.False(F.TChart1.Axes.Left.Inverted)
                    Assert.Equal("Elevation (m)", F.TChart1.Axes.Left.Title.Text)
+                   ' With true dip as well, it still drops straight down.
+                   F = Plot(False, True, True, True, True)
+                   Line(F, 1, 33, 340, 33, 270.72)
+                   ' Without bearing, every hole leans along the section: DH2 by 40 (80 at 60 degrees), DH3 by 84.85,
+                   ' so the section starts 8.49 before DH3's collar and DH2's collar is at 5020 - 4981.51.
+                   F = Plot(False, True, True, False)
+                   Line(F, 1, 38.49, 340, 78.49, 270.72)
+                   ' DH4's second interval goes on down from the first.
+                   Line(F, 4, 28.49, 280, 28.49, 230)
                End Sub)
     End Sub
 
@@ -116,7 +114,7 @@ Public Class SectionTests
                    GlobDatum = {0, 0, 0, 0} : GlobColor = {0, 1, 2, 3} : GlobName = {"", "", "", ""}
                    Module1.Color = New Integer(3) {}
                    PlotFile1 = False
-                   Dim F = OK(M, True, False, False, False, True)
+                   Dim F = UI.PlotSection(M, True, True)
                    Assert.Equal("C,A", Labels(F))
                    Line(F, 0, 33, 0, 33, 60)
                    Line(F, 1, 3, 0, 3, 30)
@@ -128,12 +126,12 @@ Public Class SectionTests
         UI.Run(Sub()
                    Dim M = UI.Fresh()
                    UI.Answer(DialogResult.OK)
-                   Assert.Null(OK(M, True, False, False, False))
+                   Assert.Null(UI.PlotSection(M, True, False))
                    Assert.Equal(0, Num)
                    M.ActiveMdiChild.Close()
                    UI.Pump()
                    UI.Answer(DialogResult.OK)
-                   OK(M, True, False, False, False)
+                   UI.PlotSection(M, True, False)
                    Assert.Empty(M.MdiChildren)
                End Sub)
     End Sub
@@ -141,7 +139,7 @@ Public Class SectionTests
     <Fact>
     Public Sub CloseAsksFirst()
         UI.Run(Sub()
-                   Dim F = Plot(True, False, True, False)
+                   Dim F = Plot(True, False, True)
                    UI.Answer(DialogResult.No)
                    F.CloseToolStripMenuItem.PerformClick()
                    UI.Pump()

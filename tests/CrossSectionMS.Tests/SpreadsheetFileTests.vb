@@ -45,7 +45,8 @@ Public Class SpreadsheetFileTests
                        Assert.Same(M.ActiveMdiChild, Module1.Main)
                        AssertSample(UI.ActiveGrid())
                    Next
-                   Assert.Equal({"s6.xml", "s5.xls", "s4.csv", "s3.txt"}, {M.ToolStripMenuItem7.Text, M.ToolStripMenuItem8.Text, M.ToolStripMenuItem9.Text, M.ToolStripMenuItem10.Text}.Select(Function(T) IO.Path.GetFileName(T)))
+                   ' Only the tab-delimited files, which the recent items reopen, are on the list.
+                   Assert.Equal({"s3.txt", "s2.plt", "", ""}, {M.ToolStripMenuItem7.Text, M.ToolStripMenuItem8.Text, M.ToolStripMenuItem9.Text, M.ToolStripMenuItem10.Text}.Select(Function(T) IO.Path.GetFileName(T)))
                    Assert.Equal(M.ToolStripMenuItem7.Text, Filen(1))
                End Sub)
     End Sub
@@ -77,7 +78,7 @@ Public Class SpreadsheetFileTests
                    Assert.Equal("DH-1,0.5,", IO.File.ReadAllLines(IO.Path.Combine(Tmp, "w9.csv"))(1))
                    Assert.StartsWith("%PDF", IO.File.ReadAllText(IO.Path.Combine(Tmp, "w7.pdf")))
                    Assert.Contains("<td>Cu %</td>", IO.File.ReadAllText(IO.Path.Combine(Tmp, "w8.html")))
-                   Assert.Equal(IO.Path.Combine(Tmp, "w9.csv"), Filen(1))
+                   Assert.Equal(IO.Path.Combine(Tmp, "w3.txt"), Filen(1))
                End Sub)
     End Sub
 
@@ -163,6 +164,10 @@ Public Class SpreadsheetFileTests
                        Assert.Equal({"Hole ID", "Easting", "Incl", "Cu %"}, {G.Cell(1, SampleCol).Text, G.Cell(1, XCol).Text, G.Cell(1, InclCol).Text, G.Cell(1, DataCol).Text})
                        Assert.True(Val(G.Cell(7, ZCol).Text) > 0 And Val(G.Cell(7, LengthCol).Text) > 0)
                    Next
+                   ' The demo section in elevation has each collar at its hole's top, 412.5 for DDH-01.
+                   M.ToolStripMenuItem4.PerformClick()
+                   Dim L = UI.PlotSection(M, True, False, True, True).DrawLine2.Lines(0)
+                   Assert.Equal(412.5, L.StartPos.Y, 3)
                End Sub)
     End Sub
 End Class

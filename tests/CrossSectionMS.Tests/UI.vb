@@ -134,6 +134,20 @@ Public Module UI
         Return MainWindow()
     End Function
 
+    ' Plot > Cross Section (or, FromMap, the map's picked holes) and OK in its options: along easting or northing,
+    ' then the check boxes from the first (elevation, topographic scale, use bearing, true dip); the section window.
+    Public Function PlotSection(M As MDIForm1, East As Boolean, FromMap As Boolean, ParamArray Checks() As Boolean) As Section1
+        Dim D = CrossSectionMS.My.MyProject.Forms.SectOpt1
+        If FromMap Then D.Show() Else M.CrossSectionToolStripMenuItem.PerformClick()
+        CType(D.Box(1), ComboBox).SelectedIndex = If(East, 0, 1)
+        For i = 0 To 3
+            CType(D.Chk(i), CheckBox).Checked = i < Checks.Length AndAlso Checks(i)
+        Next
+        D.cmdOK.PerformClick()
+        Pump(200)
+        Return TryCast(M.ActiveMdiChild, Section1)
+    End Function
+
     Public Sub ClearSettings()
         Try
             DeleteSetting("CrossSectionMS")
