@@ -575,6 +575,13 @@ ErrHandler:
         DeactivateLicense()
     End Sub
     Private Sub ToolStripMenuItem4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem4.Click
+        OpenDemo("drillhole2.plt")
+    End Sub
+    Private Sub ToolStripMenuItem5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem5.Click
+        OpenDemo("drillhole1.plt")
+    End Sub
+    ' Help > Demo Data: opens the demo file FileName of the data folder, the cross-section or the drill-hole plot one.
+    Private Sub OpenDemo(ByVal FileName As String)
         On Error GoTo ErrHandler
         ' The column map must be set before Open1 reads the sample file. TopCol and ZCol both
         ' point at column 7.
@@ -594,38 +601,13 @@ ErrHandler:
         DataCol = 13
         ' This uses the executable's folder rather than AppPath. Filter 2 is the plt type, read
         ' tab-delimited with Skip1 set to 0.
-        Filename1 = My.Application.Info.DirectoryPath & "\data\drillhole2.plt"
+        Filename1 = My.Application.Info.DirectoryPath & "\data\" & FileName
         Filter1 = 2
         Delimiter1 = vbTab
         Skip1 = 0
         Call Open1(Filename1, Delimiter1, Skip1, Filter1)
         Exit Sub
 ' A failed load ends here silently.
-ErrHandler:
-    End Sub
-    Private Sub ToolStripMenuItem5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem5.Click
-        On Error GoTo ErrHandler
-        ' Same column map as the cross-section demo; the drill-hole file is for the map.
-        SampleCol = 1
-        NameCol = 2
-        SymbolCol = 3
-        ColorCol = 4
-        XCol = 5
-        YCol = 6
-        TopCol = 7
-        BottCol = 8
-        ZCol = 7
-        LengthCol = 9
-        DatumCol = 10
-        BearCol = 11
-        InclCol = 12
-        DataCol = 13
-        Filename1 = My.Application.Info.DirectoryPath & "\data\drillhole1.plt"
-        Filter1 = 2
-        Delimiter1 = vbTab
-        Skip1 = 0
-        Call Open1(Filename1, Delimiter1, Skip1, Filter1)
-        Exit Sub
 ErrHandler:
     End Sub
 End Class

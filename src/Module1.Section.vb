@@ -1,5 +1,5 @@
 Partial Module Module1
-    ' Section window inputs not declared elsewhere: screen aspect ratio (GetWidth1), colour codes read
+    ' Section window inputs: screen aspect ratio (GetWidth1), the number of colour codes read
     ' (GetColors loops 1..ncol) and the vertical scale code chosen in SectOpt1 ("/2" shrinks, "x2" stretches).
     Public aspratio As Single
     Public ncol As Integer

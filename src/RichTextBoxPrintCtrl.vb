@@ -1,6 +1,5 @@
-' A RichTextBox that prints: each line in the font, colour and indent of its first character. As in
-' the Windows rich edit box, a colour or font set with nothing selected applies to the text put in
-' next, and a carriage return starts a new line.
+' The symbol legend's text box. As in the Windows rich edit box, a colour or font set with nothing
+' selected applies to the text put in next, and a carriage return starts a new line.
 Public Class RichTextBoxPrintCtrl
     Inherits RichTextBox
     Private InColor As Color = Drawing.Color.Black, InFont As Font
@@ -39,16 +38,4 @@ Public Class RichTextBoxPrintCtrl
             [Select](S + value.Length, 0)
         End Set
     End Property
-
-    Public Sub Print(e As Printing.PrintPageEventArgs)
-        Dim Y As Single = e.MarginBounds.Top, P As Integer
-        For Each L As String In Lines
-            [Select](P, 1)
-            Using B As New SolidBrush(SelectionColor)
-                e.Graphics.DrawString(L, SelectionFont, B, e.MarginBounds.Left + SelectionIndent, Y)
-            End Using
-            Y += SelectionFont.GetHeight(e.Graphics)
-            P += L.Length + 1
-        Next
-    End Sub
 End Class

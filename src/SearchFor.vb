@@ -8,16 +8,10 @@ Public Class SearchFor
         Label1 = New Label With {.Text = "Find what:", .Location = New Point(10, 13), .AutoSize = True}
         Text1 = New TextBox With {.Location = New Point(80, 10), .Size = New Size(200, 20)}
         Check1 = New CheckBox With {.Text = "Whole cell only", .Location = New Point(80, 38), .AutoSize = True}
-        cmdFind = New Button With {.Text = "&Find Next", .Location = New Point(292, 8), .Size = New Size(80, 24)}
-        cmdClose = New Button With {.Text = "Close", .Location = New Point(292, 38), .Size = New Size(80, 24)}
-        Controls.AddRange({Label1, Text1, Check1, cmdFind, cmdClose})
-        AcceptButton = cmdFind
-        CancelButton = cmdClose
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
-        ClientSize = New Size(384, 72)
+        cmdFind = New Button With {.Text = "&Find Next"}
+        cmdClose = New Button With {.Text = "Close"}
+        Controls.AddRange({Label1, Text1, Check1})
+        OptButtons(Me, 2, 2, cmdFind, cmdClose)
         Text = "Search"
     End Sub
 

@@ -203,7 +203,6 @@ Partial Class Section1
             ' The newest symbol is flagged inactive before the count drops, then the trim below
             ' removes its slot from every symbol array.
             SymbolActive(SymbolCount) = False
-            RedoSymbol = Array.ConvertAll(SymbolLists(), Function(A) A.GetValue(SymbolCount))
             SymbolCount = SymbolCount - 1
             UndoIndex = UndoIndex - 1
             ReDim Preserve SymbolXPix(SymbolCount)
@@ -425,8 +424,8 @@ DeleteTrap:
         FontDialog1.ShowColor = True
         If FontDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then CancelSelect = -1
 
-        ' Cancellation is read from CancelSelect, not from the ShowDialog result, and the flag is
-        ' reset to 0 so the next dialog starts clear.
+        ' A dialog closed without OK sets CancelSelect, and the flag is reset to 0 so the next dialog
+        ' starts clear.
         If CancelSelect = -1 Then
             CancelSelect = 0
             Exit Sub
@@ -559,12 +558,7 @@ ColorTrapU:
         End If
         AnnotCallout.Active = False
         AxesColor = PenColor
-        AxesTFont1 = FontDialog1.Font.Name
-        AxesTFontSize1 = FontDialog1.Font.Size
-        AxesTFontItalic1 = FontDialog1.Font.Italic
-        AxesTFontBold1 = FontDialog1.Font.Bold
-        AxesTFontUnderline1 = FontDialog1.Font.Underline
-        AxesTFontStrikeOut1 = FontDialog1.Font.Strikeout
+        TakeFont(AxesTFont1, AxesTFontSize1, AxesTFontItalic1, AxesTFontBold1, AxesTFontUnderline1, AxesTFontStrikeOut1)
         ' The axes colour is stored as an OLE colour integer, not as a Color.
         AxesTFontColor1 = ColorTranslator.ToOle(AxesColor)
         ' The axes are rebuilt only after all the font fields are set, so the new font is applied

@@ -175,7 +175,6 @@ Partial Public Class Section1
 			GetSectData()
 			GetPlotType()
 		End If
-		If SectionSkip1 > 0 Then HolWidth = SectionSkip1
 		If bUncert Then
 			PlotSectionElev()
 		Else

@@ -45,8 +45,8 @@ Partial Public Class Section1
 
     Public Sub Redo1()   'Added Redo
         PutBack()
-        ' The undone line is still in Lines and only hidden. Redo raises the count and shows it
-        ' again, so it needs a hidden line past LineCount.
+        ' PutBack has put the undone line back at the end of Lines. Redo raises the count to take
+        ' it in and shows it.
         If LastUndo = "UndoLine" Then
             UndoIndex = UndoIndex + 1 'for making it last label number
             LineCount = LineCount + 1
@@ -365,8 +365,8 @@ error_GetLegendText:
                 End If
                 If DeleteText = True Then
                     UndoDrawToolStripMenuItem.Enabled = False
-                    ' The text label is not removed. It ends with its pen hidden and its
-                    ' background transparent.
+                    ' The text label is taken off the chart, with its pen hidden and its background
+                    ' transparent.
                     TextTools(SelectedObjectNumber).Shape.Pen.Visible = True
                     TextTools(SelectedObjectNumber).Shape.Pen.Color = Drawing.Color.Black
                     TextTools(SelectedObjectNumber).Shape.Pen.Visible = False

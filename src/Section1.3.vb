@@ -125,8 +125,7 @@ Partial Public Class Section1
     Public Sub InitVariablesSect()
         SortedYet1 = False
         GlobTextDepth3 = Val(GlobDatum2)
-        ' Fills slots 0 to 15, so RectColor and RectTransp must already hold at least 16 entries
-        ' or this raises an error.
+        ' RectColor and RectTransp are sized to slots 0 to 15, then filled.
         ReDim RectColor(15), RectTransp(15)
         For DepCount As Integer = 0 To 15
             RectColor(DepCount) = System.Drawing.Color.Blue
@@ -283,7 +282,7 @@ Partial Public Class Section1
             ' Point 1 gets no entry here and keeps its original coordinate as the start of the
             ' section.
             ReDim Preserve NewElevX3(NumSets), NewElevY3(NumSets)
-        Eastings = AnnotateY
+            Eastings = AnnotateY
             ' Each call reads the unchanged coordinates of points i-1 and i. For this reason the
             ' results go into the X3/Y3 arrays and are copied back only after every pair is done.
             For i = 2 To NumSets

@@ -253,9 +253,10 @@ Out1:
         BoxDraw1()
     End Sub
     ''' <summary>
-    ''' This is the same options dialog as the box button, but on accept it starts line drawing.
+    ''' This is the same options dialog as the box button, but on accept it starts line drawing, or
+    ''' ellipse drawing for the Ellipse button.
     ''' </summary>
-    Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click, LineDrawToolStripMenuItem.Click
+    Private Sub ToolStripButton5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton5.Click, LineDrawToolStripMenuItem.Click, ToolStripButton9.Click
         LineWidth1 = BoxLineWidth1
         BoxOptions1.ShowDialog()
         If Cancel1 = -1 Then
@@ -264,7 +265,11 @@ Out1:
         End If
         BoxLineWidth1 = LineWidth1
         BoxOther12 = LineStyle1
-        LineDraw1()
+        If sender Is ToolStripButton9 Then
+            Ellipse1()
+        Else
+            LineDraw1()
+        End If
     End Sub
     ''' <summary>
     ''' The font is chosen before the label is inserted, so the new text uses it.

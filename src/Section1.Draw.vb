@@ -1,20 +1,7 @@
-' Section window drawing tools: the items with no routine of their own, the Delete key's choice of text,
-' and what Redo puts back after Undo1.
+' Section window drawing tools: draw and diagram colours, Delete All, the pointer's choice of text for the
+' Delete key, dropping deleted drawings from the lists, and what Redo puts back after Undo1.
 Partial Public Class Section1
-    Private RedoLine As Steema.TeeChart.Tools.DrawLineItem, RedoKind As String, RedoFill As Drawing2D.HatchStyle, RedoSymbol() As Object
-
-    ' Toolbar Ellipse (Ellipse1 had no caller): options first, as the other shape buttons.
-    Private Sub ToolStripButton9_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripButton9.Click
-        LineWidth1 = BoxLineWidth1
-        BoxOptions1.ShowDialog()
-        If Cancel1 = -1 Then
-            Cancel1 = 0
-            Exit Sub
-        End If
-        BoxLineWidth1 = LineWidth1
-        BoxOther12 = LineStyle1
-        Ellipse1()
-    End Sub
+    Private RedoLine As Steema.TeeChart.Tools.DrawLineItem, RedoKind As String, RedoFill As Drawing2D.HatchStyle
 
     Private Sub DrawColorToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DrawColorToolStripMenuItem.Click
         Color1()
@@ -27,11 +14,6 @@ Partial Public Class Section1
 
     Private Sub DeleteAllToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DeleteAllToolStripMenuItem.Click, ToolStripButton11.Click
         DeleteAll()
-    End Sub
-
-    ' The Undo and Redo buttons follow their menu items, which Undo1 and Redo1 enable and disable.
-    Private Sub UndoRedo_EnabledChanged(ByVal sender As Object, ByVal e As EventArgs) Handles UndoDrawToolStripMenuItem.EnabledChanged, ToolStripMenuItem11.EnabledChanged
-        ToolStripButton2.Enabled = UndoDrawToolStripMenuItem.Enabled : ToolStripButton10.Enabled = ToolStripMenuItem11.Enabled
     End Sub
 
     ' In pointer mode a click picks the text under it for the Delete key (a line picks itself through DrawLine1).
@@ -69,13 +51,7 @@ Partial Public Class Section1
         TextCount = n
     End Sub
 
-    ' The symbol lists in the order Undo1 trims them.
-    Function SymbolLists() As Array()
-        Return New Array() {SymbolXPix, SymbolYPix, SymbolX, SymbolY, SymbolCodes, SymbolSizes, SymbolColors, SymbolFonts, SymbolUnderline, SymbolItalic, SymbolBold, SymbolActive, SymbolStrikes}
-    End Function
-
-    ' Redo1 shows the last undone line or text again: it goes back on the chart and into the lists Undo1 trimmed
-    ' (a symbol, which Redo1 has no branch for, is put back here whole).
+    ' Redo1 shows the last undone line or text again: it goes back on the chart and into the lists Undo1 trimmed.
     Sub PutBack()
         Dim n As Integer
         If LastUndo = "UndoLine" Then
@@ -95,17 +71,7 @@ Partial Public Class Section1
                 TextBold(n) = .Bold : TextItalic(n) = .Italic : TextUnderline(n) = .Underline : TextActive(n) = True
             End With
             TextLeft(n) = TextTools(n).Left : TextTop(n) = TextTools(n).Top
-            TextX(n) = Points1.XScreenToValue(TextLeft(n)) : TextY(n) = Points1.YScreenToValue(TextTop(n))
-        ElseIf LastUndo = "UndoSymbol" Then
-            n = SymbolCount + 1
-            ReDim Preserve SymbolXPix(n), SymbolYPix(n), SymbolX(n), SymbolY(n), SymbolCodes(n), SymbolSizes(n), SymbolColors(n), SymbolFonts(n), SymbolUnderline(n), SymbolItalic(n), SymbolBold(n), SymbolActive(n), SymbolStrikes(n)
-            For k As Integer = 0 To 12
-                SymbolLists()(k).SetValue(RedoSymbol(k), n)
-            Next
-            SymbolActive(n) = True : SymbolCount = n : UndoIndex = UndoIndex + 1
-            ReDim Preserve UndoList(UndoIndex)
-            UndoList(UndoIndex) = "UndoSymbol"
-            TChart1.Refresh()
+            TextX(n) = Points1.XScreenToValue(TextLeft(n)) : TextY(n) = Points1.YScreenToValue(TextTop(n) + TextTools(n).Height / 2)
         Else
             Exit Sub
         End If

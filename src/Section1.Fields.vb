@@ -1,4 +1,4 @@
-' Section1 fields whose declarations were lost, typed from their uses.
+' Section1 fields of the display, the plot routines, undo, the symbol legend and the drawing tools.
 Partial Public Class Section1
     ' Display and annotation state (Size_ChangedBU, InitVariables, GetPlotType, LogPlot)
     Private Annotation(), Annotation2(), CenterAnnotation() As Steema.TeeChart.Tools.RectangleTool

@@ -119,18 +119,10 @@ L0:
         PageSetupDialog1.ShowDialog(Me)
     End Sub
 
-    ' Print Preview; with no printer (the preview dialog then fails) the Letter page with 1-inch margins is shown in a plain window.
+    ' Print Preview.
     Private Sub ToolStripMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ToolStripMenuItem1.Click
         PrintPreviewDialog1.Document = PrintDocument1
-        If PrintDocument1.PrinterSettings.IsValid Then PrintPreviewDialog1.ShowDialog(Me) : Exit Sub
-        Dim Page As New Bitmap(850, 1100), F As New Form With {.Text = "Print Preview", .Size = New Size(600, 800), .ShowInTaskbar = False}
-        Using G As Graphics = Graphics.FromImage(Page)
-            G.Clear(Drawing.Color.White)
-            PrintDocument1_PrintPage(PrintDocument1, New Printing.PrintPageEventArgs(G, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), PrintDocument1.DefaultPageSettings))
-        End Using
-        F.Controls.Add(New PictureBox With {.Image = Page, .Dock = DockStyle.Fill, .SizeMode = PictureBoxSizeMode.Zoom, .BackColor = Drawing.Color.Gray})
-        F.ShowDialog(Me)
-        F.Dispose()
+        PrintPreviewDialog1.ShowDialog(Me)
     End Sub
 
     ' Help: Contents and the Rock Classification Wizard as the main window's Help does them.

@@ -1,4 +1,4 @@
-' Section1 routines the other files call but whose bodies were lost.
+' Section1: the section's plot data, title, hole labels and texts, the "+" button and the chart's size with the window.
 Partial Public Class Section1
     ' Turns what GetCoords and GetTopo produce into the inputs of CalcCoords, PlotSection and PlotSectionElev.
     ' Each point (sheet row or picked hole) is one entry; a new hole ID starts a trace at the collar, placed at

@@ -1,5 +1,5 @@
-' Section window, Options menu: the view and axes items that had no handler, and the inputs of
-' the symbol legend and of Resize Plots.
+' Section window, Options menu: border size, tick marks, grid, axes fonts, title and chart editor, and
+' the inputs of the symbol legend and of Resize Plot(s).
 Partial Public Class Section1
     ' Border sizes 2, 4 and 5, like items 5 and 7: the clicked item is ticked and its place is the size.
     Private Sub ToolStripMenuItem6_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem6.Click, ToolStripMenuItem8.Click, ToolStripMenuItem9.Click
@@ -27,14 +27,19 @@ Partial Public Class Section1
     Private Sub AxesLabelFontToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AxesLabelFontToolStripMenuItem.Click
         FontDialog1.ShowColor = False
         If FontDialog1.ShowDialog() = DialogResult.Cancel Then Exit Sub
-        AxesFont1 = FontDialog1.Font.Name
-        AxesFontSize1 = FontDialog1.Font.Size
-        AxesFontItalic1 = FontDialog1.Font.Italic
-        AxesFontBold1 = FontDialog1.Font.Bold
-        AxesFontUnderline1 = FontDialog1.Font.Underline
-        AxesFontStrikeOut1 = FontDialog1.Font.Strikeout
+        TakeFont(AxesFont1, AxesFontSize1, AxesFontItalic1, AxesFontBold1, AxesFontUnderline1, AxesFontStrikeOut1)
         InitXY()
         Size_ChangedBU()
+    End Sub
+
+    ' The font chosen in FontDialog1 into one set of axes font settings (the titles' or the numbers').
+    Sub TakeFont(ByRef Name As String, ByRef Size As Single, ByRef Italic As Boolean, ByRef Bold As Boolean, ByRef Underline As Boolean, ByRef StrikeOut As Boolean)
+        Name = FontDialog1.Font.Name
+        Size = FontDialog1.Font.Size
+        Italic = FontDialog1.Font.Italic
+        Bold = FontDialog1.Font.Bold
+        Underline = FontDialog1.Font.Underline
+        StrikeOut = FontDialog1.Font.Strikeout
     End Sub
 
     Private Sub SetTitleToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SetTitleToolStripMenuItem.Click

@@ -9,16 +9,10 @@ Public Class Sort1
         Combo1 = New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList, .Location = New Point(70, 10), .Size = New Size(200, 21)}
         Option1 = New RadioButton With {.Text = "Ascending", .Location = New Point(70, 40), .AutoSize = True, .Checked = True}
         Option2 = New RadioButton With {.Text = "Descending", .Location = New Point(170, 40), .AutoSize = True}
-        cmdOK = New Button With {.Text = "OK", .Location = New Point(282, 8), .Size = New Size(80, 24)}
-        cmdCancel = New Button With {.Text = "Cancel", .Location = New Point(282, 38), .Size = New Size(80, 24)}
-        Controls.AddRange({Label1, Combo1, Option1, Option2, cmdOK, cmdCancel})
-        AcceptButton = cmdOK
-        CancelButton = cmdCancel
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
-        ClientSize = New Size(374, 72)
+        cmdOK = New Button With {.Text = "OK"}
+        cmdCancel = New Button With {.Text = "Cancel"}
+        Controls.AddRange({Label1, Combo1, Option1, Option2})
+        OptButtons(Me, 2, 2, cmdOK, cmdCancel)
         Text = "Sort"
     End Sub
 

@@ -27,10 +27,4 @@ Public Class Spread1
         MDIForm1.ToolStripStatusLabel3.Text = e.Row
         MDIForm1.ToolStripStatusLabel5.Text = e.Col
     End Sub
-
-    Private Sub Grid1_CellChange(sender As Object, e As FlexCell.Grid.CellChangeEventArgs) Handles Grid1.CellChange
-        UndoRow1 = e.Row
-        UndoCol1 = e.Col
-        UndoText1 = e.OldText
-    End Sub
 End Class

@@ -6,17 +6,10 @@ Public Class WindowList1
 
     Private Sub InitializeComponent()
         List1 = New ListBox With {.Location = New Point(10, 10), .Size = New Size(260, 160), .IntegralHeight = False}
-        cmdOK = New Button With {.Text = "OK", .Location = New Point(282, 10), .Size = New Size(80, 24)}
-        cmdCancel = New Button With {.Text = "Cancel", .Location = New Point(282, 40), .Size = New Size(80, 24), .DialogResult = DialogResult.Cancel}
-        Controls.AddRange({List1, cmdOK, cmdCancel})
-        AcceptButton = cmdOK
-        CancelButton = cmdCancel
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
-        ClientSize = New Size(374, 180)
+        cmdOK = New Button With {.Text = "OK"}
+        cmdCancel = New Button With {.Text = "Cancel", .DialogResult = DialogResult.Cancel}
+        Controls.Add(List1)
+        OptButtons(Me, 6, 2, cmdOK, cmdCancel)
         Text = "Windows"
     End Sub
 

@@ -11,16 +11,6 @@ Partial Public Class Grid
         End Sub
     End Class
 
-    Public Class CellChangeEventArgs
-        Inherits EventArgs
-        Public ReadOnly Property Row As Integer
-        Public ReadOnly Property Col As Integer
-        Public ReadOnly Property OldText As String
-        Public Sub New(r As Integer, c As Integer, old As String)
-            Row = r : Col = c : OldText = old
-        End Sub
-    End Class
-
     Private Class VBar
         Inherits VScrollBar
         Public Sub New()
@@ -41,7 +31,6 @@ Partial Public Class Grid
     End Class
 
     Public Event RowColChange(sender As Object, e As RowColChangeEventArgs)
-    Public Event CellChange(sender As Object, e As CellChangeEventArgs)
 
     Private Data As New Dictionary(Of Long, CellData)
     Private widths As New Dictionary(Of Integer, Integer)
@@ -430,11 +419,7 @@ Partial Public Class Grid
     Private Sub EndEdit(commit As Boolean)
         If Not editing Then Return
         editing = False
-        Dim old = GetText(curR, curC)
-        If commit AndAlso edText <> old Then
-            Store(curR, curC, edText, Nothing)
-            RaiseEvent CellChange(Me, New CellChangeEventArgs(curR, curC, old))
-        End If
+        If commit AndAlso edText <> GetText(curR, curC) Then Store(curR, curC, edText, Nothing)
         Invalidate()
     End Sub
 

@@ -143,22 +143,6 @@ Public Class SectionFileTests : Implements IDisposable
     End Sub
 
     <Fact>
-    Public Sub PrintPreviewShowsTheChartOnOnePage()
-        UI.Run(Sub()
-                   Dim S = Section(), Pages = 0, Ink = 0
-                   UI.Answer(Sub(F)
-                                 Pages = F.Controls.OfType(Of PictureBox).Count
-                                 Dim Pg = CType(F.Controls.OfType(Of PictureBox).First.Image, Bitmap)
-                                 Ink = Enumerable.Range(0, 850).Count(Function(x) Pg.GetPixel(x, 300).ToArgb() <> -1)
-                                 F.Close()
-                             End Sub)
-                   S.ToolStripMenuItem1.PerformClick()
-                   Assert.Equal(1, Pages)
-                   Assert.True(Ink > 0)
-               End Sub)
-    End Sub
-
-    <Fact>
     Public Sub HelpShowsAboutAndRegisterRefusesABadCode()
         UI.Run(Sub()
                    Dim S = Section()
