@@ -22,10 +22,20 @@ Public Class DefCols
     End Sub
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
-        SampleCol = Val(Box(0).Text) : NameCol = Val(Box(1).Text) : SymbolCol = Val(Box(2).Text) : ColorCol = Val(Box(3).Text)
-        XCol = Val(Box(4).Text) : YCol = Val(Box(5).Text) : ZCol = Val(Box(6).Text) : TopCol = Val(Box(7).Text)
-        BottCol = Val(Box(8).Text) : LengthCol = Val(Box(9).Text) : DatumCol = Val(Box(10).Text)
-        BearCol = Val(Box(11).Text) : InclCol = Val(Box(12).Text) : DataCol = Val(Box(13).Text)
+        SampleCol = Val(Box(0).Text)
+        NameCol = Val(Box(1).Text)
+        SymbolCol = Val(Box(2).Text)
+        ColorCol = Val(Box(3).Text)
+        XCol = Val(Box(4).Text)
+        YCol = Val(Box(5).Text)
+        ZCol = Val(Box(6).Text)
+        TopCol = Val(Box(7).Text)
+        BottCol = Val(Box(8).Text)
+        LengthCol = Val(Box(9).Text)
+        DatumCol = Val(Box(10).Text)
+        BearCol = Val(Box(11).Text)
+        InclCol = Val(Box(12).Text)
+        DataCol = Val(Box(13).Text)
         Close()
     End Sub
 

@@ -32,7 +32,8 @@ Public Class Font2
         If C.SelectedIndex < 0 Then C.SelectedItem = FontFamily.GenericSansSerif.Name
         CType(Box(1), NumericUpDown).Value = Math.Max(4, Math.Min(200, CInt(NewSymbolFont.Size)))
         CType(Box(2), NumericUpDown).Value = Math.Max(-360, Math.Min(360, CInt(GlobStrike)))
-        Code = Math.Max(32, Math.Min(255, CInt(SelSymbol))) : Clr = NewSymbolColor
+        Code = Math.Max(32, Math.Min(255, CInt(SelSymbol)))
+        Clr = NewSymbolColor
     End Sub
 
     ' The characters 32-255 of the chosen font, 16 to a row, the chosen one shaded.
@@ -52,13 +53,18 @@ Public Class Font2
 
     Private Sub cmdColor_Click(sender As Object, e As EventArgs) Handles cmdColor.Click
         Using D As New ColorDialog With {.Color = Clr}
-            If D.ShowDialog() = DialogResult.OK Then Clr = D.Color : Chars.Invalidate()
+            If D.ShowDialog() = DialogResult.OK Then
+                Clr = D.Color
+                Chars.Invalidate()
+            End If
         End Using
     End Sub
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
         NewSymbolFont = New Font(CStr(CType(Box(0), ComboBox).SelectedItem), BoxValue(Box(1)), FontStyle.Regular, GraphicsUnit.Pixel)
-        SelSymbol = Code : NewSymbolColor = Clr : GlobStrike = BoxValue(Box(2))
+        SelSymbol = Code
+        NewSymbolColor = Clr
+        GlobStrike = BoxValue(Box(2))
         Cancel1 = 0
         Close()
     End Sub

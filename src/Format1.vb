@@ -3,7 +3,10 @@
 Public Class Format1
     Inherits Form
     Friend Box(3), Chk(3) As Control
-    Friend WithEvents cmdColor, cmdAxes, cmdAxesT, cmdTitle As New Button
+    Friend WithEvents cmdColor As New Button
+    Friend WithEvents cmdAxes As New Button
+    Friend WithEvents cmdAxesT As New Button
+    Friend WithEvents cmdTitle As New Button
     Friend WithEvents cmdOK As New Button With {.Text = "OK"}
     Friend WithEvents cmdCancel As New Button With {.Text = "Cancel"}
     Friend ColorDialog1 As New ColorDialog
@@ -35,7 +38,12 @@ Public Class Format1
     End Function
 
     Private Sub PutFont(F As Font, ByRef N As String, ByRef S As Single, ByRef B As Boolean, ByRef I As Boolean, ByRef U As Boolean, ByRef K As Boolean)
-        N = F.Name : S = F.SizeInPoints : B = F.Bold : I = F.Italic : U = F.Underline : K = F.Strikeout
+        N = F.Name
+        S = F.SizeInPoints
+        B = F.Bold
+        I = F.Italic
+        U = F.Underline
+        K = F.Strikeout
     End Sub
 
     Private Sub ShowSettings()
@@ -48,7 +56,10 @@ Public Class Format1
     End Sub
 
     Private Sub Format1_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Box(0).Text = Prec1 : Box(1).Text = GraphSize1 : Box(2).Text = SymbSize1 : Box(3).Text = BordSize1
+        Box(0).Text = Prec1
+        Box(1).Text = GraphSize1
+        Box(2).Text = SymbSize1
+        Box(3).Text = BordSize1
         CType(Chk(0), CheckBox).Checked = DisplayLabels1
         CType(Chk(1), CheckBox).Checked = Tickmarks1
         CType(Chk(2), CheckBox).Checked = Fieldlines1
@@ -57,7 +68,9 @@ Public Class Format1
         Fnt(1) = GetFont(AxesTFont1, AxesTFontSize1, AxesTFontBold1, AxesTFontItalic1, AxesTFontUnderline1, AxesTFontStrikeOut1)
         Fnt(2) = GetFont(TitleFont1, TitleFontSize1, TitleFontBold1, TitleFontItalic1, TitleFontUnderline1, TitleFontStrikeOut1)
         Fnt.CopyTo(Orig, 0)
-        FntCol(0) = AxesFontColor1 : FntCol(1) = AxesTFontColor1 : FntCol(2) = TitleFontColor1
+        FntCol(0) = AxesFontColor1
+        FntCol(1) = AxesTFontColor1
+        FntCol(2) = TitleFontColor1
         DefCol = DefaultColor
         ShowSettings()
     End Sub
@@ -79,7 +92,10 @@ Public Class Format1
     End Sub
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
-        Prec1 = Val(Box(0).Text) : GraphSize1 = Box(1).Text : SymbSize1 = Val(Box(2).Text) : BordSize1 = Val(Box(3).Text)
+        Prec1 = Val(Box(0).Text)
+        GraphSize1 = Box(1).Text
+        SymbSize1 = Val(Box(2).Text)
+        BordSize1 = Val(Box(3).Text)
         DisplayLabels1 = CType(Chk(0), CheckBox).Checked
         Tickmarks1 = CType(Chk(1), CheckBox).Checked
         Fieldlines1 = CType(Chk(2), CheckBox).Checked
@@ -88,7 +104,9 @@ Public Class Format1
         If Fnt(0) IsNot Orig(0) Then PutFont(Fnt(0), AxesFont1, AxesFontSize1, AxesFontBold1, AxesFontItalic1, AxesFontUnderline1, AxesFontStrikeOut1)
         If Fnt(1) IsNot Orig(1) Then PutFont(Fnt(1), AxesTFont1, AxesTFontSize1, AxesTFontBold1, AxesTFontItalic1, AxesTFontUnderline1, AxesTFontStrikeOut1)
         If Fnt(2) IsNot Orig(2) Then PutFont(Fnt(2), TitleFont1, TitleFontSize1, TitleFontBold1, TitleFontItalic1, TitleFontUnderline1, TitleFontStrikeOut1)
-        AxesFontColor1 = FntCol(0) : AxesTFontColor1 = FntCol(1) : TitleFontColor1 = FntCol(2)
+        AxesFontColor1 = FntCol(0)
+        AxesTFontColor1 = FntCol(1)
+        TitleFontColor1 = FntCol(2)
         DefaultColor = DefCol
         Close()
     End Sub

@@ -59,7 +59,10 @@ Partial Module Module1
     ' recent-file items reopen, puts it on the recent-file list. PDF and HTML are exports that can't be opened again:
     ' the window keeps its title.
     Public Sub SaveAs1(FileName As String, Filter As Short)
-        Dim Sheet As Spread1 = Main, Grid1 = Sheet.Grid1, L = SheetRows(Grid1), r, c As Integer
+        Dim Sheet As Spread1 = Main
+        Dim Grid1 = Sheet.Grid1
+        Dim L = SheetRows(Grid1)
+        Dim r, c As Integer
         If Filter = 9 Then Filter = Math.Max(2, Array.IndexOf({".flx", ".plt", ".txt", ".csv", ".xls", ".xml", ".pdf", ".html"}, LCase(IO.Path.GetExtension(FileName))) + 1)
         Select Case Filter
             Case 1
@@ -67,7 +70,8 @@ Partial Module Module1
             Case 2, 3, 4
                 IO.File.WriteAllLines(FileName, L.Select(Function(Cells) Join(Cells, If(Filter = 4, ",", vbTab))))
             Case 5
-                Dim Book As New NPOI.HSSF.UserModel.HSSFWorkbook, XSheet = Book.CreateSheet("Sheet1")
+                Dim Book As New NPOI.HSSF.UserModel.HSSFWorkbook
+                Dim XSheet = Book.CreateSheet("Sheet1")
                 For r = 0 To L.Count - 1
                     Dim XRow = XSheet.CreateRow(r)
                     For c = 0 To UBound(L(r))
@@ -78,7 +82,8 @@ Partial Module Module1
                     Book.Write(fs)
                 End Using
             Case 6
-                Dim Ds As New DataSet("Sheet"), T = Ds.Tables.Add("Row")
+                Dim Ds As New DataSet("Sheet")
+                Dim T = Ds.Tables.Add("Row")
                 For c = 1 To If(L.Count > 0, L(0).Length, 0)
                     T.Columns.Add("C" & c)
                 Next
@@ -88,7 +93,10 @@ Partial Module Module1
                 Ds.WriteXml(FileName)
             Case 7
                 If PdfSharp.Fonts.GlobalFontSettings.FontResolver Is Nothing Then PdfSharp.Fonts.GlobalFontSettings.FontResolver = New PdfSharp.Snippets.Font.FailsafeFontResolver
-                Dim Doc As New PdfSharp.Pdf.PdfDocument, Fnt As New PdfSharp.Drawing.XFont("Arial", 8), G As PdfSharp.Drawing.XGraphics = Nothing, x As Double
+                Dim Doc As New PdfSharp.Pdf.PdfDocument
+                Dim Fnt As New PdfSharp.Drawing.XFont("Arial", 8)
+                Dim G As PdfSharp.Drawing.XGraphics = Nothing
+                Dim x As Double
                 ' Pages are 50 rows each and at least A4 wide, wider when the columns need it.
                 Dim W = 60 + Enumerable.Range(1, If(L.Count > 0, L(0).Length, 0)).Sum(Function(k) Grid1.Column(k).Width * 0.75)
                 For r = 0 To Math.Max(L.Count, 1) - 1
@@ -120,7 +128,10 @@ Partial Module Module1
         Dim L As New List(Of String()), r, c, lr, lc As Integer
         For r = 1 To Grid1.Rows - 1
             For c = 1 To Grid1.Cols - 1
-                If Grid1.Cell(r, c).Text <> "" Then lr = r : lc = Math.Max(lc, c)
+                If Grid1.Cell(r, c).Text <> "" Then
+                    lr = r
+                    lc = Math.Max(lc, c)
+                End If
             Next
         Next
         For r = 1 To lr

@@ -28,7 +28,10 @@ Partial Module Module1
             If j > 0 Then
                 If AutoColor Or AutoSymbol Then
                     k = Names.IndexOf(DataB(NameCol, j))
-                    If k < 0 Then Names.Add(DataB(NameCol, j)) : k = Names.Count - 1
+                    If k < 0 Then
+                        Names.Add(DataB(NameCol, j))
+                        k = Names.Count - 1
+                    End If
                     If AutoColor Then DataB(ColorCol, j) = k Mod 14 + 1
                     If AutoSymbol Then DataB(SymbolCol, j) = k Mod 14 + 1
                 End If
@@ -67,7 +70,8 @@ Partial Module Module1
                 D = -90
             End If
             L = Val(DataB(LengthCol, j))
-            B = B * Math.PI / 180 : D = D * Math.PI / 180
+            B = B * Math.PI / 180
+            D = D * Math.PI / 180
             EndX(j) = Min1(j) + L * Math.Cos(D) * Math.Sin(B)
             EndY(j) = Min2(j) + L * Math.Cos(D) * Math.Cos(B)
             EndZ(j) = Min3(j) - L * Math.Sin(D)
@@ -85,7 +89,9 @@ Partial Module Module1
                 c = c + 1
             Loop
             If c + 3 > .Cols Then .Cols = c + 3
-            .Cell(1, c).Text = "End X" : .Cell(1, c + 1).Text = "End Y" : .Cell(1, c + 2).Text = "End Z"
+            .Cell(1, c).Text = "End X"
+            .Cell(1, c + 1).Text = "End Y"
+            .Cell(1, c + 2).Text = "End Z"
             For j = 1 To Num
                 .Cell(j + 1, c).Text = Math.Round(EndX(j), Prec1)
                 .Cell(j + 1, c + 1).Text = Math.Round(EndY(j), Prec1)

@@ -19,7 +19,8 @@ Partial Module Module1
     Sub OptButtons(F As Form, Row As Integer, Cols As Integer, cmdOK As Button, cmdCancel As Button)
         F.ClientSize = New Size(Cols * 250, Row * 28 + 50)
         F.FormBorderStyle = FormBorderStyle.FixedDialog
-        F.MaximizeBox = False : F.MinimizeBox = False
+        F.MaximizeBox = False
+        F.MinimizeBox = False
         F.StartPosition = FormStartPosition.CenterScreen
         cmdCancel.SetBounds(F.ClientSize.Width - 90, Row * 28 + 14, 80, 26)
         F.Controls.Add(cmdCancel)

@@ -24,7 +24,9 @@ Public Class SectOpt1
     End Sub
 
     Private Sub SectOpt1_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Box(0).Text = Title11 : Box(3).Text = GlobDatum2 : Box(4).Text = IIf(GlobUnit1 = "", "m", GlobUnit1)
+        Box(0).Text = Title11
+        Box(3).Text = GlobDatum2
+        Box(4).Text = IIf(GlobUnit1 = "", "m", GlobUnit1)
         CType(Box(1), ComboBox).SelectedIndex = IIf(UseEasting, 0, 1)
         Box(2).Text = VertScale1
         Dim V() As Boolean = {UseElev, TopoScale1, UseBear, UseTrueDip, CalcTrueDistance, ChangeScale1, CorrIncl1}
@@ -38,10 +40,19 @@ Public Class SectOpt1
         For i = 0 To 6
             C(i) = CType(Chk(i), CheckBox).Checked
         Next
-        Title11 = Box(0).Text : UseEasting = CType(Box(1), ComboBox).SelectedIndex = 0 : VertScale1 = Box(2).Text
-        GlobDatum2 = Box(3).Text : GlobUnit1 = Box(4).Text
-        UseElev = C(0) : bUncert = C(0) : TopoScale1 = C(1) : UseBear = C(2) : UseTrueDip = C(3)
-        CalcTrueDistance = C(4) : ChangeScale1 = C(5) : CorrIncl1 = C(6)
+        Title11 = Box(0).Text
+        UseEasting = CType(Box(1), ComboBox).SelectedIndex = 0
+        VertScale1 = Box(2).Text
+        GlobDatum2 = Box(3).Text
+        GlobUnit1 = Box(4).Text
+        UseElev = C(0)
+        bUncert = C(0)
+        TopoScale1 = C(1)
+        UseBear = C(2)
+        UseTrueDip = C(3)
+        CalcTrueDistance = C(4)
+        ChangeScale1 = C(5)
+        CorrIncl1 = C(6)
         If PlotFile1 Then
             If Main Is Nothing Then
                 MsgBox("Open a spreadsheet with the holes first.", MsgBoxStyle.Exclamation, "Cross Section")

@@ -134,7 +134,9 @@ Partial Class Section1
             ' Lines.Item is zero-based while LineCount is a count, so LineCount - 1 picks the
             ' newest line; with 3 lines this deletes Item(2) and leaves LineCount at 2.
             DrawLine1.Selected = DrawLine1.Lines.Item(LineCount - 1)
-            RedoLine = DrawLine1.Selected : RedoKind = LineTypes(LineCount) : RedoFill = LineHatchStyles(LineCount)
+            RedoLine = DrawLine1.Selected
+            RedoKind = LineTypes(LineCount)
+            RedoFill = LineHatchStyles(LineCount)
             DrawLine1.DeleteSelected()
 
 
@@ -401,7 +403,8 @@ GetTrap:
         FreeDraw = False
         DrawLine7.Active = False
         DrawCount = 0
-        UndoIndex = 0 : UndoDrawToolStripMenuItem.Enabled = False
+        UndoIndex = 0
+        UndoDrawToolStripMenuItem.Enabled = False
         Exit Sub
 DeleteTrap:
     End Sub
@@ -473,7 +476,8 @@ SymbolTrapU:
 
     Public Sub PenDraw1()
         UnDoStatus()
-        EditMode = True : DrawLine1.EnableSelect = True
+        EditMode = True
+        DrawLine1.EnableSelect = True
     End Sub
 
     Public Sub Color1()

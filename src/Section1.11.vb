@@ -167,9 +167,15 @@ Partial Public Class Section1
 				Next
 			End If
 		End If
-		If Not AutosizeMap Then TChart1.Width = XplotSizeB : TChart1.Height = YplotSizeB
+		If Not AutosizeMap Then
+			TChart1.Width = XplotSizeB
+			TChart1.Height = YplotSizeB
+		End If
 		KeepPlotSize()
-		If ReducOFlag Then TChart1.Width = TChart1.Width * ReducX : TChart1.Height = TChart1.Height * ReducY
+		If ReducOFlag Then
+			TChart1.Width = TChart1.Width * ReducX
+			TChart1.Height = TChart1.Height * ReducY
+		End If
 		If TrueCoordRead And VertScale1 <> "/1" Then
 			VertScale1 = "/1"
 			GetSectData()

@@ -130,8 +130,14 @@ Partial Public Class Section1
             TemplateColors(z) = ColorTranslator.FromHtml(HLine(3))
         Loop
         TotalLevels1 = z
-        TemplateNumLines = z : ReDim TemplateX1(z), TemplateY1(z), TemplateX2(z), TemplateY2(z)
-        For z = 1 To TemplateNumLines : TemplateX1(z) = Points1.Chart.Axes.Bottom.Minimum : TemplateX2(z) = Points1.Chart.Axes.Bottom.Maximum : TemplateY1(z) = TemplateTop(z) : TemplateY2(z) = TemplateTop(z) : Next
+        TemplateNumLines = z
+        ReDim TemplateX1(z), TemplateY1(z), TemplateX2(z), TemplateY2(z)
+        For z = 1 To TemplateNumLines
+            TemplateX1(z) = Points1.Chart.Axes.Bottom.Minimum
+            TemplateX2(z) = Points1.Chart.Axes.Bottom.Maximum
+            TemplateY1(z) = TemplateTop(z)
+            TemplateY2(z) = TemplateTop(z)
+        Next
         srSource.Close()
         fsSource.Close()
         PlotTemplate()

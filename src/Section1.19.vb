@@ -56,8 +56,14 @@ Partial Public Class Section1
         SetFontPlanP = False
         SetFontPlanL = False
         GlobStrikeColor = StrikePatClr
-        SymbolTextMode = True : SelectedSymbol = StrikePat : FontStrike1 = StrikeVal : FontSize1 = GlobStrikeFont
-        FontName1 = FontFamily.GenericSansSerif.Name : FontBold1 = False : FontItalic1 = False : FontUnderline1 = False
+        SymbolTextMode = True
+        SelectedSymbol = StrikePat
+        FontStrike1 = StrikeVal
+        FontSize1 = GlobStrikeFont
+        FontName1 = FontFamily.GenericSansSerif.Name
+        FontBold1 = False
+        FontItalic1 = False
+        FontUnderline1 = False
 Error1:
     End Sub
 

@@ -538,7 +538,17 @@ Partial Public Class Section1
         DrawLineOn = False
         DrawLine1.EnableDraw = False
         DrawLine7.Active = False
-        LineMode = False : BoxDraw = False : FilledBoxDraw = False : EllipseDraw = False : FilledEllipseDraw = False : RectangleMode = False : EllipseMode = False : TextMode = False : SymbolTextMode = False : EditMode = False : DrawLine1.EnableSelect = False
+        LineMode = False
+        BoxDraw = False
+        FilledBoxDraw = False
+        EllipseDraw = False
+        FilledEllipseDraw = False
+        RectangleMode = False
+        EllipseMode = False
+        TextMode = False
+        SymbolTextMode = False
+        EditMode = False
+        DrawLine1.EnableSelect = False
     End Sub
 
     Sub GetColors()

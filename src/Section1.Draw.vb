@@ -19,11 +19,17 @@ Partial Public Class Section1
     ' In pointer mode a click picks the text under it for the Delete key (a line picks itself through DrawLine1).
     Private Sub PickText(ByVal sender As Object, ByVal e As MouseEventArgs) Handles TChart1.MouseDown
         If Not EditMode Then Exit Sub
-        DeleteText = False : DeleteLine = False : DrawLine1.Selected = Nothing
+        DeleteText = False
+        DeleteLine = False
+        DrawLine1.Selected = Nothing
         For i As Integer = 1 To TextCount
             Dim Hit As Boolean = Not DeleteText AndAlso TextTools(i).Active AndAlso TextTools(i).Bounds.Contains(e.Location)
-            TextTools(i).Shape.Transparent = Not Hit : TextTools(i).Shape.Pen.Visible = Hit
-            If Hit Then DeleteText = True : SelectedObjectNumber = i
+            TextTools(i).Shape.Transparent = Not Hit
+            TextTools(i).Shape.Pen.Visible = Hit
+            If Hit Then
+                DeleteText = True
+                SelectedObjectNumber = i
+            End If
         Next
     End Sub
 
@@ -57,21 +63,37 @@ Partial Public Class Section1
         If LastUndo = "UndoLine" Then
             n = LineCount + 1
             Dim L As New Steema.TeeChart.Tools.DrawLineItem(DrawLine1)
-            L.Style = RedoLine.Style : L.StartPos = RedoLine.StartPos : L.EndPos = RedoLine.EndPos
-            L.Pen.Color = RedoLine.Pen.Color : L.Pen.Width = RedoLine.Pen.Width : L.Pen.Style = RedoLine.Pen.Style
+            L.Style = RedoLine.Style
+            L.StartPos = RedoLine.StartPos
+            L.EndPos = RedoLine.EndPos
+            L.Pen.Color = RedoLine.Pen.Color
+            L.Pen.Width = RedoLine.Pen.Width
+            L.Pen.Style = RedoLine.Pen.Style
             ReDim Preserve LineTypes(n), LineHatchStyles(n), LineColors(n), LineWidths(n), LineDashStyles(n), LineActive(n)
-            LineTypes(n) = RedoKind : LineHatchStyles(n) = RedoFill : LineColors(n) = L.Pen.Color
-            LineWidths(n) = L.Pen.Width : LineDashStyles(n) = L.Pen.Style : LineActive(n) = True
+            LineTypes(n) = RedoKind
+            LineHatchStyles(n) = RedoFill
+            LineColors(n) = L.Pen.Color
+            LineWidths(n) = L.Pen.Width
+            LineDashStyles(n) = L.Pen.Style
+            LineActive(n) = True
         ElseIf LastUndo = "UndoText" Then
             n = TextCount + 1
             TChart1.Tools.Add(TextTools(n))
             ReDim Preserve TextStrings(n), TextColors(n), TextFonts(n), TextSizes(n), TextBold(n), TextItalic(n), TextUnderline(n), TextLeft(n), TextTop(n), TextX(n), TextY(n), TextActive(n)
             With TextTools(n).Shape.Font
-                TextStrings(n) = TextTools(n).Text : TextColors(n) = .Color : TextFonts(n) = .Name : TextSizes(n) = .Size
-                TextBold(n) = .Bold : TextItalic(n) = .Italic : TextUnderline(n) = .Underline : TextActive(n) = True
+                TextStrings(n) = TextTools(n).Text
+                TextColors(n) = .Color
+                TextFonts(n) = .Name
+                TextSizes(n) = .Size
+                TextBold(n) = .Bold
+                TextItalic(n) = .Italic
+                TextUnderline(n) = .Underline
+                TextActive(n) = True
             End With
-            TextLeft(n) = TextTools(n).Left : TextTop(n) = TextTools(n).Top
-            TextX(n) = Points1.XScreenToValue(TextLeft(n)) : TextY(n) = Points1.YScreenToValue(TextTop(n) + TextTools(n).Height / 2)
+            TextLeft(n) = TextTools(n).Left
+            TextTop(n) = TextTools(n).Top
+            TextX(n) = Points1.XScreenToValue(TextLeft(n))
+            TextY(n) = Points1.YScreenToValue(TextTop(n) + TextTools(n).Height / 2)
         Else
             Exit Sub
         End If

@@ -4,13 +4,20 @@ Partial Public Class Section1
     ' Save Section: what is drawn (DrawLine1's lines, the text tools, the symbols) into the arrays SaveSection writes.
     Sub FillSection()
         Dim i As Integer
-        Nolines = DrawLine1.Lines.Count : NoText = TextCount : Nosymb = SymbolCount
+        Nolines = DrawLine1.Lines.Count
+        NoText = TextCount
+        Nosymb = SymbolCount
         ReDim Xlinea(Nolines), Ylinea(Nolines), Xlineb(Nolines), Ylineb(Nolines), Linecolor(Nolines), LinePatt(Nolines), LineType(Nolines)
         ReDim Preserve LineWidths(Nolines), LineTypes(Nolines), LineHatchStyles(Nolines)
         For i = 1 To Nolines
             With DrawLine1.Lines(i - 1)
-                Xlinea(i) = .StartPos.X : Ylinea(i) = .StartPos.Y : Xlineb(i) = .EndPos.X : Ylineb(i) = .EndPos.Y
-                LineWidths(i) = .Pen.Width : Linecolor(i) = .Pen.Color : LinePatt(i) = .Pen.Style
+                Xlinea(i) = .StartPos.X
+                Ylinea(i) = .StartPos.Y
+                Xlineb(i) = .EndPos.X
+                Ylineb(i) = .EndPos.Y
+                LineWidths(i) = .Pen.Width
+                Linecolor(i) = .Pen.Color
+                LinePatt(i) = .Pen.Style
                 LineType(i) = If(LineTypes(i) Like "Filled*", "Filled", "") & Choose(.Style + 1, "Line", "Ellipse", "Box")
             End With
         Next
@@ -20,14 +27,27 @@ Partial Public Class Section1
         ReDim Preserve TextX(NoText), TextY(NoText), TextBold(NoText), TextItalic(NoText)
         For i = 1 To NoText
             With TextTools(i)
-                TextX(i) = Points1.XScreenToValue(.Left) : TextY(i) = Points1.YScreenToValue(.Top + .Height / 2)
-                TextColor(i) = .Shape.Font.Color : TextFont(i) = .Shape.Font.Name : TextFontSize(i) = .Shape.Font.Size
-                TextBold(i) = .Shape.Font.Bold : TextItalic(i) = .Shape.Font.Italic
+                TextX(i) = Points1.XScreenToValue(.Left)
+                TextY(i) = Points1.YScreenToValue(.Top + .Height / 2)
+                TextColor(i) = .Shape.Font.Color
+                TextFont(i) = .Shape.Font.Name
+                TextFontSize(i) = .Shape.Font.Size
+                TextBold(i) = .Shape.Font.Bold
+                TextItalic(i) = .Shape.Font.Italic
             End With
         Next
         ReDim Preserve SymbolX(Nosymb), SymbolY(Nosymb), SymbolSizes(Nosymb), SymbolColors(Nosymb), SymbolFonts(Nosymb), SymbolActive(Nosymb), SymbolCodes(Nosymb), SymbolStrikes(Nosymb), SymbVisible_Dim(Nosymb)
-        TX = SymbolX : TY = SymbolY : SymbSize = SymbolSizes : SymbColor = SymbolColors : SymbStyle = SymbolFonts : SymbVisible = SymbolActive : SymbDim = SymbolCodes : SymbAngle = SymbolStrikes
-        AxesFontColor = ColorTranslator.FromOle(AxesTFontColor1) : TitleFontColor = ColorTranslator.FromOle(TitleFontColor1) : TitleText = TChart1.Header.Text
+        TX = SymbolX
+        TY = SymbolY
+        SymbSize = SymbolSizes
+        SymbColor = SymbolColors
+        SymbStyle = SymbolFonts
+        SymbVisible = SymbolActive
+        SymbDim = SymbolCodes
+        SymbAngle = SymbolStrikes
+        AxesFontColor = ColorTranslator.FromOle(AxesTFontColor1)
+        TitleFontColor = ColorTranslator.FromOle(TitleFontColor1)
+        TitleText = TChart1.Header.Text
         ReDim Preserve LegendString(NoLegend), LegendText(NoLegend), LegendDNAstring(NoLegend), LegendFatDNA(NoLegend), LegendDNAcolor(NoLegend)
     End Sub
 
@@ -40,32 +60,58 @@ Partial Public Class Section1
         For i = 1 To TextCount
             TextTools(i).Dispose()
         Next
-        LineCount = Nolines : TextCount = NoText : SymbolCount = Nosymb : UndoIndex = 0
+        LineCount = Nolines
+        TextCount = NoText
+        SymbolCount = Nosymb
+        UndoIndex = 0
         ReDim LineTypes(Nolines), LineColors(Nolines), LineDashStyles(Nolines), LineActive(Nolines), TextTools(NoText), TextActive(NoText), TextUnderline(NoText), TextLeft(NoText), TextTop(NoText)
         ReDim LineStartX(Nolines), LineStartY(Nolines), LineEndX(Nolines), LineEndY(Nolines), LineStartXPix(Nolines), LineStartYPix(Nolines), LineEndXPix(Nolines), LineEndYPix(Nolines)
         LineHatchStyles = LineBrush
         For i = 1 To Nolines
-            DrawLine1.Pen.Color = Linecolor(i) : DrawLine1.Pen.Width = LineWidths(i) : DrawLine1.Pen.Style = LinePatt(i)
+            DrawLine1.Pen.Color = Linecolor(i)
+            DrawLine1.Pen.Width = LineWidths(i)
+            DrawLine1.Pen.Style = LinePatt(i)
             DrawLine1.Style = IIf(InStr(LineType(i), "Box"), 2, IIf(InStr(LineType(i), "Ellipse"), 1, 0))
             L = New Steema.TeeChart.Tools.DrawLineItem(DrawLine1)
             L.StartPos = New Steema.TeeChart.Drawing.PointDouble(Xlinea(i), Ylinea(i))
             L.EndPos = New Steema.TeeChart.Drawing.PointDouble(Xlineb(i), Ylineb(i))
-            LineTypes(i) = LineType(i) : LineColors(i) = Linecolor(i) : LineDashStyles(i) = LinePatt(i) : LineActive(i) = True
+            LineTypes(i) = LineType(i)
+            LineColors(i) = Linecolor(i)
+            LineDashStyles(i) = LinePatt(i)
+            LineActive(i) = True
         Next
         DrawLine1.Active = True
-        TextStrings = TextString : TextColors = TextColor : TextFonts = TextFont : TextSizes = TextFontSize
+        TextStrings = TextString
+        TextColors = TextColor
+        TextFonts = TextFont
+        TextSizes = TextFontSize
         For i = 1 To NoText
             TextTools(i) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
             With TextTools(i)
                 .PositionUnits = Steema.TeeChart.PositionUnits.Pixels
-                .AllowResize = True : .AllowEdit = True : .AllowDrag = True : .Shape.Transparent = True : .Shape.CustomPosition = True
-                .Shape.Font.Color = TextColor(i) : .Shape.Font.Name = TextFont(i) : .Shape.Font.Size = TextFontSize(i)
-                .Shape.Font.Bold = TextBold(i) : .Shape.Font.Italic = TextItalic(i) : .Text = TextString(i)
+                .AllowResize = True
+                .AllowEdit = True
+                .AllowDrag = True
+                .Shape.Transparent = True
+                .Shape.CustomPosition = True
+                .Shape.Font.Color = TextColor(i)
+                .Shape.Font.Name = TextFont(i)
+                .Shape.Font.Size = TextFontSize(i)
+                .Shape.Font.Bold = TextBold(i)
+                .Shape.Font.Italic = TextItalic(i)
+                .Text = TextString(i)
             End With
             TextActive(i) = True
         Next
         PlaceTexts()
-        SymbolX = TX : SymbolY = TY : SymbolSizes = SymbSize : SymbolColors = SymbColor : SymbolFonts = SymbStyle : SymbolActive = SymbVisible : SymbolCodes = SymbDim : SymbolStrikes = SymbAngle
+        SymbolX = TX
+        SymbolY = TY
+        SymbolSizes = SymbSize
+        SymbolColors = SymbColor
+        SymbolFonts = SymbStyle
+        SymbolActive = SymbVisible
+        SymbolCodes = SymbDim
+        SymbolStrikes = SymbAngle
         ReDim Preserve SymbolBold(Nosymb), SymbolItalic(Nosymb), SymbolUnderline(Nosymb), SymbolXPix(Nosymb), SymbolYPix(Nosymb)
         GetPositions()
         TChart1.Draw()
@@ -83,9 +129,12 @@ Partial Public Class Section1
         SaveFileDialog1.Filter = "PNG Picture (*.png)|*.png|JPEG Picture (*.jpg)|*.jpg|Bitmap (*.bmp)|*.bmp|GIF Picture (*.gif)|*.gif"
         If SaveFileDialog1.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
         Select Case LCase(IO.Path.GetExtension(SaveFileDialog1.FileName))
-            Case ".jpg", ".jpeg" : Fmt = Imaging.ImageFormat.Jpeg
-            Case ".bmp" : Fmt = Imaging.ImageFormat.Bmp
-            Case ".gif" : Fmt = Imaging.ImageFormat.Gif
+            Case ".jpg", ".jpeg"
+                Fmt = Imaging.ImageFormat.Jpeg
+            Case ".bmp"
+                Fmt = Imaging.ImageFormat.Bmp
+            Case ".gif"
+                Fmt = Imaging.ImageFormat.Gif
         End Select
         DiagramPicture().Save(SaveFileDialog1.FileName, Fmt)
         Exit Sub
@@ -99,7 +148,8 @@ L0:
 
     ' Each printed page: the chart's picture fitted into the margins.
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
-        Dim Pic As Bitmap = DiagramPicture(), M As Rectangle = e.MarginBounds
+        Dim Pic As Bitmap = DiagramPicture()
+        Dim M As Rectangle = e.MarginBounds
         Dim k As Single = Math.Min(M.Width / Pic.Width, M.Height / Pic.Height)
         e.Graphics.DrawImage(Pic, M.X, M.Y, Pic.Width * k, Pic.Height * k)
     End Sub

@@ -17,7 +17,10 @@ Partial Public Class Section1
         For i = 1 To NumSets
             kie = Math.Min(kie, OrigDatum(i) * f)
         Next
-        x0 = 9.9E+21 : w = -9.9E+21 : top = -9.9E+21 : bot = 9.9E+21
+        x0 = 9.9E+21
+        w = -9.9E+21
+        top = -9.9E+21
+        bot = 9.9E+21
         For i = 1 To NumSets
             If ActualHoleID(i) <> ActualHoleID(i - 1) Then
                 k = k + 1
@@ -25,7 +28,9 @@ Partial Public Class Section1
                 Yc(i) = IIf(UseElev, IIf(TopoScaleSect, LabelZ(k), 0) * f, OrigDatum(i) * f - kie)
                 ys = Yc(i)
             Else
-                Xa(i) = Xe(i - 1) : Yc(i) = Yc(i - 1) : ys = Ye(i - 1)
+                Xa(i) = Xe(i - 1)
+                Yc(i) = Yc(i - 1)
+                ys = Ye(i - 1)
             End If
             s = 1
             If UseBear Then s = IIf(UseEasting, Math.Sin(Bear(i) * Math.PI / 180), Math.Cos(Bear(i) * Math.PI / 180))
@@ -33,14 +38,18 @@ Partial Public Class Section1
             d = Incl(i) * Math.PI / 180
             Xe(i) = Xa(i) + Length(i) * Math.Cos(d) * s
             Ye(i) = ys + Length(i) * Math.Sin(d) * f * IIf(UseElev, -1, 1)
-            x0 = Math.Min(x0, Math.Min(Xa(i), Xe(i))) : w = Math.Max(w, Math.Max(Xa(i), Xe(i)))
-            top = Math.Max(top, Math.Max(Yc(i), Ye(i))) : bot = Math.Min(bot, Math.Min(Yc(i), Ye(i)))
+            x0 = Math.Min(x0, Math.Min(Xa(i), Xe(i)))
+            w = Math.Max(w, Math.Max(Xa(i), Xe(i)))
+            top = Math.Max(top, Math.Max(Yc(i), Ye(i)))
+            bot = Math.Min(bot, Math.Min(Yc(i), Ye(i)))
         Next
         ' Axes (PlotXY / PlotXYElev): distance 0 .. MaxRight; depth MaxTop .. MinBot, or elevation CLow - MinBot .. CLow
         w = w - x0
         If w <= 0 Then w = 100
         x0 = x0 - w * 0.1
-        MinLeft = 0 : MaxRight = w * 1.2 : MaxTop = 0
+        MinLeft = 0
+        MaxRight = w * 1.2
+        MaxTop = 0
         span = top - bot
         If span <= 0 Then span = 1
         If UseElev Then
@@ -55,7 +64,11 @@ Partial Public Class Section1
 
         ' CalcCoords stations, PlotSection traces (ho/HeSubs, bh below the collar junkiecover - kie), PlotSectionElev
         ' traces (collar ChartMax - AppDip, GroundElev below it), labels, ground line through the collars
-        NumStns = NumSets : nh = NumSets : ProfileCount = NumSets : cnv2 = k : kacnt = k
+        NumStns = NumSets
+        nh = NumSets
+        ProfileCount = NumSets
+        cnv2 = k
+        kacnt = k
         ReDim StnEast(nh), StnNorth(nh), StnElev(nh), SectLen(nh), ElevLine(nh), startd(nh), Azimuth(nh), StnNum(nh)
         ReDim KS(nh), cKS(nh), ho(nh), hdist(nh), HeSubs(nh), Ldist(nh), bh(nh), junkiecover(nh), covx(nh), covy(nh), HoleX(nh), HoleY(nh)
         ReDim CrossSecID(nh), SecColor(nh), EastingOrig(nh), EastingEnd(nh), NorthingBeg(nh), NorthingEnd(nh), AppDip(nh), GroundElev(nh), LabPtx(nh), LabPty(nh), LabPts(nh), LabPtv(nh)
@@ -67,29 +80,72 @@ Partial Public Class Section1
         End If
         ReDim ClassLabel(nh)
         HoleLabel = ClassLabel
-        Suppress = TopoScaleSect : SuppHolTic = True : ShowHoleLabels = True : procstop = False
-        UseApparDip = True : UseBearing = True : ShowEndVertLines = True : ShowClassLines = True
-        xcen = 0 : YTop = 0 : junkiecover1 = 0 : ExtentAllow = 0 : YValueAllow = 0
-        HolWidth = 2 : c26 = Drawing.Color.Black : tpcol = Drawing.Color.SaddleBrown
-        ticlen = MaxRight : ProfileScale = MaxRight : tictophole = MinBot * 0.3 : OSHeight = span * 0.5
-        ChartMax = CLow : VMax = CLow : VMin = CLow - MinBot
-        isurf = True : explo = True : spd = 0 : x3 = 0 : x4 = MaxRight : ir86 = UseTrueDip
+        Suppress = TopoScaleSect
+        SuppHolTic = True
+        ShowHoleLabels = True
+        procstop = False
+        UseApparDip = True
+        ' PlotSectionElev draws a hole's later intervals below its collar only with UseBearing; where the hole goes, with or without a bearing, UseBear has decided above.
+        UseBearing = True
+        ShowEndVertLines = True
+        ShowClassLines = True
+        xcen = 0
+        YTop = 0
+        junkiecover1 = 0
+        ExtentAllow = 0
+        YValueAllow = 0
+        HolWidth = 2
+        c26 = Drawing.Color.Black
+        tpcol = Drawing.Color.SaddleBrown
+        ticlen = MaxRight
+        ProfileScale = MaxRight
+        tictophole = MinBot * 0.3
+        OSHeight = span * 0.5
+        ChartMax = CLow
+        VMax = CLow
+        VMin = CLow - MinBot
+        isurf = True
+        explo = True
+        spd = 0
+        x3 = 0
+        x4 = MaxRight
+        ir86 = UseTrueDip
         k = 0
         For i = 1 To nh
-            KS(i) = ActualHoleID(i) : CrossSecID(i) = KS(i) : StnNum(i) = KS(i)
-            cKS(i) = ColArr(i) : SecColor(i) = ColArr(i)
-            ho(i) = Xa(i) - x0 : hdist(i) = ho(i) : EastingOrig(i) = ho(i) : NorthingBeg(i) = ho(i)
-            HeSubs(i) = Xe(i) - x0 : Ldist(i) = HeSubs(i) : EastingEnd(i) = HeSubs(i) : NorthingEnd(i) = HeSubs(i)
+            KS(i) = ActualHoleID(i)
+            CrossSecID(i) = KS(i)
+            StnNum(i) = KS(i)
+            cKS(i) = ColArr(i)
+            SecColor(i) = ColArr(i)
+            ho(i) = Xa(i) - x0
+            hdist(i) = ho(i)
+            EastingOrig(i) = ho(i)
+            NorthingBeg(i) = ho(i)
+            HeSubs(i) = Xe(i) - x0
+            Ldist(i) = HeSubs(i)
+            EastingEnd(i) = HeSubs(i)
+            NorthingEnd(i) = HeSubs(i)
             junkiecover(i) = Yc(i) + kie
             bh(i) = Ye(i) - IIf(UseBear, Yc(i), 0)
-            AppDip(i) = ChartMax - Yc(i) : GroundElev(i) = Yc(i) - Ye(i)
-            StnEast(i) = NewElevX(i) : StnNorth(i) = NewElevY(i) : StnElev(i) = Math.Abs(Ye(i) - Yc(i))
-            SectLen(i) = Length(i) : ElevLine(i) = OrigDatum(i) : startd(i) = Incl(i) : Azimuth(i) = Bear(i)
+            AppDip(i) = ChartMax - Yc(i)
+            GroundElev(i) = Yc(i) - Ye(i)
+            StnEast(i) = NewElevX(i)
+            StnNorth(i) = NewElevY(i)
+            StnElev(i) = Math.Abs(Ye(i) - Yc(i))
+            SectLen(i) = Length(i)
+            ElevLine(i) = OrigDatum(i)
+            startd(i) = Incl(i)
+            Azimuth(i) = Bear(i)
             ClassLabel(i) = New Steema.TeeChart.Tools.RectangleTool(TChart1.Chart)
             ClassLabel(i).Active = False
             If KS(i) <> KS(i - 1) Then
                 k = k + 1
-                ex1(k) = ho(i) : ey0(k) = ho(i) : ey1(k) = Yc(i) : ptName(k) = KS(i) : az1(k) = Bear(i) : dp1(k) = Incl(i)
+                ex1(k) = ho(i)
+                ey0(k) = ho(i)
+                ey1(k) = Yc(i)
+                ptName(k) = KS(i)
+                az1(k) = Bear(i)
+                dp1(k) = Incl(i)
             End If
         Next
         SortXTopo()

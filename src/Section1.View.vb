@@ -63,7 +63,9 @@ Partial Public Class Section1
         For i As Integer = 1 To numpts
             If PlotFile1 Then SymbNo(i) = Val(DataB(SymbolCol, i))
             ConvertSymbol(i)
-            Symbcn2(i - 1) = Symb(i) : SymbName(i - 1) = GlobPatFont : Symbclr(i - 1) = ColArr(i)
+            Symbcn2(i - 1) = Symb(i)
+            SymbName(i - 1) = GlobPatFont
+            Symbclr(i - 1) = ColArr(i)
         Next
     End Sub
 
@@ -82,7 +84,10 @@ Partial Public Class Section1
     Sub GetResizeFactors()
         Dim H As Single = ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height
         GetPapsize5()
-        AspectRatio = ClientSize.Height / XplotSizeB : ResizeXFactor = 1 : YPercent = XplotSizeB / H * 100
-        ResizeYFactor = YplotSizeB / H / 0.9 : ZPercent = 90
+        AspectRatio = ClientSize.Height / XplotSizeB
+        ResizeXFactor = 1
+        YPercent = XplotSizeB / H * 100
+        ResizeYFactor = YplotSizeB / H / 0.9
+        ZPercent = 90
     End Sub
 End Class

@@ -49,7 +49,10 @@ Public Class Sort1
                 For j = 1 To n
                     A(j) = Grid1.Cell(i, j).Text
                 Next
-                If Join(A, "") <> "" Then R.Add(A) : Last = i
+                If Join(A, "") <> "" Then
+                    R.Add(A)
+                    Last = i
+                End If
             Next
             Dim Cmp = Comparer(Of String).Create(Function(a, b) IIf(Option2.Checked, -1, 1) * CompareKeys(a, b))
             Dim S = R.Where(Function(A) A(C) <> "").OrderBy(Function(A) A(C), Cmp).Concat(R.Where(Function(A) A(C) = "")).ToList()

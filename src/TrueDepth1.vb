@@ -13,7 +13,8 @@ Public Class TrueDepth1
         Text3 = FormRow(Me, "Collar elevation", 2)
         Text4 = FormRow(Me, "Vertical depth", 4)
         Text5 = FormRow(Me, "Elevation", 5)
-        Text4.ReadOnly = True : Text5.ReadOnly = True
+        Text4.ReadOnly = True
+        Text5.ReadOnly = True
         Controls.Add(cmdCalc)
     End Sub
 

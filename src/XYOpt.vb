@@ -1,7 +1,10 @@
 ' Options of the drill hole/sample map; OK reads the active sheet and opens the map (XYGraph1).
 Public Class XYOpt
     Inherits Form
-    Friend TitleBox As New TextBox, XTitleBox As New TextBox, YTitleBox As New TextBox, SizeBox As New TextBox
+    Friend TitleBox As New TextBox
+    Friend XTitleBox As New TextBox
+    Friend YTitleBox As New TextBox
+    Friend SizeBox As New TextBox
     Friend LabelsCheck As New CheckBox With {.Text = "Label points with the hole ID", .AutoSize = True, .Location = New Point(12, 134)}
     Friend WithEvents OKButton As New Button With {.Text = "OK", .Location = New Point(150, 170)}
     Friend WithEvents CancelButton1 As New Button With {.Text = "Cancel", .Location = New Point(235, 170)}

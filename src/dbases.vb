@@ -20,7 +20,9 @@ Public Class dbases
 
     Private Sub dbases_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim P() As String = {dbasePathemin, dbasePathgchem, dbasePathmin, dbasePathrfmin, dbasePathpet, dbasePathxrd}
-        For i = 0 To 5 : Text1(i).Text = P(i) : Next
+        For i = 0 To 5
+            Text1(i).Text = P(i)
+        Next
     End Sub
 
     Private Sub Browse_Click(sender As Object, e As EventArgs)
@@ -29,8 +31,12 @@ Public Class dbases
     End Sub
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
-        dbasePathemin = Text1(0).Text : dbasePathgchem = Text1(1).Text : dbasePathmin = Text1(2).Text
-        dbasePathrfmin = Text1(3).Text : dbasePathpet = Text1(4).Text : dbasePathxrd = Text1(5).Text
+        dbasePathemin = Text1(0).Text
+        dbasePathgchem = Text1(1).Text
+        dbasePathmin = Text1(2).Text
+        dbasePathrfmin = Text1(3).Text
+        dbasePathpet = Text1(4).Text
+        dbasePathxrd = Text1(5).Text
         Close()
     End Sub
 

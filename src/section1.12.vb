@@ -163,7 +163,10 @@ Partial Public Class Section1
                 Points1.Chart.Axes.Right.MinorTicks.Visible = PointSw2
                 Points1.Chart.Axes.Top.MinorTicks.Visible = False
         End Select
-        If Not TickLabels1 Then Points1.Chart.Axes.Left.Labels.Visible = False : Points1.Chart.Axes.Right.Labels.Visible = False
+        If Not TickLabels1 Then
+            Points1.Chart.Axes.Left.Labels.Visible = False
+            Points1.Chart.Axes.Right.Labels.Visible = False
+        End If
 
         Points1.Chart.Axes.Bottom.AxisPen.Width = BordSize1
         Points1.Chart.Axes.Right.AxisPen.Width = BordSize1
