@@ -7,7 +7,8 @@ Partial Public Class Grid
         Public ReadOnly Property Row As Integer
         Public ReadOnly Property Col As Integer
         Public Sub New(r As Integer, c As Integer)
-            Row = r : Col = c
+            Row = r
+            Col = c
         End Sub
     End Class
 
@@ -34,12 +35,20 @@ Partial Public Class Grid
 
     Private Data As New Dictionary(Of Long, CellData)
     Private widths As New Dictionary(Of Integer, Integer)
-    Private mRows As Integer = 50, mCols As Integer = 11
-    Private curR As Integer = 1, curC As Integer = 1, endR As Integer = 1, endC As Integer = 1
-    Private topRow As Integer = 1, leftCol As Integer = 1, dragMode As Integer = -1
-    Private mFont As Font = Control.DefaultFont, boldFont As Font = New Font(Control.DefaultFont, FontStyle.Bold)
+    Private mRows As Integer = 50
+    Private mCols As Integer = 11
+    Private curR As Integer = 1
+    Private curC As Integer = 1
+    Private endR As Integer = 1
+    Private endC As Integer = 1
+    Private topRow As Integer = 1
+    Private leftCol As Integer = 1
+    Private dragMode As Integer = -1
+    Private mFont As Font = Control.DefaultFont
+    Private boldFont As Font = New Font(Control.DefaultFont, FontStyle.Bold)
     Private mRowNum As Boolean = True, editing As Boolean, syncing As Boolean
-    Private WithEvents vs As New VBar, hs As New HBar
+    Private WithEvents vs As New VBar
+    Private WithEvents hs As New HBar
     Private edText As String
     Private ReadOnly sfLeft As New StringFormat(StringFormatFlags.NoWrap) With {.LineAlignment = StringAlignment.Center}
     Private ReadOnly sfMid As New StringFormat(StringFormatFlags.NoWrap) With {.LineAlignment = StringAlignment.Center, .Alignment = StringAlignment.Center}
@@ -52,8 +61,10 @@ Partial Public Class Grid
 
     Public Sub New()
         SetStyle(ControlStyles.Selectable Or ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
-        vs.Dock = DockStyle.Right : hs.Dock = DockStyle.Bottom
-        vs.TabStop = False : hs.TabStop = False
+        vs.Dock = DockStyle.Right
+        hs.Dock = DockStyle.Bottom
+        vs.TabStop = False
+        hs.TabStop = False
         Controls.AddRange({vs, hs})
         BackColor = SystemColors.Window
         SyncScroll()
@@ -102,8 +113,10 @@ Partial Public Class Grid
             Return mFont
         End Get
         Set(value As Font)
-            mFont = value : boldFont = New Font(value, FontStyle.Bold)
-            SyncScroll() : Invalidate()
+            mFont = value
+            boldFont = New Font(value, FontStyle.Bold)
+            SyncScroll()
+            Invalidate()
         End Set
     End Property
 
@@ -112,7 +125,8 @@ Partial Public Class Grid
             Return mRowNum
         End Get
         Set(value As Boolean)
-            mRowNum = value : Invalidate()
+            mRowNum = value
+            Invalidate()
         End Set
     End Property
 
@@ -147,8 +161,12 @@ Partial Public Class Grid
 
     Friend Sub Store(r As Integer, c As Integer, t As String, b As Boolean?)
         If r < 0 OrElse c < 0 OrElse r >= mRows OrElse c >= mCols Then Return
-        Dim k = Key(r, c), d As CellData = Nothing
-        If Not Data.TryGetValue(k, d) Then d = New CellData : Data(k) = d
+        Dim k = Key(r, c)
+        Dim d As CellData = Nothing
+        If Not Data.TryGetValue(k, d) Then
+            d = New CellData
+            Data(k) = d
+        End If
         If t IsNot Nothing Then d.Text = t
         If b.HasValue Then d.Bold = b.Value
         If d.Text = "" AndAlso Not d.Bold Then Data.Remove(k)
@@ -160,9 +178,12 @@ Partial Public Class Grid
         For Each k In New List(Of Long)(Data.Keys)
             If (k >> 16) >= mRows OrElse (k And &HFFFF) >= mCols Then Data.Remove(k)
         Next
-        curR = Math.Min(curR, Math.Max(1, mRows - 1)) : curC = Math.Min(curC, Math.Max(1, mCols - 1))
-        endR = curR : endC = curC
-        SyncScroll() : Invalidate()
+        curR = Math.Min(curR, Math.Max(1, mRows - 1))
+        curC = Math.Min(curC, Math.Max(1, mCols - 1))
+        endR = curR
+        endC = curC
+        SyncScroll()
+        Invalidate()
     End Sub
 
     Private Sub ShiftRows(from As Integer, n As Integer)
@@ -179,9 +200,13 @@ Partial Public Class Grid
     End Sub
 
     Private Sub LastUsed(ByRef lr As Integer, ByRef lc As Integer)
-        lr = 0 : lc = 0
+        lr = 0
+        lc = 0
         For Each kv In Data
-            If kv.Value.Text <> "" Then lr = Math.Max(lr, CInt(kv.Key >> 16)) : lc = Math.Max(lc, CInt(kv.Key And &HFFFF))
+            If kv.Value.Text <> "" Then
+                lr = Math.Max(lr, CInt(kv.Key >> 16))
+                lc = Math.Max(lc, CInt(kv.Key And &HFFFF))
+            End If
         Next
     End Sub
 
@@ -198,7 +223,8 @@ Partial Public Class Grid
 
     Friend Sub SetColW(c As Integer, w As Integer)
         widths(c) = Math.Max(0, w)
-        SyncScroll() : Invalidate()
+        SyncScroll()
+        Invalidate()
     End Sub
 
     Friend Sub AutoFitCol(c As Integer)
@@ -237,14 +263,18 @@ Partial Public Class Grid
         Dim s = GetText(0, c)
         If s <> "" Then Return s
         Do While c > 0
-            c -= 1 : s = ChrW(65 + c Mod 26) & s : c \= 26
+            c -= 1
+            s = ChrW(65 + c Mod 26) & s
+            c \= 26
         Loop
         Return s
     End Function
 
     Private Sub SyncScroll()
         syncing = True
-        Dim vr = VisRows(), vc = 0, x = ColW(0)
+        Dim vr = VisRows()
+        Dim vc = 0
+        Dim x = ColW(0)
         topRow = Math.Max(1, Math.Min(topRow, mRows - vr))
         leftCol = Math.Max(1, Math.Min(leftCol, mCols - 1))
         For c = leftCol To mCols - 1
@@ -252,8 +282,14 @@ Partial Public Class Grid
             If x > AreaW() Then Exit For
             vc += 1
         Next
-        vs.Minimum = 1 : vs.Maximum = Math.Max(1, mRows - 1) : vs.LargeChange = vr : vs.Value = Math.Min(topRow, vs.Maximum)
-        hs.Minimum = 1 : hs.Maximum = Math.Max(1, mCols - 1) : hs.LargeChange = Math.Max(1, vc) : hs.Value = Math.Min(leftCol, hs.Maximum)
+        vs.Minimum = 1
+        vs.Maximum = Math.Max(1, mRows - 1)
+        vs.LargeChange = vr
+        vs.Value = Math.Min(topRow, vs.Maximum)
+        hs.Minimum = 1
+        hs.Maximum = Math.Max(1, mCols - 1)
+        hs.LargeChange = Math.Max(1, vc)
+        hs.Value = Math.Min(leftCol, hs.Maximum)
         syncing = False
     End Sub
 
@@ -275,14 +311,19 @@ Partial Public Class Grid
     End Sub
 
     Private Sub MoveTo(r As Integer, c As Integer, extend As Boolean, Optional show As Boolean = True)
-        r = Math.Max(1, Math.Min(r, mRows - 1)) : c = Math.Max(1, Math.Min(c, mCols - 1))
+        r = Math.Max(1, Math.Min(r, mRows - 1))
+        c = Math.Max(1, Math.Min(c, mCols - 1))
         EndEdit(True)
         Dim changed = False
         If extend AndAlso MultiSelect Then
-            endR = r : endC = c
+            endR = r
+            endC = c
         Else
             changed = r <> curR OrElse c <> curC
-            curR = r : curC = c : endR = r : endC = c
+            curR = r
+            curC = c
+            endR = r
+            endC = c
         End If
         If show Then ShowCell(r, c)
         Invalidate()
@@ -291,14 +332,16 @@ Partial Public Class Grid
 
     Private Sub SetEnd(r As Integer, c As Integer)
         If Not MultiSelect Then Return
-        endR = Math.Max(1, Math.Min(r, mRows - 1)) : endC = Math.Max(1, Math.Min(c, mCols - 1))
+        endR = Math.Max(1, Math.Min(r, mRows - 1))
+        endC = Math.Max(1, Math.Min(c, mCols - 1))
         Invalidate()
     End Sub
 
     Private Sub Scrolled(sender As Object, e As EventArgs) Handles vs.ValueChanged, hs.ValueChanged
         If syncing Then Return
         EndEdit(True)
-        topRow = vs.Value : leftCol = hs.Value
+        topRow = vs.Value
+        leftCol = hs.Value
         Invalidate()
     End Sub
 
@@ -309,11 +352,17 @@ Partial Public Class Grid
     End Sub
 
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
-        Dim g = e.Graphics, rh = RowH(), aw = AreaW(), ah = AreaH(), s = Sel()
+        Dim g = e.Graphics
+        Dim rh = RowH()
+        Dim aw = AreaW()
+        Dim ah = AreaH()
+        Dim s = Sel()
         g.SetClip(New Rectangle(0, 0, aw, ah))
-        Dim y = 0, r = 0
+        Dim y = 0
+        Dim r = 0
         Do While y < ah AndAlso r < mRows
-            Dim x = 0, c = 0
+            Dim x = 0
+            Dim c = 0
             Do While x < aw AndAlso c < mCols
                 Dim rc As New Rectangle(x, y, ColW(c), rh)
                 If r = 0 OrElse c = 0 Then
@@ -355,7 +404,8 @@ Partial Public Class Grid
         If x >= cx Then
             c = leftCol
             Do While c < mCols - 1 AndAlso cx + ColW(c) <= x
-                cx += ColW(c) : c += 1
+                cx += ColW(c)
+                c += 1
             Loop
         End If
     End Sub
@@ -368,10 +418,17 @@ Partial Public Class Grid
             HitTest(e.X, e.Y, r, c)
             dragMode = If(r = 0, If(c = 0, 3, 2), If(c = 0, 1, 0))
             Select Case dragMode
-                Case 0 : MoveTo(r, c, (ModifierKeys And Keys.Shift) <> 0)
-                Case 1 : MoveTo(r, 1, False, False) : SetEnd(r, mCols - 1)
-                Case 2 : MoveTo(1, c, False, False) : SetEnd(mRows - 1, c)
-                Case 3 : MoveTo(1, 1, False, False) : SetEnd(mRows - 1, mCols - 1)
+                Case 0
+                    MoveTo(r, c, (ModifierKeys And Keys.Shift) <> 0)
+                Case 1
+                    MoveTo(r, 1, False, False)
+                    SetEnd(r, mCols - 1)
+                Case 2
+                    MoveTo(1, c, False, False)
+                    SetEnd(mRows - 1, c)
+                Case 3
+                    MoveTo(1, 1, False, False)
+                    SetEnd(mRows - 1, mCols - 1)
             End Select
         End If
         MyBase.OnMouseDown(e)
@@ -382,9 +439,13 @@ Partial Public Class Grid
             Dim r, c As Integer
             HitTest(Math.Max(0, e.X), Math.Max(0, e.Y), r, c)
             Select Case dragMode
-                Case 0 : SetEnd(r, c) : ShowCell(endR, endC)
-                Case 1 : SetEnd(r, mCols - 1)
-                Case 2 : SetEnd(mRows - 1, c)
+                Case 0
+                    SetEnd(r, c)
+                    ShowCell(endR, endC)
+                Case 1
+                    SetEnd(r, mCols - 1)
+                Case 2
+                    SetEnd(mRows - 1, c)
             End Select
         End If
         MyBase.OnMouseMove(e)
@@ -405,7 +466,8 @@ Partial Public Class Grid
     Protected Overrides Sub OnMouseWheel(e As MouseEventArgs)
         EndEdit(True)
         topRow -= e.Delta \ 40
-        SyncScroll() : Invalidate()
+        SyncScroll()
+        Invalidate()
         MyBase.OnMouseWheel(e)
     End Sub
 
@@ -413,7 +475,8 @@ Partial Public Class Grid
         If curR >= mRows OrElse curC >= mCols Then Return
         ShowCell(curR, curC)
         edText = If(seed, GetText(curR, curC))
-        editing = True : Invalidate()
+        editing = True
+        Invalidate()
     End Sub
 
     Private Sub EndEdit(commit As Boolean)
@@ -424,35 +487,56 @@ Partial Public Class Grid
     End Sub
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
-        Dim k = keyData And Keys.KeyCode, sh = (keyData And Keys.Shift) <> 0, ctl = (keyData And Keys.Control) <> 0
+        Dim k = keyData And Keys.KeyCode
+        Dim sh = (keyData And Keys.Shift) <> 0
+        Dim ctl = (keyData And Keys.Control) <> 0
         If (keyData And Keys.Alt) <> 0 OrElse (ctl AndAlso k <> Keys.Home AndAlso k <> Keys.End) Then Return MyBase.ProcessCmdKey(msg, keyData)
         If editing Then
             Select Case k
-                Case Keys.Escape : EndEdit(False) : Return True
-                Case Keys.Enter, Keys.Tab, Keys.Up, Keys.Down, Keys.Left, Keys.Right : EndEdit(True)
-                Case Else : Return MyBase.ProcessCmdKey(msg, keyData)
+                Case Keys.Escape
+                    EndEdit(False)
+                    Return True
+                Case Keys.Enter, Keys.Tab, Keys.Up, Keys.Down, Keys.Left, Keys.Right
+                    EndEdit(True)
+                Case Else
+                    Return MyBase.ProcessCmdKey(msg, keyData)
             End Select
         End If
-        Dim r = If(sh, endR, curR), c = If(sh, endC, curC), vr = VisRows(), lr, lc As Integer
+        Dim r = If(sh, endR, curR)
+        Dim c = If(sh, endC, curC)
+        Dim vr = VisRows()
+        Dim lr, lc As Integer
         Select Case k
             Case Keys.Enter
                 If EnterKeyMoveTo = EnterKeyMoveToEnum.NextCol Then MoveTo(curR, curC + 1, False) Else MoveTo(curR + 1, curC, False)
-            Case Keys.Tab : MoveTo(curR, curC + If(sh, -1, 1), False)
-            Case Keys.Up : MoveTo(r - 1, c, sh)
-            Case Keys.Down : MoveTo(r + 1, c, sh)
-            Case Keys.Left : MoveTo(r, c - 1, sh)
-            Case Keys.Right : MoveTo(r, c + 1, sh)
-            Case Keys.PageUp : topRow -= vr : MoveTo(r - vr, c, sh)
-            Case Keys.PageDown : topRow += vr : MoveTo(r + vr, c, sh)
-            Case Keys.Home : MoveTo(If(ctl, 1, r), 1, sh)
+            Case Keys.Tab
+                MoveTo(curR, curC + If(sh, -1, 1), False)
+            Case Keys.Up
+                MoveTo(r - 1, c, sh)
+            Case Keys.Down
+                MoveTo(r + 1, c, sh)
+            Case Keys.Left
+                MoveTo(r, c - 1, sh)
+            Case Keys.Right
+                MoveTo(r, c + 1, sh)
+            Case Keys.PageUp
+                topRow -= vr
+                MoveTo(r - vr, c, sh)
+            Case Keys.PageDown
+                topRow += vr
+                MoveTo(r + vr, c, sh)
+            Case Keys.Home
+                MoveTo(If(ctl, 1, r), 1, sh)
             Case Keys.End
                 LastUsed(lr, lc)
                 MoveTo(If(ctl, lr, r), lc, sh)
-            Case Keys.F2 : BeginEdit(Nothing)
+            Case Keys.F2
+                BeginEdit(Nothing)
             Case Keys.Delete
                 Dim s = Sel()
                 ClearRange(s)
-            Case Else : Return MyBase.ProcessCmdKey(msg, keyData)
+            Case Else
+                Return MyBase.ProcessCmdKey(msg, keyData)
         End Select
         Return True
     End Function
@@ -472,6 +556,7 @@ Partial Public Class Grid
         Else
             BeginEdit(e.KeyChar.ToString())
         End If
-        e.Handled = True : Invalidate()
+        e.Handled = True
+        Invalidate()
     End Sub
 End Class

@@ -7,7 +7,9 @@ End Enum
 Public Class Cell
     Private ReadOnly g As Grid, r As Integer, c As Integer
     Friend Sub New(grid As Grid, row As Integer, col As Integer)
-        g = grid : r = row : c = col
+        g = grid
+        r = row
+        c = col
     End Sub
     Public Property Text As String
         Get
@@ -32,7 +34,8 @@ End Class
 Public Class Column
     Private ReadOnly g As Grid, c As Integer
     Friend Sub New(grid As Grid, col As Integer)
-        g = grid : c = col
+        g = grid
+        c = col
     End Sub
     Public Property Width As Integer
         Get

@@ -169,7 +169,8 @@ Namespace Steema.TeeChart
 
         Private Shared Function Nice(x As Double) As Double
             If Not x > 0 OrElse Double.IsInfinity(x) Then Return 1
-            Dim e As Double = 10 ^ Math.Floor(Math.Log10(x)), m As Double = x / e
+            Dim e As Double = 10 ^ Math.Floor(Math.Log10(x))
+            Dim m As Double = x / e
             Return e * If(m <= 1, 1, If(m <= 2, 2, If(m <= 5, 5, 10)))
         End Function
 
@@ -182,7 +183,8 @@ Namespace Steema.TeeChart
             Dim minPx As Double = If(Horizontal, Math.Max(Meas.MeasureString(lo.ToString("#,##0.##"), f).Width, Meas.MeasureString(hi.ToString("#,##0.##"), f).Width) + 12, f.Height + 4)
             If Logarithmic Then
                 Dim bs As Double = If(LogarithmicBase > 1, LogarithmicBase, 10)
-                Dim k0 As Integer = CInt(Math.Ceiling(Math.Log(lo, bs) - 0.000001)), k1 As Integer = CInt(Math.Floor(Math.Log(hi, bs) + 0.000001))
+                Dim k0 As Integer = CInt(Math.Ceiling(Math.Log(lo, bs) - 0.000001))
+                Dim k1 As Integer = CInt(Math.Floor(Math.Log(hi, bs) + 0.000001))
                 If k1 > k0 Then
                     mDec = -1
                     Dim kst As Integer = CInt(Math.Max(1, Math.Ceiling((k1 - k0) * minPx / len)))

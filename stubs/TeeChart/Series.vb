@@ -105,8 +105,12 @@ Namespace Steema.TeeChart.Styles
             YValues.V.Clear()
             Labels.Clear()
             Colors.C.Clear()
-            xlo = Double.MaxValue : ylo = Double.MaxValue : xpos = Double.MaxValue : ypos = Double.MaxValue
-            xhi = Double.MinValue : yhi = Double.MinValue
+            xlo = Double.MaxValue
+            ylo = Double.MaxValue
+            xpos = Double.MaxValue
+            ypos = Double.MaxValue
+            xhi = Double.MinValue
+            yhi = Double.MinValue
             Repaint()
         End Sub
 
@@ -141,7 +145,8 @@ Namespace Steema.TeeChart.Styles
         End Function
 
         Friend Function Position(i As Integer, ByRef p As Point) As Boolean
-            Dim x As Double = mChart.Axes.Bottom.CalcPos(XValues.V(i)), y As Double = mChart.Axes.Left.CalcPos(YValues.V(i))
+            Dim x As Double = mChart.Axes.Bottom.CalcPos(XValues.V(i))
+            Dim y As Double = mChart.Axes.Left.CalcPos(YValues.V(i))
             p = New Point(CInt(If(Ok(x), Math.Round(x), 0)), CInt(If(Ok(y), Math.Round(y), 0)))
             Return Colors.C(i).A > 0 AndAlso Ok(x) AndAlso Ok(y)
         End Function
@@ -174,22 +179,35 @@ Namespace Steema.TeeChart.Styles
         End Sub
 
         Private Sub DrawPointer(g As Graphics, st As PointerStyles, x As Integer, y As Integer, c As Color)
-            Dim h As Integer = Pointer.HorizSize, v As Integer = Pointer.VertSize
+            Dim h As Integer = Pointer.HorizSize
+            Dim v As Integer = Pointer.VertSize
             If st = PointerStyles.Cross OrElse st = PointerStyles.DiagCross OrElse st = PointerStyles.Star Then
                 Using pen As New Pen(c, Math.Max(1, Pointer.Pen.Width))
-                    If st <> PointerStyles.DiagCross Then g.DrawLine(pen, x - h, y, x + h, y) : g.DrawLine(pen, x, y - v, x, y + v)
-                    If st <> PointerStyles.Cross Then g.DrawLine(pen, x - h, y - v, x + h, y + v) : g.DrawLine(pen, x - h, y + v, x + h, y - v)
+                    If st <> PointerStyles.DiagCross Then
+                        g.DrawLine(pen, x - h, y, x + h, y)
+                        g.DrawLine(pen, x, y - v, x, y + v)
+                    End If
+                    If st <> PointerStyles.Cross Then
+                        g.DrawLine(pen, x - h, y - v, x + h, y + v)
+                        g.DrawLine(pen, x - h, y + v, x + h, y - v)
+                    End If
                 End Using
                 Return
             End If
             Using path As New GraphicsPath
                 Select Case st
-                    Case PointerStyles.Circle : path.AddEllipse(x - h, y - v, 2 * h, 2 * v)
-                    Case PointerStyles.Triangle : path.AddPolygon({New Point(x, y - v), New Point(x + h, y + v), New Point(x - h, y + v)})
-                    Case PointerStyles.DownTriangle : path.AddPolygon({New Point(x - h, y - v), New Point(x + h, y - v), New Point(x, y + v)})
-                    Case PointerStyles.Diamond : path.AddPolygon({New Point(x, y - v), New Point(x + h, y), New Point(x, y + v), New Point(x - h, y)})
-                    Case PointerStyles.SmallDot : path.AddRectangle(New Rectangle(x, y, 1, 1))
-                    Case Else : path.AddRectangle(New Rectangle(x - h, y - v, 2 * h, 2 * v))
+                    Case PointerStyles.Circle
+                        path.AddEllipse(x - h, y - v, 2 * h, 2 * v)
+                    Case PointerStyles.Triangle
+                        path.AddPolygon({New Point(x, y - v), New Point(x + h, y + v), New Point(x - h, y + v)})
+                    Case PointerStyles.DownTriangle
+                        path.AddPolygon({New Point(x - h, y - v), New Point(x + h, y - v), New Point(x, y + v)})
+                    Case PointerStyles.Diamond
+                        path.AddPolygon({New Point(x, y - v), New Point(x + h, y), New Point(x, y + v), New Point(x - h, y)})
+                    Case PointerStyles.SmallDot
+                        path.AddRectangle(New Rectangle(x, y, 1, 1))
+                    Case Else
+                        path.AddRectangle(New Rectangle(x - h, y - v, 2 * h, 2 * v))
                 End Select
                 If Pointer.Brush.Visible Then
                     Using b As New SolidBrush(c)

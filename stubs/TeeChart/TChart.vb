@@ -127,7 +127,10 @@ Namespace Steema.TeeChart
         Public ReadOnly Property Tools As ToolsCollection
         Public ReadOnly Property Series As SeriesCollection
         Friend PaintG As Graphics
-        Private mPlot As Rectangle, mKey As Long = -1, mLegendW As Integer, mLegend As New List(Of String)
+        Private mPlot As Rectangle
+        Private mKey As Long = -1
+        Private mLegendW As Integer
+        Private mLegend As New List(Of String)
         Private ReadOnly HeaderFont As New Font("Arial", 12, FontStyle.Bold)
         Private ReadOnly LegendFont As New Font("Arial", 8)
 
@@ -179,7 +182,10 @@ Namespace Steema.TeeChart
         Friend Sub DoLayout()
             mKey = Key()
             Dim sz As Size = Owner.ClientSize
-            Dim t As Integer = 8, b As Integer = 8, l As Integer = 8, r As Integer = 8
+            Dim t As Integer = 8
+            Dim b As Integer = 8
+            Dim l As Integer = 8
+            Dim r As Integer = 8
             If Header.Text <> "" Then t += HeaderFont.Height + 4
             mLegend.Clear()
             mLegendW = 0

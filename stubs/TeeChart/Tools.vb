@@ -110,7 +110,8 @@ Namespace Steema.TeeChart.Tools
         End Sub
 
         Friend Function ToPixel(p As Drawing.PointDouble) As Point
-            Dim x As Double = Chart.Axes.Bottom.CalcPos(p.X), y As Double = Chart.Axes.Left.CalcPos(p.Y)
+            Dim x As Double = Chart.Axes.Bottom.CalcPos(p.X)
+            Dim y As Double = Chart.Axes.Left.CalcPos(p.Y)
             Return New Point(CInt(If(Ok(x), Math.Round(x), -99999)), CInt(If(Ok(y), Math.Round(y), -99999)))
         End Function
 
@@ -118,14 +119,18 @@ Namespace Steema.TeeChart.Tools
             If Not pen.Visible Then Return
             Dim r As Rectangle = Rectangle.FromLTRB(Math.Min(a.X, b.X), Math.Min(a.Y, b.Y), Math.Max(a.X, b.X), Math.Max(a.Y, b.Y))
             Select Case st
-                Case DrawLineStyle.Rectangle : g.DrawRectangle(pen.DrawingPen, r)
-                Case DrawLineStyle.Ellipse : g.DrawEllipse(pen.DrawingPen, r)
-                Case Else : g.DrawLine(pen.DrawingPen, a, b)
+                Case DrawLineStyle.Rectangle
+                    g.DrawRectangle(pen.DrawingPen, r)
+                Case DrawLineStyle.Ellipse
+                    g.DrawEllipse(pen.DrawingPen, r)
+                Case Else
+                    g.DrawLine(pen.DrawingPen, a, b)
             End Select
         End Sub
 
         Friend Overrides Sub Paint(g As Graphics)
-            Dim st As GraphicsState = g.Save(), r As Rectangle = Chart.Plot
+            Dim st As GraphicsState = g.Save()
+            Dim r As Rectangle = Chart.Plot
             g.SetClip(New Rectangle(r.X, r.Y, r.Width + 1, r.Height + 1))
             For i As Integer = 0 To Lines.Count - 1
                 Shape(g, Lines(i).Pen, Lines(i).Style, ToPixel(Lines(i).StartPos), ToPixel(Lines(i).EndPos))
@@ -215,9 +220,11 @@ Namespace Steema.TeeChart.Tools
         End Sub
 
         Friend Function Hit(m As Point) As Boolean
-            Dim a As Point = Tool.ToPixel(StartPos), b As Point = Tool.ToPixel(EndPos)
+            Dim a As Point = Tool.ToPixel(StartPos)
+            Dim b As Point = Tool.ToPixel(EndPos)
             If Style <> DrawLineStyle.Line Then Return Rectangle.FromLTRB(Math.Min(a.X, b.X) - 4, Math.Min(a.Y, b.Y) - 4, Math.Max(a.X, b.X) + 4, Math.Max(a.Y, b.Y) + 4).Contains(m)
-            Dim dx As Double = b.X - a.X, dy As Double = b.Y - a.Y
+            Dim dx As Double = b.X - a.X
+            Dim dy As Double = b.Y - a.Y
             Dim t As Double = If(dx = 0 AndAlso dy = 0, 0, Math.Max(0, Math.Min(1, ((m.X - a.X) * dx + (m.Y - a.Y) * dy) / (dx * dx + dy * dy))))
             Return Math.Sqrt((m.X - a.X - t * dx) ^ 2 + (m.Y - a.Y - t * dy) ^ 2) <= 4
         End Function
@@ -276,7 +283,8 @@ Namespace Steema.TeeChart.Tools
         Public Property Text As String = ""
         Public Event KeyDown(sender As Object, e As KeyEventArgs)
         Private mW As Integer, mH As Integer, mGrab As Point, mResize As Boolean, mEdit As TextBox
-        Private mLeft As Double = 10, mTop As Double = 10
+        Private mLeft As Double = 10
+        Private mTop As Double = 10
 
         Public Sub New()
         End Sub
