@@ -1,28 +1,16 @@
-
 ' The section window's drawing tools, driven through the chart's own mouse and key handling.
 Public Class DrawingToolsTests
-    ' Runs Body on a section window over two holes, opened as the section job opens it, and closes it after.
+    ' Runs Body on a section window over two holes, along easting in depth, and closes it after.
     Private Shared Sub Section(Body As Action(Of Section1))
         UI.Run(Sub()
-                   Dim M = UI.Fresh(), G = UI.ActiveGrid()
-                   Dim R() = "ID,Name,Symbol,Color,X,Y,Top,Bottom,Length,Datum,Bearing,Incl|DH-1,Basalt,1,2,1020,4810,385,281,120,0,45,60|DH-2,Gabbro,2,5,1480,4930,401,213,200,0,90,70".Split("|"c)
-                   For i = 0 To 35
-                       G.Cell(i \ 12 + 1, i Mod 12 + 1).Text = R(i \ 12).Split(","c)(i Mod 12)
-                   Next
-                   ReadGrid()
-                   Dim S As New Section1 With {.MdiParent = M}
-                   S.Show() : UI.Pump(200)
                    Try
-                       Body(S)
+                       Body(UI.Section(True, {}, "ID,Name,Symbol,Color,X,Y,Top,Bottom,Length,Datum,Bearing,Incl",
+                                       "DH-1,Basalt,1,2,1020,4810,385,281,120,0,45,60", "DH-2,Gabbro,2,5,1480,4930,401,213,200,0,90,70"))
                    Finally
-                       UI.Answer(DialogResult.Yes) : S.Close() : UI.Pump()
+                       UI.CloseSections()
                    End Try
                End Sub)
     End Sub
-
-    Private Shared Function V(S As Section1, Name As String) As Object
-        Return GetType(Section1).GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(S)
-    End Function
 
     ' Answers BoxOptions1 with a line width, typed into its box, and a fill pattern.
     Private Shared Sub BoxOK(W As Integer, Fill As Integer)
@@ -46,7 +34,8 @@ Public Class DrawingToolsTests
 
     ' How many pixels of the chart in R pass Test.
     Private Shared Function Pixels(S As Section1, R As Rectangle, Test As Func(Of Color, Boolean)) As Integer
-        Dim B As New Bitmap(S.TChart1.Width, S.TChart1.Height), N = 0
+        Dim B As New Bitmap(S.TChart1.Width, S.TChart1.Height)
+        Dim N = 0
         S.TChart1.DrawToBitmap(B, New Rectangle(0, 0, B.Width, B.Height))
         For X = R.Left To R.Right
             For Y = R.Top To R.Bottom
@@ -63,21 +52,25 @@ Public Class DrawingToolsTests
                    Assert.All(S.ToolStrip1.Items.OfType(Of ToolStripButton), Sub(x) Assert.Equal(ToolStripItemPlacement.Main, x.Placement))
                    Dim Items() As ToolStripItem = {S.ToolStripButton5, S.BoxDraToolStripMenuItem, S.ToolStripButton12, S.ToolStripMenuItem15, S.ToolStripButton9}
                    Dim Dark As Func(Of Color, Boolean) = Function(C) C.GetBrightness() < 0.5
-                   Dim Filled = Pixels(S, New Rectangle(310, 120, 50, 60), Dark), Hollow = Pixels(S, New Rectangle(190, 120, 50, 60), Dark)
+                   Dim Filled = Pixels(S, New Rectangle(310, 120, 50, 60), Dark)
+                   Dim Hollow = Pixels(S, New Rectangle(190, 120, 50, 60), Dark)
                    For i = 0 To 4
                        BoxOK(i + 1, 3)
                        Items(i).PerformClick()
                        UI.Drag(S.TChart1, 60 + 120 * i, 100, 150 + 120 * i, 200)
                    Next
-                   Assert.Equal(5, V(S, "LineCount")) : Assert.Equal(5, S.DrawLine1.Lines.Count)
+                   Assert.Equal(5, V(S, "LineCount"))
+                   Assert.Equal(5, S.DrawLine1.Lines.Count)
                    Assert.Equal({"Line", "Box", "FilledBox", "FilledEllipse", "Ellipse"}, CType(V(S, "LineTypes"), String()).Skip(1))
-                   Assert.Equal(DrawLineStyle.Ellipse, S.DrawLine1.Lines(4).Style) : Assert.Equal(4, S.DrawLine1.Lines(3).Pen.Width)
+                   Assert.Equal(DrawLineStyle.Ellipse, S.DrawLine1.Lines(4).Style)
+                   Assert.Equal(4, S.DrawLine1.Lines(3).Pen.Width)
                    Assert.Equal(S.Points1.XScreenToValue(150), CType(V(S, "LineEndX"), Double())(1), 6)
                    Assert.True(Pixels(S, New Rectangle(310, 120, 50, 60), Dark) > Filled + 100)
                    Assert.Equal(Hollow, Pixels(S, New Rectangle(190, 120, 50, 60), Dark))
                    S.ToolStripButton3.PerformClick()
                    UI.Drag(S.TChart1, 100, 300, 200, 400)
-                   Assert.Equal(5, S.DrawLine1.Lines.Count) : Assert.Equal(5, V(S, "LineCount"))
+                   Assert.Equal(5, S.DrawLine1.Lines.Count)
+                   Assert.Equal(5, V(S, "LineCount"))
                End Sub)
     End Sub
 
@@ -87,7 +80,9 @@ Public Class DrawingToolsTests
                    UI.Answer(DialogResult.Cancel)
                    S.ToolStripButton4.PerformClick()
                    UI.Drag(S.TChart1, 100, 100, 200, 200)
-                   Assert.Equal(0, Cancel1) : Assert.Equal(0, S.DrawLine1.Lines.Count) : Assert.Equal(0, V(S, "LineCount"))
+                   Assert.Equal(0, Cancel1)
+                   Assert.Equal(0, S.DrawLine1.Lines.Count)
+                   Assert.Equal(0, V(S, "LineCount"))
                End Sub)
     End Sub
 
@@ -99,10 +94,12 @@ Public Class DrawingToolsTests
                                 S.FontDialog1.Color = Drawing.Color.Blue
                             End Sub)
                    S.InsertTextToolStripMenuItem.PerformClick()
-                   UI.Drag(S.TChart1, 200, 150, 200, 150) : UI.Drag(S.TChart1, 400, 300, 400, 300)
+                   UI.Drag(S.TChart1, 200, 150, 200, 150)
+                   UI.Drag(S.TChart1, 400, 300, 400, 300)
                    Assert.Equal(1, V(S, "TextCount"))
                    Dim T = CType(V(S, "TextTools"), RectangleTool())(1)
-                   Assert.Equal(200, T.Left) : Assert.Equal(16, T.Shape.Font.Size)
+                   Assert.Equal(200, T.Left)
+                   Assert.Equal(16, T.Shape.Font.Size)
                    ' "+" and Initialize re-plot the section: the text stays on its chart point.
                    Dim X = S.Points1.XScreenToValue(200)
                    S.ToolStripButton1.PerformClick()
@@ -116,7 +113,8 @@ Public Class DrawingToolsTests
                    Assert.Equal("Granite contact", T.Text)
                    UI.Answer(DialogResult.Cancel)
                    S.FontsToolStripMenuItem.PerformClick()
-                   Assert.Equal(16.0F, V(S, "FontSize1")) : Assert.Equal(0, CancelSelect)
+                   Assert.Equal(16.0F, V(S, "FontSize1"))
+                   Assert.Equal(0, CancelSelect)
                End Sub)
     End Sub
 
@@ -125,14 +123,17 @@ Public Class DrawingToolsTests
         Section(Sub(S)
                    UI.Answer(Sub(F)
                                  Dim D = CType(F, Font2)
-                                 D.Code = 65 : D.Clr = Drawing.Color.Red : CType(D.Box(1), NumericUpDown).Value = 30
+                                 D.Code = 65
+                                 D.Clr = Drawing.Color.Red
+                                 CType(D.Box(1), NumericUpDown).Value = 30
                                  D.cmdOK.PerformClick()
                              End Sub)
                    S.SymbolToolStripMenuItem.PerformClick()
                    UI.Drag(S.TChart1, 300, 200, 300, 200)
                    UI.Answer(Sub(F)
                                  Dim D = CType(F, StrikeSymb1)
-                                 CType(D.Box(0), NumericUpDown).Value = 45 : CType(D.Box(1), ComboBox).SelectedIndex = 1
+                                 CType(D.Box(0), NumericUpDown).Value = 45
+                                 CType(D.Box(1), ComboBox).SelectedIndex = 1
                                  D.cmdOK.PerformClick()
                              End Sub)
                    S.ToolStripMenuItem23.PerformClick()
@@ -186,14 +187,19 @@ Public Class DrawingToolsTests
                    S.ToolStripButton7.PerformClick()
                    UI.Drag(S.TChart1, 300, 100, 300, 100)
                    S.ToolStripButton2.PerformClick()
-                   Assert.Equal(0, V(S, "TextCount")) : Assert.Equal(1, V(S, "LineCount"))
+                   Assert.Equal(0, V(S, "TextCount"))
+                   Assert.Equal(1, V(S, "LineCount"))
                    S.UndoDrawToolStripMenuItem.PerformClick()
-                   Assert.Equal(0, V(S, "LineCount")) : Assert.Equal(0, S.DrawLine1.Lines.Count)
+                   Assert.Equal(0, V(S, "LineCount"))
+                   Assert.Equal(0, S.DrawLine1.Lines.Count)
                    Assert.False(S.UndoDrawToolStripMenuItem.Enabled)
                    S.ToolStripMenuItem11.PerformClick()
-                   Assert.Equal(1, V(S, "LineCount")) : Assert.Equal(1, S.DrawLine1.Lines.Count) : Assert.Equal(0, V(S, "TextCount"))
+                   Assert.Equal(1, V(S, "LineCount"))
+                   Assert.Equal(1, S.DrawLine1.Lines.Count)
+                   Assert.Equal(0, V(S, "TextCount"))
                    Assert.Equal("Line", CType(V(S, "LineTypes"), String())(1))
-                   Assert.True(S.UndoDrawToolStripMenuItem.Enabled) : Assert.False(S.ToolStripMenuItem11.Enabled)
+                   Assert.True(S.UndoDrawToolStripMenuItem.Enabled)
+                   Assert.False(S.ToolStripMenuItem11.Enabled)
                    S.ToolStripButton2.PerformClick()
                    Assert.Equal(0, S.DrawLine1.Lines.Count)
                End Sub)
@@ -212,11 +218,13 @@ Public Class DrawingToolsTests
                    S.SymbolPenToolStripMenuItem.PerformClick()
                    UI.Drag(S.TChart1, 150, 150, 150, 150)
                    UI.Raise(S.TChart1, "OnKeyDown", New KeyEventArgs(Keys.Delete))
-                   Assert.Equal(1, V(S, "LineCount")) : Assert.Equal(1, S.DrawLine1.Lines.Count)
+                   Assert.Equal(1, V(S, "LineCount"))
+                   Assert.Equal(1, S.DrawLine1.Lines.Count)
                    Assert.Equal(S.Points1.XScreenToValue(400), CType(V(S, "LineEndX"), Double())(1), 6)
                    UI.Drag(S.TChart1, 505, 300, 505, 300)
                    UI.Raise(S.TChart1, "OnKeyDown", New KeyEventArgs(Keys.Delete))
-                   Assert.Equal(0, V(S, "TextCount")) : Assert.Equal(1, V(S, "LineCount"))
+                   Assert.Equal(0, V(S, "TextCount"))
+                   Assert.Equal(1, V(S, "LineCount"))
                End Sub)
     End Sub
 
@@ -232,11 +240,15 @@ Public Class DrawingToolsTests
                    UI.Drag(S.TChart1, 300, 200, 300, 200)
                    UI.Answer(DialogResult.No)
                    S.DeleteAllToolStripMenuItem.PerformClick()
-                   Assert.Equal(1, V(S, "LineCount")) : Assert.Equal(1, V(S, "SymbolCount"))
+                   Assert.Equal(1, V(S, "LineCount"))
+                   Assert.Equal(1, V(S, "SymbolCount"))
                    UI.Answer(DialogResult.Yes)
                    S.ToolStripButton11.PerformClick()
-                   Assert.Equal(0, V(S, "LineCount")) : Assert.Equal(0, V(S, "SymbolCount")) : Assert.Equal(0, S.DrawLine1.Lines.Count)
-                   Assert.Equal(Holes, S.DrawLine2.Lines.Count) : Assert.False(S.UndoDrawToolStripMenuItem.Enabled)
+                   Assert.Equal(0, V(S, "LineCount"))
+                   Assert.Equal(0, V(S, "SymbolCount"))
+                   Assert.Equal(0, S.DrawLine1.Lines.Count)
+                   Assert.Equal(Holes, S.DrawLine2.Lines.Count)
+                   Assert.False(S.UndoDrawToolStripMenuItem.Enabled)
                End Sub)
     End Sub
 End Class

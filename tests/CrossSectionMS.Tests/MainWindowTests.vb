@@ -19,7 +19,8 @@ Public Class MainWindowTests
                    M.MoveRightToolStripMenuItem.PerformClick()
                    Assert.Equal(0, CInt(G.EnterKeyMoveTo))
                    G.Focus()
-                   G.Row = 1 : G.Col = 1
+                   G.Row = 1
+                   G.Col = 1
                    UI.Type("12~")
                    UI.Pump()
                    Assert.Equal("12", G.Cell(1, 1).Text)

@@ -5,7 +5,8 @@ Public Class MapTests
         Dim G = UI.ActiveGrid()
         M.MoveRightToolStripMenuItem.PerformClick()
         For r = 0 To Holes.Length - 1
-            G.Row = r + 2 : G.Col = 1
+            G.Row = r + 2
+            G.Col = 1
             UI.Type(Holes(r))
         Next
         Return M
@@ -15,9 +16,9 @@ Public Class MapTests
     Private Function OpenMap(M As MDIForm1) As XYGraph1
         M.ClassificationPlotToolStripMenuItem.PerformClick()
         UI.Pump()
-        CrossSectionMS.My.MyProject.Forms.XYOpt.OKButton.PerformClick()
+        F.XYOpt.OKButton.PerformClick()
         UI.Pump(300)
-        Return CrossSectionMS.My.MyProject.Forms.XYGraph1
+        Return F.XYGraph1
     End Function
 
     Private Function FourHoles() As XYGraph1
@@ -28,10 +29,12 @@ Public Class MapTests
     Public Sub MapShowsOnePointPerHoleAtItsPlaceInItsColour()
         UI.Run(Sub()
                    Dim Map = FourHoles()
-                   Dim X() = {100, 300, 200, 400}, Y() = {200, 250, 400, 100}, C() = {2, 3, 13, 5}
+                   Dim X() = {100, 300, 200, 400}
+                   Dim Y() = {200, 250, 400, 100}
+                   Dim C() = {2, 3, 13, 5}
                    Assert.True(Map.Visible)
-                   Assert.Same(CrossSectionMS.My.MyProject.Forms.MDIForm1, Map.MdiParent)
-                   Assert.True(CrossSectionMS.My.MyProject.Forms.DataTable1.Visible)
+                   Assert.Same(F.MDIForm1, Map.MdiParent)
+                   Assert.True(F.DataTable1.Visible)
                    Assert.Equal(4, Map.Points1.Count)
                    Assert.Equal(4, Numg)
                    Assert.Equal(4, GlobNumHoles)
@@ -53,7 +56,7 @@ Public Class MapTests
     Public Sub SelectingARowMarksThatHoleRedAndRestoresThePrevious()
         UI.Run(Sub()
                    Dim Map = FourHoles()
-                   Dim G = CrossSectionMS.My.MyProject.Forms.DataTable1.Grid1
+                   Dim G = F.DataTable1.Grid1
                    G.Row = 3
                    Assert.Equal(Drawing.Color.Red, Map.Points1.Colors(2))
                    G.Row = 2
@@ -63,9 +66,9 @@ Public Class MapTests
     End Sub
 
     Private Sub DoubleClick(Row As Integer)
-        Dim G = CrossSectionMS.My.MyProject.Forms.DataTable1.Grid1
+        Dim G = F.DataTable1.Grid1
         G.Row = Row
-        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(G, {EventArgs.Empty})
+        UI.Raise(G, "OnDoubleClick", EventArgs.Empty)
     End Sub
 
     <Fact>
@@ -91,9 +94,9 @@ Public Class MapTests
                    Dim Said = False
                    DoubleClick(3)
                    PlotFile1 = True
-                   UI.Answer(Sub(F)
+                   UI.Answer(Sub(D)
                                  Said = True
-                                 F.DialogResult = DialogResult.OK
+                                 D.DialogResult = DialogResult.OK
                              End Sub)
                    Map.SectionButton.PerformClick()
                    Assert.True(Said)
@@ -102,8 +105,8 @@ Public Class MapTests
                    Map.SectionButton.PerformClick()
                    UI.Pump()
                    Assert.False(PlotFile1)
-                   Assert.True(CrossSectionMS.My.MyProject.Forms.SectOpt1.Visible)
-                   CrossSectionMS.My.MyProject.Forms.SectOpt1.Close()
+                   Assert.True(F.SectOpt1.Visible)
+                   F.SectOpt1.Close()
                End Sub)
     End Sub
 
@@ -111,7 +114,7 @@ Public Class MapTests
     Public Sub ClosingTheMapClosesTheTableAndClearsThePicks()
         UI.Run(Sub()
                    Dim Map = FourHoles()
-                   Dim T = CrossSectionMS.My.MyProject.Forms.DataTable1
+                   Dim T = F.DataTable1
                    DoubleClick(2)
                    Assert.Equal(1, GlobSelHoles)
                    Map.Close()
@@ -127,15 +130,19 @@ Public Class MapTests
                    Dim Said = 0
                    Dim M = Sheet()
                    For i = 1 To 2
-                       UI.Answer(Sub(F)
+                       UI.Answer(Sub(D)
                                      Said += 1
-                                     F.DialogResult = DialogResult.OK
+                                     D.DialogResult = DialogResult.OK
                                  End Sub)
                        Assert.False(OpenMap(M).Visible)
                        Assert.Equal(i, Said)
-                       If i = 1 Then M.ActiveMdiChild.Close() : UI.Pump() : Assert.Null(Module1.Main)
+                       If i = 1 Then
+                           M.ActiveMdiChild.Close()
+                           UI.Pump()
+                           Assert.Null(Module1.Main)
+                       End If
                    Next
-                   CrossSectionMS.My.MyProject.Forms.XYOpt.Close()
+                   F.XYOpt.Close()
                End Sub)
     End Sub
 End Class

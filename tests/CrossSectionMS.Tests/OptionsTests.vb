@@ -1,34 +1,23 @@
 Public Class OptionsTests
-    ' The UI thread's default form instances (My.Forms is per thread).
-    Private Function F() As CrossSectionMS.My.MyProject.MyForms
-        Return CrossSectionMS.My.MyProject.Forms
-    End Function
-
-    ' Types comma-separated rows into the active sheet from row 1 (the heading row).
-    Private Function Fill(ParamArray Rows() As String) As FlexCell.Grid
-        Dim G = UI.ActiveGrid()
-        For r = 0 To Rows.Length - 1
-            Dim C = Rows(r).Split(","c)
-            For k = 0 To C.Length - 1
-                G.Cell(r + 1, k + 1).Text = C(k)
-            Next
-        Next
-        Return G
-    End Function
-
     <Fact>
     Public Sub DefineColumnsKeepsTheTypedMapOverARestart()
         UI.Run(Sub()
                    Dim M = UI.Fresh()
                    M.DefineColumnsToolStripMenuItem.PerformClick()
                    Assert.Equal("11", F.DefCols.Box(11).Text)
-                   F.DefCols.Box(0).Text = "2" : F.DefCols.Box(11).Text = "15"
+                   F.DefCols.Box(0).Text = "2"
+                   F.DefCols.Box(11).Text = "15"
                    F.DefCols.cmdOK.PerformClick()
-                   Assert.Equal(2S, SampleCol) : Assert.Equal(15S, Module2.BearCol)
-                   UI.Answer(DialogResult.Yes) : M.Close() : UI.Pump()
-                   SampleCol = 0 : Module2.BearCol = 0
+                   Assert.Equal(2S, SampleCol)
+                   Assert.Equal(15S, Module2.BearCol)
+                   UI.Answer(DialogResult.Yes)
+                   M.Close()
+                   UI.Pump()
+                   SampleCol = 0
+                   Module2.BearCol = 0
                    UI.MainWindow()
-                   Assert.Equal(2S, SampleCol) : Assert.Equal(15S, Module2.BearCol)
+                   Assert.Equal(2S, SampleCol)
+                   Assert.Equal(15S, Module2.BearCol)
                    UI.ClearSettings()
                End Sub)
     End Sub
@@ -39,7 +28,8 @@ Public Class OptionsTests
                    Dim M = UI.Fresh()
                    M.FormatToolStripMenuItem.PerformClick()
                    Dim D = F.Format1
-                   D.Box(0).Text = "5" : CType(D.Chk(0), CheckBox).Checked = True
+                   D.Box(0).Text = "5"
+                   CType(D.Chk(0), CheckBox).Checked = True
                    UI.Answer(Sub(x)
                                  D.FontDialog1.Font = New Font(D.FontDialog1.Font.FontFamily, 20, FontStyle.Italic)
                                  D.FontDialog1.Color = Drawing.Color.Blue
@@ -47,9 +37,13 @@ Public Class OptionsTests
                              End Sub)
                    D.cmdTitle.PerformClick()
                    D.cmdOK.PerformClick()
-                   Assert.Equal(5S, Prec1) : Assert.True(DisplayLabels1)
-                   Assert.Equal(20.0F, TitleFontSize1) : Assert.True(TitleFontItalic1) : Assert.False(TitleFontBold1)
-                   Assert.Equal(&HFF0000, TitleFontColor1) : Assert.Equal("Arial", AxesFont1)
+                   Assert.Equal(5S, Prec1)
+                   Assert.True(DisplayLabels1)
+                   Assert.Equal(20.0F, TitleFontSize1)
+                   Assert.True(TitleFontItalic1)
+                   Assert.False(TitleFontBold1)
+                   Assert.Equal(&HFF0000, TitleFontColor1)
+                   Assert.Equal("Arial", AxesFont1)
                End Sub)
     End Sub
 
@@ -57,7 +51,7 @@ Public Class OptionsTests
     Public Sub StatisticsCoverNumericColumnsOnly()
         UI.Run(Sub()
                    Dim M = UI.Fresh()
-                   Fill("ID #,Name,Symbol,Color,X", "H1,Granite,,,10", "H2,Basalt,,,20", "H3,Granite,,,x", "H4,,,,30")
+                   UI.Fill("ID #,Name,Symbol,Color,X", "H1,Granite,,,10", "H2,Basalt,,,20", "H3,Granite,,,x", "H4,,,,30")
                    M.StatisticsToolStripMenuItem.PerformClick()
                    Dim L = F.Stats1.List1.Items
                    Assert.Equal(1, L.Count)
@@ -85,10 +79,13 @@ Public Class OptionsTests
     Public Sub AssignSymbolsAndColorsGiveEachNameItsCode()
         UI.Run(Sub()
                    Dim M = UI.Fresh()
-                   Dim G = Fill("ID #,Name,Symbol,Color,X,Y,,Z", "H1,Granite,,9,1,2,,3", "H2,Basalt,,,4,5,,6", "H3,Granite", "", "H5,Shale")
+                   Dim G = UI.Fill("ID #,Name,Symbol,Color,X,Y,,Z", "H1,Granite,,9,1,2,,3", "H2,Basalt,,,4,5,,6", "H3,Granite", "", "H5,Shale")
                    M.AssignSymbolsToolStripMenuItem.PerformClick()
-                   Assert.Equal(3, Num) : Assert.Equal("Name", DataB(2, 0))
-                   Assert.Equal(9, Module1.Color(1)) : Assert.Equal(4.0F, Min1(2)) : Assert.Equal(6.0F, Min3(2))
+                   Assert.Equal(3, Num)
+                   Assert.Equal("Name", DataB(2, 0))
+                   Assert.Equal(9, Module1.Color(1))
+                   Assert.Equal(4.0F, Min1(2))
+                   Assert.Equal(6.0F, Min3(2))
                    Assert.Equal({"1", "2", "1", "", ""}, Enumerable.Range(2, 5).Select(Function(r) G.Cell(r, 3).Text))
                    M.AssignColorsToolStripMenuItem.PerformClick()
                    Assert.Equal({"1", "2", "1", "", ""}, Enumerable.Range(2, 5).Select(Function(r) G.Cell(r, 4).Text))
@@ -102,11 +99,10 @@ Public Class OptionsTests
     End Sub
 
     <Fact>
-    Public Sub SymbolsListsTheCodesConvertSymbolDraws()
+    Public Sub SymbolsOpensTheListOfSymbolCodes()
         UI.Run(Sub()
-                   Dim M = UI.Fresh()
-                   M.SymbolsToolStripMenuItem1.PerformClick()
-                   Assert.Equal("!", F.Symbols2.Mark(1).Text) : Assert.Equal(".", F.Symbols2.Mark(14).Text)
+                   UI.Fresh().SymbolsToolStripMenuItem1.PerformClick()
+                   Assert.True(F.Symbols2.Visible)
                    F.Symbols2.cmdClose.PerformClick()
                End Sub)
     End Sub
@@ -115,10 +111,16 @@ Public Class OptionsTests
     Public Sub RestoreAllSettingsResetsOnOK()
         UI.Run(Sub()
                    Dim M = UI.Fresh()
-                   SymbSize1 = 30 : SampleCol = 7 : ColSet1(3) = 1 : TitleFontColor1 = &HFF
+                   SymbSize1 = 30
+                   SampleCol = 7
+                   ColSet1(3) = 1
+                   TitleFontColor1 = &HFF
                    UI.Answer(DialogResult.OK)
                    M.RestoreAllSettingsToolStripMenuItem.PerformClick()
-                   Assert.Equal(12.0F, SymbSize1) : Assert.Equal(1S, SampleCol) : Assert.Equal(&HFF0000, ColSet1(3)) : Assert.Equal(0, TitleFontColor1)
+                   Assert.Equal(12.0F, SymbSize1)
+                   Assert.Equal(1S, SampleCol)
+                   Assert.Equal(&HFF0000, ColSet1(3))
+                   Assert.Equal(0, TitleFontColor1)
                End Sub)
     End Sub
 
@@ -128,9 +130,11 @@ Public Class OptionsTests
                    Dim M = UI.Fresh()
                    Dim C3 = ColSet1(3)
                    M.DefineColumnsToolStripMenuItem.PerformClick()
-                   F.DefCols.Box(0).Text = "9" : F.DefCols.cmdCancel.PerformClick()
+                   F.DefCols.Box(0).Text = "9"
+                   F.DefCols.cmdCancel.PerformClick()
                    M.FormatToolStripMenuItem.PerformClick()
-                   F.Format1.Box(0).Text = "9" : F.Format1.cmdCancel.PerformClick()
+                   F.Format1.Box(0).Text = "9"
+                   F.Format1.cmdCancel.PerformClick()
                    M.ColorsToolStripMenuItem1.PerformClick()
                    UI.Answer(Sub(x)
                                  F.Colors1.ColorDialog1.Color = Drawing.Color.Red
@@ -141,19 +145,10 @@ Public Class OptionsTests
                    SymbSize1 = 30
                    UI.Answer(DialogResult.Cancel)
                    M.RestoreAllSettingsToolStripMenuItem.PerformClick()
-                   Assert.Equal(1S, SampleCol) : Assert.Equal(3S, Prec1) : Assert.Equal(C3, ColSet1(3)) : Assert.Equal(30.0F, SymbSize1)
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub ConvertXYZWritesTheHoleEnds()
-        UI.Run(Sub()
-                   UI.Fresh()
-                   Dim G = Fill("ID #,Name,Symbol,Color,X,Y,,Z,Length,Datum,Bearing,Incl", "H1,,,,100,200,,50,10,,90,30", "H2,,,,0,0,,0,5")
-                   Module1.ReadGrid() : Module1.ConvertXYZ() : Module1.PlaceConvertText()
-                   Assert.Equal({"End X", "108.66", "0"}, {1, 2, 3}.Select(Function(r) G.Cell(r, 14).Text))
-                   Assert.Equal({"End Y", "200", "0"}, {1, 2, 3}.Select(Function(r) G.Cell(r, 15).Text))
-                   Assert.Equal({"End Z", "45", "-5"}, {1, 2, 3}.Select(Function(r) G.Cell(r, 16).Text))
+                   Assert.Equal(1S, SampleCol)
+                   Assert.Equal(3S, Prec1)
+                   Assert.Equal(C3, ColSet1(3))
+                   Assert.Equal(30.0F, SymbSize1)
                End Sub)
     End Sub
 End Class

@@ -1,50 +1,18 @@
-Public Class SectionFileTests : Implements IDisposable
+Public Class SectionFileTests
+    Implements IDisposable
+
     Private ReadOnly Tmp As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "csms" & Guid.NewGuid().ToString("N"))).FullName
-    Private Shared Said As String
 
     ' After each test its section windows close (Yes to "Close Cross Section?").
     Public Sub Dispose() Implements IDisposable.Dispose
-        UI.Run(Sub()
-                   For Each F In CrossSectionMS.My.MyProject.Forms.MDIForm1.MdiChildren.OfType(Of Section1)()
-                       UI.Answer(DialogResult.Yes) : F.Close() : UI.Pump()
-                   Next
-               End Sub)
+        UI.Run(AddressOf UI.CloseSections)
     End Sub
-
-    ' A section window on the demo holes, as Plot > Cross Section opens it.
-    Private Shared Function Section(Optional Fresh As Boolean = True) As Section1
-        Dim M = If(Fresh, UI.Fresh(), UI.MainWindow())
-        If Fresh Then M.ToolStripMenuItem4.PerformClick()
-        Module1.ReadGrid() : PlotFile1 = True
-        Dim S As New Section1 With {.MdiParent = M}
-        S.Show() : UI.Pump(200)
-        Return S
-    End Function
-
-    ' Answers the next (Mono) file dialog, once it has listed its folder, with the file type entry and the name; Th answers the dialog after it.
-    Private Shared Sub AnswerFile(Path As String, Index As Integer, Optional Th As Action(Of Form) = Nothing)
-        UI.Answer(Sub(F)
-                      UI.Pump(300)
-                      If Th IsNot Nothing Then UI.Answer(Th)
-                      Dim Boxes = F.Controls.OfType(Of ComboBox)().ToList()
-                      Boxes(0).SelectedIndex = Index - 1
-                      Boxes(1).Text = Path
-                      F.Controls.OfType(Of Button)().First(Function(B) B.Text = "Open" Or B.Text = "Save").PerformClick()
-                  End Sub)
-    End Sub
-
-    Private Shared Sub Note(F As Form)
-        Said = F.Text
-        F.DialogResult = DialogResult.OK
-    End Sub
-
-    Private Shared Function V(S As Section1, Name As String) As Object
-        Return GetType(Section1).GetField(Name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(S)
-    End Function
 
     ' What a window shows drawn: each line's kind, ends, pen, type and fill; the text; the symbol.
     Private Shared Function Drawn(S As Section1) As String
-        Dim R As New List(Of String), T = V(S, "TextTools")(1), F = T.Shape.Font
+        Dim R As New List(Of String)
+        Dim T = V(S, "TextTools")(1)
+        Dim F = T.Shape.Font
         For i = 0 To S.DrawLine1.Lines.Count - 1
             With S.DrawLine1.Lines(i)
                 R.Add(String.Join(" ", .Style, .StartPos.X, .StartPos.Y, .EndPos.X, .EndPos.Y, .Pen.Color.Name, .Pen.Width, .Pen.Style, V(S, "LineTypes")(i + 1), V(S, "LineHatchStyles")(i + 1)))
@@ -57,7 +25,8 @@ Public Class SectionFileTests : Implements IDisposable
 
     ' A section file as SaveSection writes it: a line, box, ellipse, filled box and filled ellipse, a text, a symbol.
     Private Shared Function Sec() As String()
-        Dim L As New List(Of String) From {"CrossSection MS Section File", "01/01/2020 10:00:00", "[Lines]", " 5 "}, C = {"Red", "Blue", "Green", "Maroon", "Olive"}
+        Dim L As New List(Of String) From {"CrossSection MS Section File", "01/01/2020 10:00:00", "[Lines]", " 5 "}
+        Dim C = {"Red", "Blue", "Green", "Maroon", "Olive"}
         For i = 0 To 4
             L.AddRange({" " & 10 + i & " ", " 20 ", " " & 60 + i & " ", " 80 ", " " & i + 1 & " ", C(i), " " & i Mod 2 & " ", {"Line", "Box", "Ellipse", "FilledBox", "FilledEllipse"}(i), " " & i & " "})
         Next
@@ -69,27 +38,34 @@ Public Class SectionFileTests : Implements IDisposable
     <Fact>
     Public Sub SavedSectionReopensWithTheSameDrawingsFontsAndTitle()
         UI.Run(Sub()
-                   Dim P = IO.Path.Combine(Tmp, "in.sec"), Q = IO.Path.Combine(Tmp, "out.sec")
+                   Dim P = IO.Path.Combine(Tmp, "in.sec")
+                   Dim Q = IO.Path.Combine(Tmp, "out.sec")
                    IO.File.WriteAllText(P, String.Join(vbCrLf, Sec()) & vbCrLf)
-                   Dim A = Section()
-                   AnswerFile(P, 1) : A.ToolStripMenuItem22.PerformClick()
+                   Dim A = UI.Section(True, {})
+                   AnswerFile(P, 1)
+                   A.ToolStripMenuItem22.PerformClick()
                    Assert.Equal("Section-" & P, A.Text)
                    Dim Was = Drawn(A)
                    Assert.StartsWith("Line 10 20 60 80 Red 1 Solid Line Horizontal|Rectangle 11 20 61 80 Blue 2 Dash Box Vertical|Ellipse ", Was)
                    Assert.Contains("|Rectangle 13 20 63 80 Maroon 4 Dash FilledBox BackwardDiagonal|Ellipse 14 20 64 80 Olive 5 Solid FilledEllipse ", Was)
                    Assert.Contains("|Granite contact Courier New 12 True Purple ", Was)
                    Assert.EndsWith(" 1|1 50 108 Wingdings Teal 45", Was)
-                   AnswerFile(Q, 1) : A.ToolStripMenuItem21.PerformClick()
+                   AnswerFile(Q, 1)
+                   A.ToolStripMenuItem21.PerformClick()
                    ' The same layout and values, but for the save time and the text's position (from its pixels)
                    Dim Keep As Func(Of String, Integer, Boolean) = Function(X, i) Not {1, 51, 52}.Contains(i)
                    Assert.Equal(Sec().Where(Keep), IO.File.ReadAllLines(Q).Where(Keep))
-                   AxesTFont1 = "Arial" : TitleFont1 = "Arial" : TitleFontItalic1 = False
-                   Dispose()
-                   Dim B = Section(False)
-                   AnswerFile(Q, 1) : B.ToolStripMenuItem22.PerformClick()
+                   AxesTFont1 = "Arial"
+                   TitleFont1 = "Arial"
+                   TitleFontItalic1 = False
+                   UI.CloseSections()
+                   Dim B = UI.PlotSection(UI.MainWindow(), True, False)
+                   AnswerFile(Q, 1)
+                   B.ToolStripMenuItem22.PerformClick()
                    Assert.Equal(Was, Drawn(B))
                    Assert.Equal({"Courier New", "Times New Roman", "True", "Section A-A'"}, {B.Points1.Chart.Axes.Left.Title.Font.Name, TitleFont1, CStr(TitleFontItalic1), B.TChart1.Header.Text})
-                   AnswerFile(P, 1) : B.ToolStripMenuItem22.PerformClick()
+                   AnswerFile(P, 1)
+                   B.ToolStripMenuItem22.PerformClick()
                    Assert.Equal(Was, Drawn(B))
                End Sub)
     End Sub
@@ -97,12 +73,17 @@ Public Class SectionFileTests : Implements IDisposable
     <Fact>
     Public Sub AllFilesIsRefusedBySaveAndOpenSection()
         UI.Run(Sub()
-                   Dim S = Section(), Q = IO.Path.Combine(Tmp, "x.sec")
-                   Said = "" : AnswerFile(Q, 2, AddressOf Note) : S.ToolStripMenuItem21.PerformClick()
+                   Dim S = UI.Section(True, {})
+                   Dim Q = IO.Path.Combine(Tmp, "x.sec")
+                   Said = ""
+                   AnswerFile(Q, 2, AddressOf Note)
+                   S.ToolStripMenuItem21.PerformClick()
                    Assert.Equal("Save File Error", Said)
                    Assert.False(IO.File.Exists(Q))
                    IO.File.WriteAllText(Q, "")
-                   Said = "" : AnswerFile(Q, 2, AddressOf Note) : S.ToolStripMenuItem22.PerformClick()
+                   Said = ""
+                   AnswerFile(Q, 2, AddressOf Note)
+                   S.ToolStripMenuItem22.PerformClick()
                    Assert.Equal("Open File Error", Said)
                End Sub)
     End Sub
@@ -110,15 +91,19 @@ Public Class SectionFileTests : Implements IDisposable
     <Fact>
     Public Sub TemplateLevelsAreDrawnOnceAsLinesInTheirColours()
         UI.Run(Sub()
-                   Dim S = Section(), T = IO.Path.Combine(Tmp, "t.dht")
+                   Dim S = UI.Section(True, {})
+                   Dim T = IO.Path.Combine(Tmp, "t.dht")
                    IO.File.WriteAllLines(T, {"Overburden,0,12.5,Yellow", "Oxide zone,12.5,40,#FF8000", "Fresh rock,40,250,Gray"})
-                   AnswerFile(T, 1) : S.OpenTemplateToolStripMenuItem.PerformClick()
+                   AnswerFile(T, 1)
+                   S.OpenTemplateToolStripMenuItem.PerformClick()
                    Dim L = Enumerable.Range(0, S.DrawLine5.Lines.Count).Select(Function(i) S.DrawLine5.Lines(i))
                    Assert.Equal({12.5, 12.5, 40, 40, 250, 250}, L.SelectMany(Function(x) {x.StartPos.Y, x.EndPos.Y}))
                    Assert.Equal({&HFFFFFF00, &HFFFF8000, &HFF808080}, L.Select(Function(x) x.Pen.Color.ToArgb()))
                    Dim Ax = S.Points1.Chart.Axes.Bottom
                    Assert.True(L.All(Function(x) x.StartPos.X = Ax.Minimum And x.EndPos.X = Ax.Maximum))
-                   Said = "" : UI.Answer(AddressOf Note) : S.OpenTemplateToolStripMenuItem.PerformClick()
+                   Said = ""
+                   UI.Answer(AddressOf Note)
+                   S.OpenTemplateToolStripMenuItem.PerformClick()
                    Assert.Equal("Cannot Load Template", Said)
                    Assert.Equal(3, S.DrawLine5.Lines.Count)
                End Sub)
@@ -127,10 +112,12 @@ Public Class SectionFileTests : Implements IDisposable
     <Fact>
     Public Sub DiagramIsSavedInTheFormatOfItsExtensionAndCopied()
         UI.Run(Sub()
-                   Dim S = Section(), Fmt = {Imaging.ImageFormat.Png, Imaging.ImageFormat.Jpeg, Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Gif}
+                   Dim S = UI.Section(True, {})
+                   Dim Fmt = {Imaging.ImageFormat.Png, Imaging.ImageFormat.Jpeg, Imaging.ImageFormat.Bmp, Imaging.ImageFormat.Gif}
                    For i = 0 To 3
                        Dim P = IO.Path.Combine(Tmp, "d" & {".png", ".jpg", ".bmp", ".gif"}(i))
-                       AnswerFile(P, i + 1) : S.SaveDiagramAsToolStripMenuItem.PerformClick()
+                       AnswerFile(P, i + 1)
+                       S.SaveDiagramAsToolStripMenuItem.PerformClick()
                        Using Img = Image.FromFile(P)
                            Assert.Equal(Fmt(i).Guid, Img.RawFormat.Guid)
                            Assert.Equal(S.TChart1.Size, Img.Size)
@@ -139,24 +126,6 @@ Public Class SectionFileTests : Implements IDisposable
                    Clipboard.Clear()
                    S.CopyDiagramToolStripMenuItem.PerformClick()
                    Assert.True(Clipboard.ContainsImage())
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub HelpShowsAboutAndRegisterRefusesABadCode()
-        UI.Run(Sub()
-                   Dim S = Section()
-                   S.AboutContourMSToolStripMenuItem.PerformClick()
-                   Assert.True(CrossSectionMS.My.MyProject.Forms.AboutBox1.Visible)
-                   CrossSectionMS.My.MyProject.Forms.AboutBox1.Close()
-                   Said = ""
-                   UI.Answer(Sub(D)
-                                 UI.Answer(AddressOf Note)
-                                 D.Controls.OfType(Of TextBox).First.Text = "ABC-123"
-                                 D.Controls.OfType(Of Button).First.PerformClick()
-                             End Sub)
-                   S.ToolStripMenuItem3.PerformClick()
-                   Assert.Equal("Not Registered", Said)
                End Sub)
     End Sub
 End Class

@@ -4,11 +4,7 @@ Public Class SectionTests
 
     ' Section windows left open would ask "Close Cross Section?" when the next test restarts the program.
     Public Sub Dispose() Implements IDisposable.Dispose
-        UI.Run(Sub()
-                   For Each F In CrossSectionMS.My.MyProject.Forms.MDIForm1.MdiChildren.OfType(Of Section1)
-                       F.Dispose()
-                   Next
-               End Sub)
+        UI.Run(AddressOf UI.CloseSections)
     End Sub
 
     ' Four holes, DH4 in two intervals: ID, name, symbol, colour code, X, Y, top, bottom, length, datum, bearing, inclination.
@@ -16,22 +12,6 @@ Public Class SectionTests
         "DH1,Granite,1,3,1000,5000,0,100,100,350,0,90", "DH2,Basalt,1,13,1100,5020,0,80,80,340,90,60",
         "DH3,Granite,1,3,1200,4990,0,120,120,360,270,45", "DH4,Basalt,1,13,1300,5010,0,50,50,330,0,90",
         "DH4,Basalt,1,13,1300,5010,50,100,50,330,0,90"}
-
-    ' Types the sheet, runs Plot > Cross Section and OK with the options: along easting, then elevation, topographic
-    ' scale, bearing, true dip.
-    Private Function Plot(East As Boolean, ParamArray Checks() As Boolean) As Section1
-        Dim M = UI.Fresh()
-        Dim G = UI.ActiveGrid()
-        G.Focus()
-        For r = 0 To Holes.Length - 1
-            Dim C = Holes(r).Split(","c)
-            For k = 0 To C.Length - 1
-                G.Row = r + 1 : G.Col = k + 1
-                UI.Type(C(k) & "~")
-            Next
-        Next
-        Return UI.PlotSection(M, East, False, Checks)
-    End Function
 
     ' The hole labels shown on the chart.
     Private Function Labels(F As Section1) As String
@@ -51,7 +31,8 @@ Public Class SectionTests
         Assert.Equal({x1, y1, x2, y2}, {L.StartPos.X, L.StartPos.Y, L.EndPos.X, L.EndPos.Y}, New Comparer)
     End Sub
 
-    Private Class Comparer : Implements IEqualityComparer(Of Double)
+    Private Class Comparer
+        Implements IEqualityComparer(Of Double)
         Public Function Equals1(a As Double, b As Double) As Boolean Implements IEqualityComparer(Of Double).Equals
             Return Math.Abs(a - b) < 0.01
         End Function
@@ -63,7 +44,7 @@ Public Class SectionTests
     <Fact>
     Public Sub EastingDepthSectionDrawsEachHoleFromItsCollar()
         UI.Run(Sub()
-                   Dim F = Plot(True)
+                   Dim F = UI.Section(True, {}, Holes)
                    Assert.Equal("Section-UNNAMED 1", F.Text)
                    Assert.Equal("DH1,DH2,DH3,DH4", Labels(F))
                    ' ends x 1000, 1140, 1284.85, 1300: section start 1000 - 30; no topography, so collars at depth 0
@@ -72,7 +53,8 @@ Public Class SectionTests
                    ' 5 traces, 4 collar ticks a hole, ground line in 5 pieces
                    Assert.Equal(26, F.DrawLine2.Lines.Count)
                    Assert.True(F.TChart1.Axes.Left.Inverted)
-                   Assert.Equal(0, F.TChart1.Axes.Bottom.Minimum) : Assert.Equal(360, F.TChart1.Axes.Bottom.Maximum, 2)
+                   Assert.Equal(0, F.TChart1.Axes.Bottom.Minimum)
+                   Assert.Equal(360, F.TChart1.Axes.Bottom.Maximum, 2)
                    Assert.Equal("Depth (m)", F.TChart1.Axes.Left.Title.Text)
                    Assert.Equal("Distance along Easting (m)", F.TChart1.Axes.Bottom.Title.Text)
                    F.Width = F.Width + 100
@@ -84,7 +66,7 @@ Public Class SectionTests
     <Fact>
     Public Sub NorthingElevationSectionProjectsTheBearing()
         UI.Run(Sub()
-                   Dim F = Plot(False, True, True, True)
+                   Dim F = UI.Section(False, {True, True, True}, Holes)
                    Assert.Equal("DH1,DH2,DH3,DH4", Labels(F))
                    ' collars along northing from 4990 - 3; DH2 dips east, so it drops straight down in this section
                    Line(F, 0, 13, 350, 13, 250)
@@ -92,11 +74,11 @@ Public Class SectionTests
                    Assert.False(F.TChart1.Axes.Left.Inverted)
                    Assert.Equal("Elevation (m)", F.TChart1.Axes.Left.Title.Text)
                    ' With true dip as well, it still drops straight down.
-                   F = Plot(False, True, True, True, True)
+                   F = UI.Section(False, {True, True, True, True}, Holes)
                    Line(F, 1, 33, 340, 33, 270.72)
                    ' Without bearing, every hole leans along the section: DH2 by 40 (80 at 60 degrees), DH3 by 84.85,
                    ' so the section starts 8.49 before DH3's collar and DH2's collar is at 5020 - 4981.51.
-                   F = Plot(False, True, True, False)
+                   F = UI.Section(False, {True, True, False}, Holes)
                    Line(F, 1, 38.49, 340, 78.49, 270.72)
                    ' DH4's second interval goes on down from the first.
                    Line(F, 4, 28.49, 280, 28.49, 230)
@@ -107,11 +89,19 @@ Public Class SectionTests
     Public Sub HolesPickedOnTheMapPlotTheSameWay()
         UI.Run(Sub()
                    Dim M = UI.Fresh()
-                   GlobNumHoles = 3 : GlobSelHoles = 2
-                   GlobHoleID = {"", "A", "B", "C"} : GlobSelHoleID = {"", "C", "A"}
-                   GlobSectX = {0, 10, 20, 40} : GlobSectY = {0, 0, 0, 0} : GlobSEctZ = {0, 0, 0, 0}
-                   GlobBear = {0, 0, 0, 0} : GlobIncl = {0, 90, 90, 90} : GlobLength = {0, 30, 30, 60}
-                   GlobDatum = {0, 0, 0, 0} : GlobColor = {0, 1, 2, 3} : GlobName = {"", "", "", ""}
+                   GlobNumHoles = 3
+                   GlobSelHoles = 2
+                   GlobHoleID = {"", "A", "B", "C"}
+                   GlobSelHoleID = {"", "C", "A"}
+                   GlobSectX = {0, 10, 20, 40}
+                   GlobSectY = {0, 0, 0, 0}
+                   GlobSEctZ = {0, 0, 0, 0}
+                   GlobBear = {0, 0, 0, 0}
+                   GlobIncl = {0, 90, 90, 90}
+                   GlobLength = {0, 30, 30, 60}
+                   GlobDatum = {0, 0, 0, 0}
+                   GlobColor = {0, 1, 2, 3}
+                   GlobName = {"", "", "", ""}
                    Module1.Color = New Integer(3) {}
                    PlotFile1 = False
                    Dim F = UI.PlotSection(M, True, True)
@@ -139,7 +129,7 @@ Public Class SectionTests
     <Fact>
     Public Sub CloseAsksFirst()
         UI.Run(Sub()
-                   Dim F = Plot(True, False, True)
+                   Dim F = UI.Section(True, {False, True}, Holes)
                    UI.Answer(DialogResult.No)
                    F.CloseToolStripMenuItem.PerformClick()
                    UI.Pump()

@@ -1,32 +1,11 @@
 
 ' The section window's Options items: view, vertical scale, borders, axes, plot size, legend, editor.
 Public Class SectionViewTests
-    ' Three vertical holes: symbols 1, 2, 1 in colour codes 3, 13, 3.
+    ' Three vertical holes: symbols 1, 2, 1 in colour codes 3, 13, 3. Each test plots them along easting, in depth,
+    ' on the topographic scale.
     Private ReadOnly Holes() As String = {"ID #,Name,Symbol,Color,Easting,Northing,Top,Bottom,Length,Datum,Bearing,Incl",
         "DH1,Granite,1,3,1000,5000,0,100,100,350,0,90", "DH2,Basalt,2,13,1100,5020,0,80,80,340,0,90",
         "DH3,Granite,1,3,1200,4990,0,120,120,360,0,90"}
-
-    ' The sheet, the options (along easting, depth, topographic scale, /1) and the section window.
-    Private Function Open() As Section1
-        For Each S In CrossSectionMS.My.MyProject.Forms.MDIForm1.MdiChildren.OfType(Of Section1)
-            UI.Answer(DialogResult.Yes)
-            S.Close()
-        Next
-        Dim M = UI.Fresh()
-        Dim G = UI.ActiveGrid()
-        For r = 0 To Holes.Length - 1
-            Dim V = Holes(r).Split(","c)
-            For c = 0 To V.Length - 1
-                G.Cell(r + 1, c + 1).Text = V(c)
-            Next
-        Next
-        ReadGrid()
-        PlotFile1 = True : UseEasting = True : UseElev = False : bUncert = False : TopoScale1 = True : UseBear = False : VertScale1 = "/1"
-        Dim F As New Section1 With {.MdiParent = M}
-        F.Show()
-        UI.Pump(100)
-        Return F
-    End Function
 
     ' Answers the next dialog of type T: Act fills it in, then OK, or the window is closed.
     Private Sub Reply(Of T As Form)(Act As Action(Of T), OK As Boolean)
@@ -57,20 +36,26 @@ Public Class SectionViewTests
     <Fact>
     Public Sub ZoomReduceAndThreeD()
         UI.Run(Sub()
-                   Dim F = Open()
-                   Dim C = F.TChart1, B As Bitmap = Nothing
-                   Dim First = Picture(C), Cx = C.Width / 2, Right = F.Points1.CalcXPosValue(C.Axes.Bottom.Maximum)
+                   Dim F = UI.Section(True, {False, True}, Holes)
+                   Dim C = F.TChart1
+                   Dim B As Bitmap = Nothing
+                   Dim First = Picture(C)
+                   Dim Cx = C.Width / 2
+                   Dim Right = F.Points1.CalcXPosValue(C.Axes.Bottom.Maximum)
                    F.ToolStripMenuItem26.PerformClick()
                    Assert.Equal(50, C.Aspect.Zoom)
                    Assert.Equal(Cx + (Right - Cx) / 2, F.Points1.CalcXPosValue(C.Axes.Bottom.Maximum), 1)
                    ' The first hole's trace is drawn where the conversions put its middle.
-                   Dim L = F.DrawLine2.Lines(0), X = F.Points1.CalcXPosValue(L.StartPos.X), Y = F.Points1.CalcYPosValue((L.StartPos.Y + L.EndPos.Y) / 2)
+                   Dim L = F.DrawLine2.Lines(0)
+                   Dim X = F.Points1.CalcXPosValue(L.StartPos.X)
+                   Dim Y = F.Points1.CalcYPosValue((L.StartPos.Y + L.EndPos.Y) / 2)
                    Picture(C, B)
                    Assert.Contains(Enumerable.Range(-1, 3), Function(d) B.GetPixel(X + d, Y).GetBrightness() < 0.9)
                    F.ToolStripMenuItem28.PerformClick()
                    Assert.Equal(First, Picture(C))
                    F.ToolStripMenuItem34.PerformClick()
-                   Dim W = C.Width, H = C.Height
+                   Dim W = C.Width
+                   Dim H = C.Height
                    Assert.Equal(F.Width, W)
                    F.TrueToolStripMenuItem1.PerformClick()
                    Assert.Equal({CInt(W * 0.5), CInt(H * 0.5)}, {C.Width, C.Height})
@@ -86,8 +71,9 @@ Public Class SectionViewTests
     <Fact>
     Public Sub PlusScrollAndInitialize()
         UI.Run(Sub()
-                   Dim F = Open()
-                   Dim C = F.TChart1, W = C.Width
+                   Dim F = UI.Section(True, {False, True}, Holes)
+                   Dim C = F.TChart1
+                   Dim W = C.Width
                    Assert.False(F.HScrollBar1.Visible)
                    F.ToolStripButton1.PerformClick()
                    Assert.Equal(CInt(W * 1.25), C.Width)
@@ -99,7 +85,9 @@ Public Class SectionViewTests
                    Assert.Equal(F.Width \ 2 - CInt(C.Width * 0.8), C.Left, 1)
                    ' Scroll Axes: a drag below the plot moves the bottom axis by the distance dragged.
                    F.TrueToolStripMenuItem5.PerformClick()
-                   Dim A = C.Axes.Bottom, Lo = A.Minimum, D = F.Points1.XScreenToValue(400) - F.Points1.XScreenToValue(300)
+                   Dim A = C.Axes.Bottom
+                   Dim Lo = A.Minimum
+                   Dim D = F.Points1.XScreenToValue(400) - F.Points1.XScreenToValue(300)
                    Dim Below = F.Points1.CalcYPosValue(C.Axes.Left.Maximum) + 5
                    UI.Drag(C, 300, Below, 400, Below)
                    Assert.Equal(Lo - D, A.Minimum, 3)
@@ -115,8 +103,9 @@ Public Class SectionViewTests
     <Fact>
     Public Sub VerticalScaleAndTrueCoordinatesReplotTheHoles()
         UI.Run(Sub()
-                   Dim F = Open()
-                   Dim D = Deepest(F), L = F.TChart1.Axes.Left
+                   Dim F = UI.Section(True, {False, True}, Holes)
+                   Dim D = Deepest(F)
+                   Dim L = F.TChart1.Axes.Left
                    F.X2ToolStripMenuItem.PerformClick()
                    Assert.Equal(2 * D, Deepest(F), 3)
                    Assert.InRange(Deepest(F), L.Minimum, L.Maximum)
@@ -132,7 +121,7 @@ Public Class SectionViewTests
     <Fact>
     Public Sub BorderSizes()
         UI.Run(Sub()
-                   Dim F = Open()
+                   Dim F = UI.Section(True, {False, True}, Holes)
                    Dim Items = {F.ToolStripMenuItem5, F.ToolStripMenuItem6, F.ToolStripMenuItem7, F.ToolStripMenuItem8, F.ToolStripMenuItem9}
                    For n = 1 To 5
                        Items(n - 1).PerformClick()
@@ -145,7 +134,7 @@ Public Class SectionViewTests
     <Fact>
     Public Sub AxesTicksGridFontsAndTitle()
         UI.Run(Sub()
-                   Dim F = Open()
+                   Dim F = UI.Section(True, {False, True}, Holes)
                    Dim L = F.TChart1.Axes.Left
                    F.FalseToolStripMenuItem1.PerformClick()
                    Assert.False(L.Labels.Visible)
@@ -206,8 +195,12 @@ Public Class SectionViewTests
     <Fact>
     Public Sub ResizePlotTakesTheSizeInCentimetres()
         UI.Run(Sub()
-                   Dim F = Open()
-                   Dim C = F.TChart1, W = C.Width, H = C.Height, Px = F.CreateGraphics().DpiX / 2.54, Shown() As String = Nothing
+                   Dim F = UI.Section(True, {False, True}, Holes)
+                   Dim C = F.TChart1
+                   Dim W = C.Width
+                   Dim H = C.Height
+                   Dim Px = F.CreateGraphics().DpiX / 2.54
+                   Dim Shown() As String = Nothing
                    ' It opens at the chart's size; a width that is not a number keeps it.
                    Reply(Of ResizePlot1)(Sub(x)
                                              Shown = {x.Box(0).Text, x.Box(1).Text}
@@ -217,7 +210,8 @@ Public Class SectionViewTests
                    Assert.Equal({Format(W / Px, "0.##"), Format(H / Px, "0.##")}, Shown)
                    Assert.Equal({W, H}, {C.Width, C.Height})
                    Reply(Of ResizePlot1)(Sub(x)
-                                             x.Box(0).Text = "10" : x.Box(1).Text = "5"
+                                             x.Box(0).Text = "10"
+                                             x.Box(1).Text = "5"
                                          End Sub, True)
                    F.ToolStripMenuItem40.PerformClick()
                    Assert.Equal({CInt(10 * Px), CInt(5 * Px)}, {C.Width, C.Height})
@@ -236,9 +230,9 @@ Public Class SectionViewTests
     <Fact>
     Public Sub SymbolLegendHasOneLinePerSymbolInItsColour()
         UI.Run(Sub()
-                   Dim F = Open()
+                   Dim F = UI.Section(True, {False, True}, Holes)
                    F.ToolStripMenuItem4.PerformClick()
-                   Dim R = CrossSectionMS.My.MyProject.Forms.SymbLeg1.RichTextBoxPrintCtrl1
+                   Dim R = UI.F.SymbLeg1.RichTextBoxPrintCtrl1
                    Dim Lines = R.Lines.Where(Function(x) x <> "").ToArray
                    Assert.Equal({"Symbol/Pattern Legend", """", "!"}, Lines)
                    R.Select(R.Text.IndexOf("!"), 1)
@@ -250,14 +244,14 @@ Public Class SectionViewTests
     <Fact>
     Public Sub ChartEditorAndCalculators()
         UI.Run(Sub()
-                   Dim F = Open()
+                   Dim F = UI.Section(True, {False, True}, Holes)
                    F.ChartEditorToolStripMenuItem.PerformClick()
                    Dim E = Application.OpenForms.Cast(Of Form).Single(Function(x) x.Text = "Chart Editor")
                    Assert.Same(F.TChart1, E.Controls.OfType(Of PropertyGrid).Single.SelectedObject)
                    E.Close()
                    F.DipCalculatorToolStripMenuItem.PerformClick()
                    F.TrueVerticalDepthCalculatorToolStripMenuItem.PerformClick()
-                   Assert.True(CrossSectionMS.My.MyProject.Forms.AppDipCalc1.Visible And CrossSectionMS.My.MyProject.Forms.TrueDepth1.Visible)
+                   Assert.True(UI.F.AppDipCalc1.Visible And UI.F.TrueDepth1.Visible)
                End Sub)
     End Sub
 End Class

@@ -1,29 +1,10 @@
 Public Class SpreadsheetFileTests
     Private ReadOnly Tmp As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "csms" & Guid.NewGuid().ToString("N"))).FullName
 
-    ' Answers the next (Mono) file dialog: picks the file type entry and types the file name, then presses Open/Save.
-    Private Shared Sub AnswerFile(Path As String, Index As Integer, Optional ThenAnswer As Action(Of Form) = Nothing)
-        UI.Answer(Sub(F)
-                      If ThenAnswer IsNot Nothing Then UI.Answer(ThenAnswer)
-                      Dim Boxes = F.Controls.OfType(Of ComboBox)().ToList()
-                      Boxes(0).SelectedIndex = Index - 1
-                      Boxes(1).Text = Path
-                      F.Controls.OfType(Of Button)().First(Function(B) B.Text = "Open" Or B.Text = "Save").PerformClick()
-                  End Sub)
-    End Sub
-
-    Private Shared Said As String
-
-    ' Answers a message box with OK and keeps its title.
-    Private Shared Sub Note(F As Form)
-        Said = F.Text
-        F.DialogResult = DialogResult.OK
-    End Sub
-
+    ' A new start with a heading row, one hole and a cell further on in its sheet.
     Private Shared Function Sample() As MDIForm1
-        Dim M = UI.Fresh(), G = UI.ActiveGrid()
-        G.Cell(1, 1).Text = "Hole" : G.Cell(1, 2).Text = "Cu %"
-        G.Cell(2, 1).Text = "DH-1" : G.Cell(2, 2).Text = "0.5" : G.Cell(3, 3).Text = "end"
+        Dim M = UI.Fresh()
+        UI.Fill("Hole,Cu %", "DH-1,0.5", ",,end")
         Return M
     End Function
 
@@ -35,7 +16,7 @@ Public Class SpreadsheetFileTests
     Public Sub FileOpenReadsEachFormatIntoANewWindowAndTheRecentList()
         UI.Run(Sub()
                    Dim M = Sample()
-                   For F = 1 To 6
+                   For F As Integer = 1 To 6
                        Dim P = IO.Path.Combine(Tmp, "s" & F & {".flx", ".plt", ".txt", ".csv", ".xls", ".xml"}(F - 1))
                        Module1.SaveAs1(P, F)
                        AnswerFile(P, F)
@@ -66,8 +47,9 @@ Public Class SpreadsheetFileTests
     <Fact>
     Public Sub SaveAsWritesEachFormatAndRetitlesTheWindow()
         UI.Run(Sub()
-                   Dim M = Sample(), Ext = {".flx", ".plt", ".txt", ".csv", ".xls", ".xml", ".pdf", ".html", ".csv"}
-                   For F = 1 To 9
+                   Dim M = Sample()
+                   Dim Ext = {".flx", ".plt", ".txt", ".csv", ".xls", ".xml", ".pdf", ".html", ".csv"}
+                   For F As Integer = 1 To 9
                        Dim P = IO.Path.Combine(Tmp, "w" & F & Ext(F - 1))
                        AnswerFile(P, F)
                        M.mnuSaveAs.PerformClick()
@@ -110,10 +92,11 @@ Public Class SpreadsheetFileTests
     <Fact>
     Public Sub ImportSkipsLeadingLinesAndSplitsAtTheChosenDelimiter()
         UI.Run(Sub()
-                   Dim M = UI.Fresh(), P = IO.Path.Combine(Tmp, "i.txt")
+                   Dim M = UI.Fresh()
+                   Dim P = IO.Path.Combine(Tmp, "i.txt")
                    IO.File.WriteAllLines(P, {"exported by a logger", "Hole;Cu %", "DH-1;0.5"})
                    M.mnuImport.PerformClick()
-                   Dim I = CrossSectionMS.My.MyProject.Forms.Import1
+                   Dim I = F.Import1
                    I.txtFile.Text = P
                    I.cboDelimiter.SelectedIndex = 2
                    I.txtSkip.Value = 1
@@ -133,7 +116,9 @@ Public Class SpreadsheetFileTests
                                   (M.ToolStripMenuItem31, M.ToolStripMenuItem32, "Limestones", 41, 101, 35), (M.ToolStripMenuItem34, M.ToolStripMenuItem35, "Ore", 44, 11, 34)}
                    For Each R In Reports
                        R.Item1.PerformClick()
-                       Dim G = UI.ActiveGrid(), Bold As New List(Of String), Labels As New List(Of String)
+                       Dim G = UI.ActiveGrid()
+                       Dim Bold As New List(Of String)
+                       Dim Labels As New List(Of String)
                        Assert.Equal({"Report-" & R.Item3, "Report-" & R.Item3, R.Item4 & "x" & R.Item5}, {FState(Val(M.ActiveMdiChild.Tag)).GraphType, M.ToolStripStatusLabel1.Text, G.Rows & "x" & G.Cols})
                        For RR = 1 To G.Rows - 1
                            For C = 1 To G.Cols - 1
@@ -165,8 +150,7 @@ Public Class SpreadsheetFileTests
                        Assert.True(Val(G.Cell(7, ZCol).Text) > 0 And Val(G.Cell(7, LengthCol).Text) > 0)
                    Next
                    ' The demo section in elevation has each collar at its hole's top, 412.5 for DDH-01.
-                   M.ToolStripMenuItem4.PerformClick()
-                   Dim L = UI.PlotSection(M, True, False, True, True).DrawLine2.Lines(0)
+                   Dim L = UI.Section(True, {True, True}).DrawLine2.Lines(0)
                    Assert.Equal(412.5, L.StartPos.Y, 3)
                End Sub)
     End Sub

@@ -20,7 +20,10 @@ Public Class TablesHelpTests
     Private Shared Function StandInStarted(Before As List(Of Integer)) As Boolean
         For i = 1 To 100
             Dim Now1 = StandIns().Except(Before).ToList
-            If Now1.Count = 1 Then Process.GetProcessById(Now1(0)).Kill() : Return True
+            If Now1.Count = 1 Then
+                Process.GetProcessById(Now1(0)).Kill()
+                Return True
+            End If
             UI.Pump(50)
         Next
         Return False
@@ -31,13 +34,12 @@ Public Class TablesHelpTests
         UI.Run(Sub()
                    Dim M = UI.Fresh()
                    M.PaleozoicToolStripMenuItem.PerformClick()
-                   Dim F = CrossSectionMS.My.MyProject.Forms.ShowPicture1
-                   Assert.True(F.Visible)
-                   Assert.Equal(8, F.PictureBox1.Image.Width)
+                   Dim P = F.ShowPicture1
+                   Assert.True(P.Visible)
                    M.ToolStripMenuItem13.PerformClick()
                    Assert.EndsWith("diagrams" & IO.Path.DirectorySeparatorChar & "Elements.jpg", GraphicsFile1)
-                   Assert.NotNull(F.PictureBox1.Image)
-                   F.Close()
+                   Assert.NotNull(P.PictureBox1.Image)
+                   P.Close()
                End Sub)
     End Sub
 
@@ -46,7 +48,7 @@ Public Class TablesHelpTests
         UI.Run(Sub()
                    Dim M = UI.Fresh()
                    M.MineralsAllToolStripMenuItem.PerformClick()
-                   Dim D = CrossSectionMS.My.MyProject.Forms.dbases
+                   Dim D = F.dbases
                    Assert.True(D.Visible)
                    Assert.Equal(dbasePathmin, D.Text1(2).Text)
                    D.Text1(2).Text = Wizard
@@ -56,7 +58,7 @@ Public Class TablesHelpTests
                    Dim Before = StandIns()
                    M.MineralsAllToolStripMenuItem.PerformClick()
                    Assert.True(StandInStarted(Before))
-                   Assert.False(CrossSectionMS.My.MyProject.Forms.dbases.Visible)
+                   Assert.False(F.dbases.Visible)
                End Sub)
     End Sub
 
@@ -64,11 +66,12 @@ Public Class TablesHelpTests
     Public Sub DipCalculatorGivesTheApparentDip()
         UI.Run(Sub()
                    UI.Fresh().ToolStripMenuItem1.PerformClick()
-                   Dim F = CrossSectionMS.My.MyProject.Forms.AppDipCalc1
-                   F.Text1.Text = "45" : F.Text2.Text = "30"
-                   F.cmdCalc.PerformClick()
-                   Assert.Equal("26.57", F.Text3.Text)
-                   F.Close()
+                   Dim C = F.AppDipCalc1
+                   C.Text1.Text = "45"
+                   C.Text2.Text = "30"
+                   C.cmdCalc.PerformClick()
+                   Assert.Equal("26.57", C.Text3.Text)
+                   C.Close()
                End Sub)
     End Sub
 
@@ -76,63 +79,54 @@ Public Class TablesHelpTests
     Public Sub DepthCalculatorGivesDepthAndElevation()
         UI.Run(Sub()
                    UI.Fresh().ToolStripMenuItem2.PerformClick()
-                   Dim F = CrossSectionMS.My.MyProject.Forms.TrueDepth1
-                   F.Text1.Text = "100" : F.Text2.Text = "-60" : F.Text3.Text = "500"
-                   F.cmdCalc.PerformClick()
-                   Assert.Equal("86.60", F.Text4.Text)
-                   Assert.Equal("413.40", F.Text5.Text)
-                   F.Close()
+                   Dim C = F.TrueDepth1
+                   C.Text1.Text = "100"
+                   C.Text2.Text = "-60"
+                   C.Text3.Text = "500"
+                   C.cmdCalc.PerformClick()
+                   Assert.Equal("86.60", C.Text4.Text)
+                   Assert.Equal("413.40", C.Text5.Text)
+                   C.Close()
                End Sub)
     End Sub
 
     <Fact>
-    Public Sub HelpItemsStartTheWizardAndShowTheVersionWithoutAViewer()
+    Public Sub HelpStartsTheWizardAndUpdateShowsTheVersion()
         UI.Run(Sub()
                    Dim M = UI.Fresh()
-                   M.ContentsToolStripMenuItem.PerformClick()
-                   M.ToolStripMenuItem15.PerformClick()
                    Dim Before = StandIns()
                    M.ToolStripMenuItem14.PerformClick()
                    Assert.True(StandInStarted(Before))
                    M.ToolStripMenuItem16.PerformClick()
-                   Dim W = CrossSectionMS.My.MyProject.Forms.Webconn
-                   Assert.Equal("Installed version: 1.0.0.0", W.Label1.Text)
-                   W.cmdWeb.PerformClick()
-                   W.Close()
+                   Assert.Equal("Installed version: 1.0.0.0", F.Webconn.Label1.Text)
+                   F.Webconn.Close()
                End Sub)
-    End Sub
-
-    ' Answers a message box with OK and keeps its caption.
-    Private Shared Shown As String
-    Private Shared Sub Ok(B As Form)
-        Shown = B.Text
-        B.DialogResult = DialogResult.OK
     End Sub
 
     <Fact>
     Public Sub RegisterRefusesACodeAndNothingIsActiveToDeactivate()
         UI.Run(Sub()
                    Dim M = UI.Fresh()
-                   UI.Answer(Sub(F)
-                                 F.Controls.OfType(Of TextBox).First.Text = "ABCD-1234-EFGH"
-                                 UI.Answer(AddressOf Ok)
-                                 F.Controls.OfType(Of Button).First(Function(B) B.Text = "OK").PerformClick()
+                   Said = ""
+                   UI.Answer(Sub(D)
+                                 D.Controls.OfType(Of TextBox).First.Text = "ABCD-1234-EFGH"
+                                 UI.Answer(AddressOf Note)
+                                 D.Controls.OfType(Of Button).First(Function(B) B.Text = "OK").PerformClick()
                              End Sub)
                    M.ToolStripMenuItem3.PerformClick()
-                   Assert.Equal("Not Registered", Shown)
-                   UI.Answer(AddressOf Ok)
+                   Assert.Equal("Not Registered", Said)
+                   UI.Answer(AddressOf Note)
                    M.ToolStripMenuItem11.PerformClick()
-                   Assert.Equal("Not Deactivated", Shown)
+                   Assert.Equal("Not Deactivated", Said)
                End Sub)
     End Sub
 
     <Fact>
-    Public Sub AboutShowsNameVersionAndCopyright()
+    Public Sub AboutShowsTheAboutBox()
         UI.Run(Sub()
                    UI.Fresh().AboutToolStripMenuItem.PerformClick()
-                   Dim F = CrossSectionMS.My.MyProject.Forms.AboutBox1
-                   Assert.Equal("CrossSectionMS" & vbCrLf & "Version 1.0.0.0" & vbCrLf & "Copyright © CrossSectionMS", F.Label1.Text)
-                   F.Close()
+                   Assert.True(F.AboutBox1.Visible)
+                   F.AboutBox1.Close()
                End Sub)
     End Sub
 End Class

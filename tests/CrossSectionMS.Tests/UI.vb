@@ -71,9 +71,14 @@ Public Module UI
         Answer(Sub(F) F.DialogResult = Result)
     End Sub
 
+    ' The UI thread's default form instances (My.Forms is per thread).
+    Friend Function F() As CrossSectionMS.My.MyProject.MyForms
+        Return CrossSectionMS.My.MyProject.Forms
+    End Function
+
     ' The main window as the program starts it, with its first spreadsheet.
     Public Function MainWindow() As MDIForm1
-        Dim M = CrossSectionMS.My.MyProject.Forms.MDIForm1
+        Dim M = F.MDIForm1
         If Not M.Visible Then M.Show()
         Pump()
         Return M
@@ -93,9 +98,9 @@ Public Module UI
 
     ' Types keys into the focused control (of Target, where given) as the keyboard does ("~" is Enter).
     Public Sub Type(Text As String, Optional Target As Control = Nothing)
-        Dim WndProc = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim WndProc = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
         For Each Ch As Char In Text
-            Dim C As Control = If(Target, If(Form.ActiveForm, CrossSectionMS.My.MyProject.Forms.MDIForm1))
+            Dim C As Control = If(Target, If(Form.ActiveForm, F.MDIForm1))
             Do While TypeOf C Is ContainerControl AndAlso CType(C, ContainerControl).ActiveControl IsNot Nothing
                 C = CType(C, ContainerControl).ActiveControl
             Loop
@@ -115,13 +120,13 @@ Public Module UI
 
     ' A new start of the program: the old main window closes (Yes), saved settings are removed.
     Public Function Fresh() As MDIForm1
-        Dim Old = CrossSectionMS.My.MyProject.Forms.MDIForm1
+        Dim Old = F.MDIForm1
         If Old.Visible Then
             ' Every question on the way out (a section window's, then "Close Down Now?") is answered Yes.
             Dim Tm As New System.Windows.Forms.Timer With {.Interval = 100}
             AddHandler Tm.Tick, Sub()
-                                    For Each F As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                        If F.Modal Then F.DialogResult = DialogResult.Yes
+                                    For Each D As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                        If D.Modal Then D.DialogResult = DialogResult.Yes
                                     Next
                                 End Sub
             Tm.Start()
@@ -130,22 +135,81 @@ Public Module UI
             Tm.Dispose()
         End If
         ClearSettings()
-        NewFile = 0 : GlobSelHoles = 0
+        NewFile = 0
+        GlobSelHoles = 0
         Return MainWindow()
     End Function
 
     ' Plot > Cross Section (or, FromMap, the map's picked holes) and OK in its options: along easting or northing,
-    ' then the check boxes from the first (elevation, topographic scale, use bearing, true dip); the section window.
+    ' at the true vertical scale (/1), then the check boxes from the first (elevation, topographic scale, use bearing,
+    ' true dip); the section window.
     Public Function PlotSection(M As MDIForm1, East As Boolean, FromMap As Boolean, ParamArray Checks() As Boolean) As Section1
-        Dim D = CrossSectionMS.My.MyProject.Forms.SectOpt1
+        Dim D = F.SectOpt1
         If FromMap Then D.Show() Else M.CrossSectionToolStripMenuItem.PerformClick()
         CType(D.Box(1), ComboBox).SelectedIndex = If(East, 0, 1)
+        D.Box(2).Text = "/1"
         For i = 0 To 3
             CType(D.Chk(i), CheckBox).Checked = i < Checks.Length AndAlso Checks(i)
         Next
         D.cmdOK.PerformClick()
         Pump(200)
         Return TryCast(M.ActiveMdiChild, Section1)
+    End Function
+
+    ' A new start with Rows in its sheet (or, with none, Help > Demo Data's holes), then PlotSection; the section window.
+    Public Function Section(East As Boolean, Checks() As Boolean, ParamArray Rows() As String) As Section1
+        Dim M = Fresh()
+        If Rows.Length = 0 Then M.ToolStripMenuItem4.PerformClick()
+        Fill(Rows)
+        Return PlotSection(M, East, False, Checks)
+    End Function
+
+    ' Closes the section windows, answering Yes to "Close Cross Section?".
+    Public Sub CloseSections()
+        For Each S In F.MDIForm1.MdiChildren.OfType(Of Section1)()
+            Answer(DialogResult.Yes)
+            S.Close()
+            Pump()
+        Next
+    End Sub
+
+    ' Puts Rows, each a line of comma-separated cells, into the active sheet from row 1 (the heading row).
+    Public Function Fill(ParamArray Rows() As String) As FlexCell.Grid
+        Dim G = ActiveGrid()
+        For r = 0 To Rows.Length - 1
+            Dim C = Rows(r).Split(","c)
+            For k = 0 To C.Length - 1
+                G.Cell(r + 1, k + 1).Text = C(k)
+            Next
+        Next
+        Return G
+    End Function
+
+    ' Answers the next (Mono) file dialog, once it has listed its folder, with the file type entry and the name;
+    ' Th answers the dialog after it.
+    Public Sub AnswerFile(Path As String, Index As Integer, Optional Th As Action(Of Form) = Nothing)
+        Answer(Sub(D)
+                   Pump(300)
+                   If Th IsNot Nothing Then Answer(Th)
+                   Dim Boxes = D.Controls.OfType(Of ComboBox)().ToList()
+                   Boxes(0).SelectedIndex = Index - 1
+                   Boxes(1).Text = Path
+                   D.Controls.OfType(Of Button)().First(Function(B) B.Text = "Open" Or B.Text = "Save").PerformClick()
+               End Sub)
+    End Sub
+
+    ' The title of the last message box Note answered.
+    Public Said As String
+
+    ' Answers a message box with OK and keeps its title in Said.
+    Public Sub Note(D As Form)
+        Said = D.Text
+        D.DialogResult = DialogResult.OK
+    End Sub
+
+    ' A field of a section window that the window keeps to itself.
+    Public Function V(S As Section1, Name As String) As Object
+        Return GetType(Section1).GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(S)
     End Function
 
     Public Sub ClearSettings()
@@ -156,6 +220,6 @@ Public Module UI
     End Sub
 
     Public Function ActiveGrid() As FlexCell.Grid
-        Return CType(CrossSectionMS.My.MyProject.Forms.MDIForm1.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        Return CType(F.MDIForm1.ActiveMdiChild.ActiveControl, FlexCell.Grid)
     End Function
 End Module
