@@ -83,6 +83,8 @@ Public Class EditingTests
                    F.SearchFor.Close()
                    M.ToolStripMenuItem18.PerformClick()
                    F.Sort1.cmdOK.PerformClick()
+                   ' Nor does any of them open a window.
+                   Assert.Empty(M.MdiChildren)
                End Sub)
     End Sub
 
