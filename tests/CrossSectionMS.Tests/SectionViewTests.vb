@@ -44,7 +44,7 @@ Public Class SectionViewTests
                    Dim Right = F.Points1.CalcXPosValue(C.Axes.Bottom.Maximum)
                    F.ToolStripMenuItem26.PerformClick()
                    Assert.Equal(50, C.Aspect.Zoom)
-                   Assert.Equal(Cx + (Right - Cx) / 2, F.Points1.CalcXPosValue(C.Axes.Bottom.Maximum), 1)
+                   Assert.Equal(Cx + (Right - Cx) / 2, F.Points1.CalcXPosValue(C.Axes.Bottom.Maximum), 1.0)
                    ' The first hole's trace is drawn where the conversions put its middle.
                    Dim L = F.DrawLine2.Lines(0)
                    Dim X = F.Points1.CalcXPosValue(L.StartPos.X)

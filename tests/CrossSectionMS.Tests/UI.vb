@@ -18,6 +18,12 @@ Public Module UI
             T.IsBackground = True
             T.Start()
             Started.WaitOne()
+            ' Before the test domain unloads, the windows close (Yes to each question) and the UI thread
+            ' leaves its message loop, so the unload finds no window or loop left running.
+            AddHandler AppDomain.CurrentDomain.DomainUnload, Sub()
+                                                                 Ctl.BeginInvoke(Sub() AnswerYes(AddressOf Application.ExitThread))
+                                                                 T.Join(10000)
+                                                             End Sub
         End If
         Dim Err As Exception = Nothing
         For Each T In Pending.ToArray()
@@ -118,22 +124,25 @@ Public Module UI
         Next
     End Sub
 
+    ' Runs Act (a closing) while every question on the way out is answered Yes.
+    Private Sub AnswerYes(Act As Action)
+        Dim Tm As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler Tm.Tick, Sub()
+                                For Each D As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                    If D.Modal Then D.DialogResult = DialogResult.Yes
+                                Next
+                            End Sub
+        Tm.Start()
+        Act()
+        Tm.Dispose()
+    End Sub
+
     ' A new start of the program: the old main window closes (Yes), saved settings are removed.
     Public Function Fresh() As MDIForm1
         Dim Old = F.MDIForm1
-        If Old.Visible Then
-            ' Every question on the way out (a section window's, then "Close Down Now?") is answered Yes.
-            Dim Tm As New System.Windows.Forms.Timer With {.Interval = 100}
-            AddHandler Tm.Tick, Sub()
-                                    For Each D As Form In Application.OpenForms.Cast(Of Form).ToArray()
-                                        If D.Modal Then D.DialogResult = DialogResult.Yes
-                                    Next
-                                End Sub
-            Tm.Start()
-            Old.Close()
-            Pump()
-            Tm.Dispose()
-        End If
+        ' The questions on the way out are a section window's, then "Close Down Now?".
+        If Old.Visible Then AnswerYes(AddressOf Old.Close)
+        Pump()
         ClearSettings()
         NewFile = 0
         GlobSelHoles = 0
