@@ -1,5 +1,6 @@
 ' Section window drawing tools: draw and diagram colours, Delete All, the pointer's choice of text for the
-' Delete key, dropping deleted drawings from the lists, and what Redo puts back after Undo1.
+' Delete key, the chart point of a dragged text, dropping deleted drawings from the lists, and what Redo puts
+' back after Undo1.
 Partial Public Class Section1
     Private RedoLine As Steema.TeeChart.Tools.DrawLineItem, RedoKind As String, RedoFill As Drawing2D.HatchStyle
 
@@ -29,6 +30,17 @@ Partial Public Class Section1
             If Hit Then
                 DeleteText = True
                 SelectedObjectNumber = i
+            End If
+        Next
+    End Sub
+
+    ' A text dragged with the mouse keeps the chart point it is dropped on (TextX at its left edge, TextY at its middle).
+    Private Sub DropText(ByVal sender As Object, ByVal e As MouseEventArgs) Handles TChart1.MouseUp
+        If ᣥ = e.X And ᣦ = e.Y Then Exit Sub
+        For i As Integer = 1 To TextCount
+            If TextTools(i).Bounds.Contains(e.Location) Then
+                TextX(i) = Points1.XScreenToValue(TextTools(i).Left)
+                TextY(i) = Points1.YScreenToValue(TextTools(i).Top + TextTools(i).Height / 2)
             End If
         Next
     End Sub

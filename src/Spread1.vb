@@ -11,8 +11,10 @@ Public Class Spread1
         Size = New Size(640, 420)
     End Sub
 
+    ' The sheet in front is the one the Edit commands act on, through its active grid.
     Private Sub Spread1_Activated(sender As Object, e As EventArgs) Handles Me.Activated
         Main = Me
+        ActiveControl = Grid1
         MDIForm1.ToolStripStatusLabel1.Text = FState(Val(Tag)).GraphType
     End Sub
 

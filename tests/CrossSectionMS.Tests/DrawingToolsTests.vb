@@ -100,12 +100,17 @@ Public Class DrawingToolsTests
                    Dim T = CType(V(S, "TextTools"), RectangleTool())(1)
                    Assert.Equal(200, T.Left)
                    Assert.Equal(16, T.Shape.Font.Size)
-                   ' "+" and Initialize re-plot the section: the text stays on its chart point.
-                   Dim X = S.Points1.XScreenToValue(200)
-                   S.ToolStripButton1.PerformClick()
-                   Assert.Equal(S.Points1.CalcXPosValue(X), T.Left)
-                   S.ToolStripMenuItem39.PerformClick()
-                   Assert.Equal(S.Points1.CalcXPosValue(X), T.Left)
+                   ' With the pen the text is dragged 200 px right and 100 px down; Reduce Plot, "+" and Initialize
+                   ' re-plot the section: the text stays on the chart point it was dropped on.
+                   S.ToolStripButton3.PerformClick()
+                   UI.Drag(S.TChart1, 205, 152, 405, 252)
+                   Dim X = S.Points1.XScreenToValue(400)
+                   Dim Y = S.Points1.YScreenToValue(T.Top + T.Height / 2)
+                   For Each Item In {S.TrueToolStripMenuItem1, S.ToolStripButton1, S.ToolStripMenuItem39}
+                       Item.PerformClick()
+                       Assert.Equal(S.Points1.CalcXPosValue(X), T.Left)
+                       Assert.Equal(S.Points1.CalcYPosValue(Y), T.Top + T.Height / 2, 1.0)
+                   Next
                    Assert.Equal(Drawing.Color.Blue.ToArgb(), T.Shape.Font.Color.ToArgb())
                    UI.Raise(S.TChart1, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, T.Left + 5, T.Top + 5, 0))
                    S.TChart1.Controls.OfType(Of TextBox).Single().Text = "Granite contact"

@@ -207,6 +207,13 @@ Public Class EditingTests
                    Assert.Equal(3, N)
                    Assert.Same(C(0), M.ActiveMdiChild)
                    Assert.Same(C(0), Module1.Main)
+                   ' Edit > Copy acts on the grid of the sheet chosen in the list.
+                   Dim G = CType(C(0), Spread1).Grid1
+                   G.Cell(2, 1).Text = "chosen"
+                   G.Row = 2
+                   G.Col = 1
+                   M.CopyToolStripMenuItem.PerformClick()
+                   Assert.Equal("chosen", Clipboard.GetText().Trim())
                    M.CloseAllToolStripMenuItem.PerformClick()
                    Assert.Empty(M.MdiChildren)
                    Assert.Null(Module1.Main)
