@@ -150,11 +150,14 @@ Partial Class Section1
             ReDim Preserve LineHatchStyles(LineCount)
             ReDim Preserve LineColors(LineCount)
             ReDim Preserve LineWidths(LineCount)
-            ReDim Preserve LineDashStyles(LineCount)
+            ReDim Preserve LineStartX(LineCount)
+            ReDim Preserve LineStartY(LineCount)
             ReDim Preserve LineStartXPix(LineCount)
             ReDim Preserve LineStartYPix(LineCount)
             ReDim Preserve LineEndX(LineCount)
             ReDim Preserve LineEndY(LineCount)
+            ReDim Preserve LineEndXPix(LineCount)
+            ReDim Preserve LineEndYPix(LineCount)
             ReDim Preserve LineActive(LineCount)
             If UndoIndex <= 0 Then
                 UndoDrawToolStripMenuItem.Enabled = False

@@ -178,6 +178,9 @@ Partial Public Class Section1
                 Dim xdescent As Integer = CInt((F1.GetCellDescent(e.Font.Style) * e.Font.Size) / F1.GetEmHeight(e.Font.Style))
                 Dim xascent As Integer = CInt((F1.GetCellAscent(e.Font.Style) * e.Font.Size) / F1.GetEmHeight(e.Font.Style))
                 xdescent = (fontheight - xascent)
+                ' The font and its family are only measured, so they are released here.
+                font1.Dispose()
+                F1.Dispose()
                 Dim CharWidth As Single
                 Dim DefaultHeight As Single
                 DefaultHeight = e.Font.DrawingFont.Height
@@ -274,6 +277,8 @@ Partial Public Class Section1
                         mypath.AddEllipse(madeRectangle)
                         Dim madeRegion As Region = New Region(mypath)
                         e.FillRegion(hatchBrush8, madeRegion)
+                        madeRegion.Dispose()
+                        hatchBrush8.Dispose()
                     Case "FilledBox"
                         madeRectangle.Height = H
                         madeRectangle.Width = B
@@ -281,7 +286,10 @@ Partial Public Class Section1
                         mypath.AddRectangle(madeRectangle)
                         Dim madeRegion As Region = New Region(mypath)
                         e.FillRegion(hatchBrush8, madeRegion)
+                        madeRegion.Dispose()
+                        hatchBrush8.Dispose()
                 End Select
+                mypath.Dispose()
             Next i
         End If
 

@@ -175,9 +175,9 @@ Partial Public Class Section1
             SizeX = lv(t).Width
             SizeY = lv(t).Height
             If gh(t) Then
-                ' The label hit area reaches right and down from the label's anchor by the tool's
-                ' current width and height in pixels.
-                If XPix >= Points1.CalcXPosValue(ឍᙂ(t)) And XPix <= Points1.CalcXPosValue(ឍᙂ(t)) + SizeX And YPix >= Points1.CalcYPosValue(ណᙂ(t)) And YPix <= Points1.CalcYPosValue(ណᙂ(t)) + SizeY Then
+                ' The label hit area reaches right from the label's anchor by the tool's current
+                ' width, and half its height up and down, as the label is drawn centred on it.
+                If XPix >= Points1.CalcXPosValue(ឍᙂ(t)) And XPix <= Points1.CalcXPosValue(ឍᙂ(t)) + SizeX And YPix >= Points1.CalcYPosValue(ណᙂ(t)) - SizeY / 2 And YPix <= Points1.CalcYPosValue(ណᙂ(t)) + SizeY / 2 Then
                     hf = t
                     ᤈ = True
                     hf = t
@@ -201,6 +201,7 @@ L0:
     ''' </summary>
     Public Sub RedrawSection()
         On Error GoTo L0
+        If ᠠᙂ(0) IsNot Nothing Then ᠠᙂ(0).Dispose()
         For n As Integer = 1 To UBound(ᠠᙂ, 1)
             ᠠᙂ(n).EndEdit()
             ᠠᙂ(n).Active = False
@@ -217,7 +218,7 @@ L0:
         If ឰᙂ Then
             Module1.GlobYMinSect = ᝄᙂ
             Module1.GlobYMaxSect = ᝅᙂ
-            Module1.GlobYMaxSect = jb
+            Module1.GlobYMinSect = jb
         End If
         SetVisible1()
         GetWidth1()
@@ -273,6 +274,8 @@ L0:
             ReDim Preserve ᣮ(t)
             ReDim Preserve ᣯ(t)
             ReDim Preserve lv(t)
+            ' The label tool of the last redraw is taken off the chart before its new one is made.
+            If lv(t) IsNot Nothing Then lv(t).Dispose()
             lv(t) = New RectangleTool(TChart1.Chart)
             lv(t).PositionUnits = PositionUnits.Pixels
             lv(t).AllowResize = True

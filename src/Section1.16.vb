@@ -145,13 +145,14 @@ Partial Public Class Section1
         Exit Sub
 Err1:
         ErrMessage = Err.Description
+        If fsSource IsNot Nothing Then fsSource.Close()
         MsgBox(ErrMessage, MsgBoxStyle.Exclamation, "Open File Error")
     End Sub
 
     Private Sub SortLevelTops()
         'sorts the levels based on top elevations
         Dim i, j As Int32
-        Dim Temp As Single
+        Dim Temp As Double
         Dim ATemp As String
         Dim ColorTemp As System.Drawing.Color
         Dim TorB As Boolean
@@ -246,9 +247,9 @@ Err:
             ' height of 450.
             TChart1.Height = (ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height) * 0.9
             TChart1.Width = ClientSize.Height / AspectRatio
-            ' The centre is computed from the width before the ResizeXFactor scaling applied
+            ' The chart is centred at the width it has after the ResizeXFactor scaling applied
             ' below.
-            PT2.X = Me.Width / 2 - TChart1.Width / 2
+            PT2.X = Me.Width / 2 - TChart1.Width * ResizeXFactor / 2
             PT2.Y = ToolStrip1.Height + MenuStrip1.Height
             TChart1.Location = PT2
             TChart1.Height = TChart1.Height * ResizeYFactor

@@ -286,10 +286,11 @@ Partial Public Class Section1
             Me.Text = "Section-" & filename
             Exit Sub
         End If
-' Errors are not reported to the user; only the file and the cursor are restored.
+' The file is closed, the cursor restored and the error reported.
 LError2:
         FileClose(1)
         Cursor.Current = Cursors.Default
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Open File Error")
     End Sub
 
 #End Region

@@ -151,7 +151,7 @@ Partial Public Class Section1
         ElevPointChangeScale = ChangeScale1
         ElevPointCorrIncl = CorrIncl1
         CalcTrueDist = CalcTrueDistance
-        AnnotateVert = (1 = CancelVert) = 1
+        AnnotateVert = IIf(1 = CancelVert, 1, 0)
         ElevPointAzim = 0
         ElevPointUseTrueElev = 0
         NumSets = 0

@@ -453,11 +453,16 @@ Err_:
             YMinSect = YMinSect
             YMaxSect = YMaxSect
         End If
-        ' One station gives no width, so the range is set to half the easting either side, e.g.
-        ' 1000 gives 500 to 1500. StnEast is used even when UseEasting is false.
+        ' One station gives no width, so the range is set to half the easting (or, along
+        ' northing, the northing) either side, e.g. 1000 gives 500 to 1500.
         If NumStns = 1 And Not GotXminmax Then
-            XMaxSect = StnEast(1) + 0.5 * StnEast(1)
-            XMinSect = StnEast(1) - 0.5 * StnEast(1)
+            If UseEasting Then
+                XMaxSect = StnEast(1) + 0.5 * StnEast(1)
+                XMinSect = StnEast(1) - 0.5 * StnEast(1)
+            Else
+                XMaxSect = StnNorth(1) + 0.5 * StnNorth(1)
+                XMinSect = StnNorth(1) - 0.5 * StnNorth(1)
+            End If
         End If
         Select Case UseTopo        'test the option
             Case False
@@ -497,13 +502,13 @@ Err_:
             YTopMax = YTopMax + YTopMax * 0.1
         End If
 
-        ' Only characters 2 to 4 are read: "/250" gives 250 and "/1000" gives 100, while any other
-        ' first character gives the reciprocal, e.g. "x250" gives 0.004.
+        ' The number after the first character is read: "/250" gives 250 and "/1000" gives 1000,
+        ' while any other first character gives the reciprocal, e.g. "x250" gives 0.004.
         If Strings.Left(BothScales, 1) = "/" Then
-            PlotScale = Mid(BothScales, 2, 3)
+            PlotScale = Mid(BothScales, 2)
             PlotScale = 1 * PlotScale
         Else
-            PlotScale = CSng(Mid(BothScales, 2, 3))
+            PlotScale = CSng(Mid(BothScales, 2))
             PlotScale = 1 / PlotScale
         End If       'normal metric scale
 
@@ -544,8 +549,9 @@ Err_:
                 Next
         End Select
 
-        ' TopoY and ElevLine are indexed by topo row here, so both must reach index RowsInTopo;
-        ' TopoY was sized only to NumStns above.
+        ' TopoY and ElevLine are indexed by topo row here, so both are grown to RowsInTopo when
+        ' the topo file has more rows than the section has stations.
+        If RowsInTopo > NumStns Then ReDim Preserve TopoY(RowsInTopo), ElevLine(RowsInTopo)
         For j As Single = 1 To RowsInTopo
             ReDim Preserve Z1(j), Y1(j), X1(j)
             TopoY(j) = ElevLine(j) / PlotScale

@@ -103,13 +103,12 @@ Partial Public Class Section1
                         i = x1
                         j = x2
                         k = VMax
-                        ' With k = VMax and L = VMax - GroundElev(ii), the test L > k below
-                        ' holds only for a negative ground elevation. VMax 100 with elevation
-                        ' -5 gives L = 105 and a line, while elevation 5 gives L = 95 and
-                        ' none.
+                        ' With k = VMax and L = VMax - GroundElev(ii), the test L > miny below
+                        ' draws the line while the ground end stays above VMin, as for the
+                        ' joins. VMax 100 and VMin 20 with elevation 5 give L = 95 and a line.
                         L = VMax - y22
                         'test for if far left or far right of section
-                        If L > k Then
+                        If L > miny Then
                             'add line to UDT for later plotting with ranger object
                             s = s + 1
                             ReDim Preserve ALine1(s)
@@ -161,7 +160,7 @@ Partial Public Class Section1
                         x2 = NorthingEnd(ii) - ExtentAllow + (ExtentAllow - TChart1.Axes.Bottom.Minimum)
                         y11 = VMax - GroundElev(ii)
                         ' VMax - (VMax - GroundElev(ii)) is GroundElev(ii) again, so L and the
-                        ' L > k test match the easting branch.
+                        ' L > miny test match the easting branch.
                         y22 = VMax - y11
                         miny = VMin - 0
                         i = x1
@@ -169,7 +168,7 @@ Partial Public Class Section1
                         k = VMax
                         L = VMax - y22
                         'test for if far left or far right of section
-                        If L > k Then
+                        If L > miny Then
                             'add line to UDT for later plotting with ranger object
                             s = s + 1
                             ReDim Preserve ALine2(s)

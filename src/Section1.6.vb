@@ -183,21 +183,22 @@ Partial Public Class Section1
                                 If UseBear Then
                                     ' With a bearing, the bottom is moved by the hole's own cover
                                     ' and by kie. For example, bh = 40, kie = 100 and junkiecover
-                                    ' = 5 gives -55, and Abs below turns it into 55.
+                                    ' = 5 gives -55.
                                     z4 = bh(i) - kie + junkiecover(i)
                                 Else
                                     z4 = bh(i)
                                 End If
                                 z5 = z4
-                                ' This is the collar level for the hole. For example, kie = 100,
-                                ' junkiecover(i) = 5 and junkiecover1 = 2 gives 93.
+                                ' This is the collar level for the hole, negated. For example,
+                                ' kie = 100, junkiecover(i) = 5 and junkiecover1 = 2 gives 93.
                                 z6 = kie - (junkiecover(i) + junkiecover1)
                                 z1 = CSng(y1)
                                 z2 = CSng(y2)
-                                ' Abs keeps both ends non-negative whatever the sign of the
-                                ' shifted values.
-                                z3 = Math.Abs(z6)
-                                S = Math.Abs(z5)
+                                ' Both ends keep their sign: the collar is at -z6 (-93), where
+                                ' the ticks and labels are, and the bottom is where the hole's
+                                ' next segment starts.
+                                z3 = CSng(-z6)
+                                S = CSng(z5)
                                 ' Yadj is indexed from 1 through covernum and holds the collar y
                                 ' of each new hole, in drawing order.
                                 ReDim Preserve Yadj(covernum)
@@ -255,13 +256,13 @@ Partial Public Class Section1
                                     z4 = bh(i)
                                 End If
                                 z5 = z4
-                                z6 = kie - junkiecover(i) + junkiecover1
-                                ReDim Preserve Yadj(covernum)
-                                Yadj(covernum) = z3
+                                z6 = kie - (junkiecover(i) + junkiecover1)
                                 z1 = CSng(y1)
                                 z2 = CSng(y2)
-                                z3 = Math.Abs(z6)
-                                S = Math.Abs(z5)
+                                z3 = CSng(-z6)
+                                S = CSng(z5)
+                                ReDim Preserve Yadj(covernum)
+                                Yadj(covernum) = z3
                                 j = j + 1
                                 covernum = covernum + 1
                                 ReDim Preserve KS1(j)
@@ -494,10 +495,9 @@ Partial Public Class Section1
                             Else
                                 z1 = CSng(hdist(i) - ticlen * 0.01)
                                 z2 = CSng(hdist(i) - ticlen * 0.005)
-                                ' On the distance path the tick collar level uses junkiecover(i)
-                                ' alone.
-                                z3 = -kie + junkiecover(i)
-                                S = CSng(-kie + junkiecover(i) - tictophole * 0.05)
+                                ' The tick collar level is the same as on the easting path.
+                                z3 = -kie + junkiecover(i) + junkiecover1
+                                S = CSng(-kie + junkiecover(i) + junkiecover1 - tictophole * 0.05)
                                 j = j + 1
                                 ReDim Preserve KS3(j)
                                 KS3(j) = New DrawLineItem(DrawLine2)
@@ -508,8 +508,8 @@ Partial Public Class Section1
                                 DrawLine2.EnableDraw = False
                                 z1 = CSng(hdist(i) + ticlen * 0.01)
                                 z2 = CSng(hdist(i) + ticlen * 0.005)
-                                z3 = -kie + junkiecover(i)
-                                S = CSng(-kie + junkiecover(i) - tictophole * 0.05)
+                                z3 = -kie + junkiecover(i) + junkiecover1
+                                S = CSng(-kie + junkiecover(i) + junkiecover1 - tictophole * 0.05)
                                 j = j + 1
                                 ReDim Preserve KS3(j)
                                 KS3(j) = New DrawLineItem(DrawLine2)
@@ -520,8 +520,8 @@ Partial Public Class Section1
                                 DrawLine2.EnableDraw = False
                                 z1 = CSng(hdist(i) + ticlen * 0.007)
                                 z2 = CSng(hdist(i) - ticlen * 0.008)
-                                z3 = CSng(-kie + junkiecover(i) - tictophole * 0.025)
-                                S = CSng(-kie + junkiecover(i) - tictophole * 0.025)
+                                z3 = CSng(-kie + junkiecover(i) + junkiecover1 - tictophole * 0.025)
+                                S = CSng(-kie + junkiecover(i) + junkiecover1 - tictophole * 0.025)
                                 j = j + 1
                                 ReDim Preserve KS3(j)
                                 KS3(j) = New DrawLineItem(DrawLine2)
@@ -532,8 +532,8 @@ Partial Public Class Section1
                                 DrawLine2.EnableDraw = False
                                 z1 = CSng(hdist(i) + ticlen * 0.005)
                                 z2 = CSng(hdist(i) - ticlen * 0.005)
-                                z3 = CSng(-kie + junkiecover(i) - tictophole * 0.05)
-                                S = CSng(-kie + junkiecover(i) - tictophole * 0.05)
+                                z3 = CSng(-kie + junkiecover(i) + junkiecover1 - tictophole * 0.05)
+                                S = CSng(-kie + junkiecover(i) + junkiecover1 - tictophole * 0.05)
                                 j = j + 1
                                 ReDim Preserve KS3(j)
                                 KS3(j) = New DrawLineItem(DrawLine2)

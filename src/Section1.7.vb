@@ -135,9 +135,9 @@ Partial Public Class Section1
                     DrawLine2.EnableDraw = False
                 End If
                 ct1 = 0
-                ' When cnv2 is above 1, ct3 is 1 and each pass joins point zz to point zz+1,
-                ' giving cnv2-1 segments. For 5 points that is 4 segments.
-                For zz As Single = 1 To cnv2 - ct3
+                ' Each pass joins point zz to point zz+1, giving cnv2-1 segments. For 5 points
+                ' that is 4 segments, and a single point has none.
+                For zz As Single = 1 To cnv2 - 1
                     If Module1.UseEasting = True Then
                         x1 = ex1(zz + 1)
                         y1 = ex1(zz)
@@ -259,7 +259,7 @@ Partial Public Class Section1
                     DrawLine2.EnableDraw = False
                 End If
                 ct1 = 0
-                For zz As Single = 1 To cnv2 - ct3
+                For zz As Single = 1 To cnv2 - 1
                     If Module1.UseEasting = True Then
                         x1 = ex1(zz + 1)
                         y1 = ex1(zz)
@@ -321,9 +321,9 @@ Partial Public Class Section1
                     jst = 1
                 End If
             Next count
-            ' A pass with no swaps sets pass to kacnt, which ends the loop whenever kacnt is at
-            ' least cnv2. After a pass with swaps the flag is reset.
-            If jst = 0 Then pass = kacnt Else jst = 0
+            ' A pass with no swaps sets pass to cnv2, which ends the loop. After a pass with swaps
+            ' the flag is reset.
+            If jst = 0 Then pass = cnv2 Else jst = 0
         Next pass
     End Sub
 
@@ -351,7 +351,7 @@ Partial Public Class Section1
                     jst = 1
                 End If
             Next count
-            If jst = 0 Then pass = kacnt Else jst = 0
+            If jst = 0 Then pass = cnv2 Else jst = 0
         Next pass
     End Sub
 

@@ -12,7 +12,7 @@ Partial Public Class Section1
         ncol = NumSets
         GetColors()
         BothScales = VertScale1
-        f = IIf(Strings.Left(BothScales, 1) = "/", 1 / Val(Mid(BothScales, 2, 3)), Val(Mid(BothScales, 2, 3)))
+        f = IIf(Strings.Left(BothScales, 1) = "/", 1 / Val(Mid(BothScales, 2)), Val(Mid(BothScales, 2)))
         kie = 9.9E+21
         For i = 1 To NumSets
             kie = Math.Min(kie, OrigDatum(i) * f)

@@ -85,6 +85,12 @@ Public Class SectionFileTests
                    AnswerFile(Q, 2, AddressOf Note)
                    S.ToolStripMenuItem22.PerformClick()
                    Assert.Equal("Open File Error", Said)
+                   ' A section file that ends part way through is reported too.
+                   IO.File.WriteAllLines(Q, Sec().Take(10))
+                   Said = ""
+                   AnswerFile(Q, 1, AddressOf Note)
+                   S.ToolStripMenuItem22.PerformClick()
+                   Assert.Equal("Open File Error", Said)
                End Sub)
     End Sub
 

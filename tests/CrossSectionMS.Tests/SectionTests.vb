@@ -60,6 +60,10 @@ Public Class SectionTests
                    F.Width = F.Width + 100
                    UI.Pump()
                    Assert.Equal(F.Width, F.TChart1.Width)
+                   ' On the topographic scale a hole drilled upwards from the lowest collar, 30 below the highest,
+                   ' ends 5.36 above the highest.
+                   F = UI.Section(True, {False, True}, Holes.Concat({"DH5,Basalt,1,13,1200,5000,0,50,50,330,0,-45"}).ToArray())
+                   Line(F, 5, 230, 30, 265.36, -5.36)
                End Sub)
     End Sub
 

@@ -115,6 +115,8 @@ Public Class SectionViewTests
                    Assert.Equal(D, Deepest(F), 3)
                    F.FalzseToolStripMenuItem.PerformClick()
                    Assert.Equal(D / 2, Deepest(F), 3)
+                   F.LevelSurfaceToolStripMenuItem.PerformClick()
+                   Assert.Equal(D / 10000, Deepest(F), 5)
                End Sub)
     End Sub
 
