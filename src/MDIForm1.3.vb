@@ -47,6 +47,7 @@ Partial Class MDIForm1
         End If
         Exit Sub
 L0:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Open File Error")
     End Sub
 
     Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSaveAs.Click
@@ -62,6 +63,7 @@ L0:
         End If
         Exit Sub
 L0:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Save File Error")
     End Sub
 
     Private Sub ExitToolsStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExitToolStripMenuItem.Click
@@ -71,17 +73,17 @@ L0:
     Private Sub CutToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CutToolStripMenuItem.Click
         ' Undo is disabled before the checks, so it is turned off even when nothing is cut.
         UndoToolStripMenuItem.Enabled = False
-        If Module1.Main IsNot Nothing Then
+        If Module1.Main IsNot Nothing AndAlso Me.ActiveMdiChild IsNot Nothing Then
             ' The target is the focused control of the active child window. The Nothing check
-            ' skips the cut when that window has no focused control.
-            Dim Grid1 As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+            ' skips the cut when that control is not a grid, as in a section or map window.
+            Dim Grid1 As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Grid1 IsNot Nothing Then Grid1.Selection.CutData()
         End If
     End Sub
 
     Private Sub CopyToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CopyToolStripMenuItem.Click
-        If Module1.Main IsNot Nothing Then
-            Dim Grid1 As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Module1.Main IsNot Nothing AndAlso Me.ActiveMdiChild IsNot Nothing Then
+            Dim Grid1 As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Grid1 IsNot Nothing Then Grid1.Selection.CopyData()
         End If
     End Sub
@@ -89,8 +91,8 @@ L0:
     Private Sub PasteToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles PasteToolStripMenuItem.Click
         ' Undo is disabled before the checks, so it is turned off even when nothing is pasted.
         UndoToolStripMenuItem.Enabled = False
-        If Module1.Main IsNot Nothing Then
-            Dim Grid1 As FlexCell.Grid = CType(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        If Module1.Main IsNot Nothing AndAlso Me.ActiveMdiChild IsNot Nothing Then
+            Dim Grid1 As FlexCell.Grid = TryCast(Me.ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If Grid1 IsNot Nothing Then Grid1.Selection.PasteData()
         End If
     End Sub
@@ -113,7 +115,7 @@ L0:
 
     Private Sub CloseAllToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CloseAllToolStripMenuItem.Click
         For Each ChildForm As Form In Me.MdiChildren
-            Me.ActiveMdiChild.Close()
+            ChildForm.Close()
         Next
     End Sub
 

@@ -166,6 +166,10 @@ Partial Public Class MDIForm1
         If Not (Main Is Nothing) Then
             Dim Grid1 As FlexCell.Grid = ActiveMdiChild.ActiveControl
             If (Grid1 IsNot Nothing) Then
+                Dim i As Short
+                For i = 1 To 100
+                    Grid1.Cell(CInt(1), CInt(i)).Text = ""
+                Next i
                 ' The plutonic and volcanic melilite layouts write identical headings, Mel, Ol and
                 ' CPx in columns 5 to 7. Only the stored GraphType tells them apart.
                 FState(CInt(Val(ActiveMdiChild.Tag))).GraphType = "Melilite-Plutonic"

@@ -206,6 +206,8 @@ Partial Public Class MDIForm1
         Dim s As String
         Dim c As Short
         Dim e As Short
+        ' With no window open there is nothing to save.
+        If ActiveMdiChild Is Nothing Then Exit Sub
         ' The child title carries a prefix ending in "-" before the file name. Only the first 20
         ' characters are searched, and everything after the first dash is kept. Example: in
         ' "Plot-C:\a.plt" the dash is at 5, so e = 13 - 5 = 8 and Right keeps "C:\a.plt". A space
@@ -244,8 +246,7 @@ Partial Public Class MDIForm1
         End If
     End Sub
     Private Sub butSave_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles butSave.Click
-        ' Any error from the dialog or from SaveAs1 jumps to the empty handler, so a failed save
-        ' ends with no message.
+        ' Any error from the dialog or from SaveAs1 jumps to the handler, which reports it.
         On Error GoTo ErrHandler
         Dim Dialog1 As New SaveFileDialog()
         Dialog1.Filter = "Flexcell Files (*.flx)|*.flx|CrossSectionMS File (*.plt)|*.plt|Tab Delimited File (*.txt)|*.txt|Comma Delimited File (*.csv)|*.csv|Excel File (*.xls)|*.xls|XML File (*.xml)|*.xml|Adobe PDF File (*.pdf)|*.pdf|HTML File (*.html)|*.html|All Files (*.*)|*.*"
@@ -259,6 +260,7 @@ Partial Public Class MDIForm1
         End If
         Exit Sub
 ErrHandler:
+        MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Save File Error")
     End Sub
     ''' <summary>
     ''' The six report types share one page setup: 0.5 on every margin, grid lines, centred both

@@ -33,6 +33,15 @@ Public Class EditingTests
                    G.Col = 1
                    M.PasteToolStripMenuItem.PerformClick()
                    Assert.Equal("x,y,z", G.Cell(5, 1).Text & "," & G.Cell(5, 2).Text & "," & G.Cell(6, 1).Text)
+                   ' With a section window in front there is no grid to act on, and the clipboard stays as it was.
+                   UI.Section(True, {})
+                   M = UI.MainWindow()
+                   Clipboard.SetText("kept")
+                   For Each Item In {M.CutToolStripMenuItem, M.CopyToolStripMenuItem, M.PasteToolStripMenuItem}
+                       Item.PerformClick()
+                   Next
+                   Assert.Equal("kept", Clipboard.GetText())
+                   UI.CloseSections()
                End Sub)
     End Sub
 

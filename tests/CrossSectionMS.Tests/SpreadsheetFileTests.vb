@@ -61,6 +61,13 @@ Public Class SpreadsheetFileTests
                    Assert.StartsWith("%PDF", IO.File.ReadAllText(IO.Path.Combine(Tmp, "w7.pdf")))
                    Assert.Contains("<td>Cu %</td>", IO.File.ReadAllText(IO.Path.Combine(Tmp, "w8.html")))
                    Assert.Equal(IO.Path.Combine(Tmp, "w3.txt"), Filen(1))
+                   ' Save and Save As say so when the file cannot be written, as in /proc.
+                   For Each Item In {M.butSave, M.mnuSaveAs}
+                       Said = ""
+                       AnswerFile("/proc/w.plt", 2, AddressOf Note)
+                       Item.PerformClick()
+                       Assert.Equal("Save File Error", Said)
+                   Next
                End Sub)
     End Sub
 
