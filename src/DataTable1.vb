@@ -141,7 +141,7 @@ err_handler:
 
     End Sub
     Private Sub DataTable1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.SizeChanged
-        Grid1.Width = Me.Width
-        Grid1.Height = Me.Height
+        Grid1.Width = Me.ClientSize.Width
+        Grid1.Height = Me.ClientSize.Height
     End Sub
 End Class

@@ -35,6 +35,9 @@ Public Class MapTests
                    Assert.True(Map.Visible)
                    Assert.Same(F.MDIForm1, Map.MdiParent)
                    Assert.True(F.DataTable1.Visible)
+                   ' The hole table fills the window inside its borders.
+                   F.DataTable1.Size = New Size(300, 400)
+                   Assert.Equal(F.DataTable1.ClientSize, F.DataTable1.Grid1.Size)
                    Assert.Equal(4, Map.Points1.Count)
                    Assert.Equal(4, Numg)
                    Assert.Equal(4, GlobNumHoles)
