@@ -79,8 +79,6 @@ Partial Public Class Section1
                 DrawLine4(ct1).EndPos = New Steema.TeeChart.Drawing.PointDouble(y1, y2)
                 DrawLine2.EnableDraw = False
             ElseIf hs = True Then
-                Dim ct3 As Short
-                If cnv2 = 1 Then ct3 = 0 Else ct3 = 1
                 If Module1.UseEasting = True Then
                     x1 = x3
                     y1 = ex1(1)
@@ -203,8 +201,6 @@ Partial Public Class Section1
 
             ElseIf hs = True Then
 
-                Dim ct3 As Short
-                If cnv2 = 1 Then ct3 = 0 Else ct3 = 1
                 If Module1.UseEasting = True Then
                     x1 = x3
                     y1 = ex1(1)
