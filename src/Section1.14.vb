@@ -18,8 +18,8 @@ Partial Public Class Section1
         ' already ran stay done.
         On Error GoTo er
 
-        ᣥ = e.X
-        ᣦ = e.Y
+        MouseDownX = e.X
+        MouseDownY = e.Y
 
         ' Selection is checked first, but the drawing modes below are still tested on the same
         ' click.

@@ -7,86 +7,83 @@ Imports Steema.TeeChart.Drawing
 Partial Public Class Section1
     Inherits System.Windows.Forms.Form
 
-    Private gb As Boolean   'Flag indicating this is a "Profile" Window
+    Private ProfileWindow As Boolean   'Flag indicating this is a "Profile" Window
     'The following for the Edit DYKE function
-    Private ᣕ As Boolean    'Flag indicating EditDyke mode
-    Private ᣖ As Boolean    'Flag indicating EditDyke mode
-    Private ᣳ As Integer    'Counter for number of labels
-    Private ᣚ As Integer    'Counter for number of dykes added by user
+    Private EditDykeMode As Boolean    'Flag indicating EditDyke mode
+    Private LabelCount As Integer    'Counter for number of labels
+    Private DykeCount As Integer    'Counter for number of dykes added by user
 
-    Private ᣛ() As String     'Array storing Label points (i.e.TextOut Points)
-    Private ᣥ As Integer    'Mouse cursor Down 'X' Screen position 
-    Private ᣦ As Integer   'Mouse cursor Down 'Y' Screen position 
+    Private LabelTexts() As String     'Array storing Label points (i.e.TextOut Points)
+    Private MouseDownX As Integer    'Mouse cursor Down 'X' Screen position 
+    Private MouseDownY As Integer   'Mouse cursor Down 'Y' Screen position 
     ''' <summary>
     ''' These pixel caches are recomputed from the world-unit arrays in RedrawSection2 and go stale
     ''' when the view changes until that runs.
     ''' </summary>
-    Private ᣩ() As Integer   'Array storing CoordOf1sPoint in current viewport 
-    Private ᣪ() As Integer   'Array storing CoordOf2ndPoint in current viewport 
-    Private ᣫ() As Integer   'Array storing CoordOf1sPoint in current viewport 
-    Private ᣬ() As Integer   'Array storing CoordOf2ndPoint in current viewport 
-    Private ᣮ() As Integer  'Array storing X position of labels in current viewport 
-    Private ᣯ() As Integer   'Array storing Y position of labels in current viewport 
+    Private DykeStartXPix() As Integer   'Array storing CoordOf1sPoint in current viewport 
+    Private DykeEndXPix() As Integer   'Array storing CoordOf2ndPoint in current viewport 
+    Private DykeStartYPix() As Integer   'Array storing CoordOf1sPoint in current viewport 
+    Private DykeEndYPix() As Integer   'Array storing CoordOf2ndPoint in current viewport 
+    Private LabelXPix() As Integer  'Array storing X position of labels in current viewport 
+    Private LabelYPix() As Integer   'Array storing Y position of labels in current viewport 
 
-    Private ᣰ() As Single    'PenSize of Dyke
-    Private ᣱ() As Double   'Array storing CoordOf1sPoint in worldunits 
-    Private ᣲ() As Double   'Array storing CoordOf2ndPoint in worldunits 
-    Private gg() As Double   'Array storing CoordOf1sPoint in worldunits 
-    Private ᤂ() As Double   'Array storing CoordOf2ndPoint in worldunits 
+    Private DykePenWidths() As Single    'PenSize of Dyke
+    Private DykeStartX() As Double   'Array storing CoordOf1sPoint in worldunits 
+    Private DykeEndX() As Double   'Array storing CoordOf2ndPoint in worldunits 
+    Private DykeStartY() As Double   'Array storing CoordOf1sPoint in worldunits 
+    Private DykeEndY() As Double   'Array storing CoordOf2ndPoint in worldunits 
 
-    Private ᤄ() As System.Drawing.Drawing2D.DashStyle 'PenStyle of Dyke
-    Private ᤅ() As String  'LineString (Style) of Dyke
-    Private ᤇ As Boolean  'Flag used during selection of dyke is being done
-    Private ᤈ As Boolean ' Flag used during selection of Label is being done
-    Private ᤉ() As System.Drawing.Drawing2D.HatchStyle  'BrushStyle of Dyke
-    Private ᤊ() As Color   'Color of Dyke
-    Private ᤋ As Boolean    'Flag indicating line Select mode
+    Private DykeDashStyles() As System.Drawing.Drawing2D.DashStyle 'PenStyle of Dyke
+    Private DykeTypes() As String  'LineString (Style) of Dyke
+    Private DykeSelected As Boolean  'Flag used during selection of dyke is being done
+    Private LabelSelected As Boolean ' Flag used during selection of Label is being done
+    Private DykeHatchStyles() As System.Drawing.Drawing2D.HatchStyle  'BrushStyle of Dyke
+    Private DykeColors() As Color   'Color of Dyke
+    Private LineSelectMode As Boolean    'Flag indicating line Select mode
 
-    Private ᤘ As Boolean    'Flag indicating Draw mode
-    Private ᤎ() As Boolean    'Flag used to test visibility of text points during selection
-    Private ᤏ() As Boolean    'Flag used to test visibility of a dyke during selection
-    Private gh() As Boolean  'Flag used to test visibility of a label during selection
+    Private DrawMode As Boolean    'Flag indicating Draw mode
+    Private PointVisible() As Boolean    'Flag used to test visibility of text points during selection
+    Private DykeVisible() As Boolean    'Flag used to test visibility of a dyke during selection
+    Private LabelVisible() As Boolean  'Flag used to test visibility of a label during selection
 
     'arrays used for finding the seriespoints at which the line nearest to the click 
     'occured  
 
-    Private gm() As String
-    Private gn() As Single
-    Private go() As Boolean
-    Private gp() As Boolean
-    Private gs() As Color
-    Private gw() As Single
-    Private hf As Integer   'Index of the item found during selection
-    Private ᥗ As Color  'saves color selected prior to selection
-    Private ᙤᙂ() As Single 'array to store X position of points in screen coordinates
-    Private ᙥᙂ() As Single 'array to store Y position of points in screen coordinates 
-    Private ᙦᙂ As Integer  'variable to hold number of series points 
-    Private ᝂᙂ As Single
-    Private ᝃᙂ As Single = 1
-    Private ᝄᙂ As Single
-    Private ᝅᙂ As Single
-    Private ih As Boolean   'Flag indicating selection of Text mode
-    Private ដᙂ() As String
-    Private ឋᙂ As Integer
-    Private ឍᙂ() As Single   'Array storing X position of labels in worldunits 
-    Private ណᙂ() As Single   'Array storing Y position of labels in worldunits 
-    Private ហᙂ As Boolean  'Flag to check wether to round the MaxY value to the nearest higher 10's range 
-    Private ឰᙂ As Boolean  ' Flag to check wether the Series Maxval has been bet to nextbigger 10 multiple
+    Private LabelFontNames() As String
+    Private LabelFontSizes() As Single
+    Private LabelFontBold() As Boolean
+    Private LabelFontItalic() As Boolean
+    Private LabelFontColors() As Color
+    Private PointHitSizes() As Single
+    Private FoundIndex As Integer   'Index of the item found during selection
+    Private ColorBeforeSelection As Color  'saves color selected prior to selection
+    Private PointXPix() As Single 'array to store X position of points in screen coordinates
+    Private PointYPix() As Single 'array to store Y position of points in screen coordinates 
+    Private PointCount As Integer  'variable to hold number of series points 
+    Private ReadoutXOffset As Single
+    Private ReadoutXScale As Single = 1
+    Private SavedYMin As Single
+    Private SavedYMax As Single
+    Private TextSelectMode As Boolean   'Flag indicating selection of Text mode
+    Private LabelX() As Single   'Array storing X position of labels in worldunits 
+    Private LabelY() As Single   'Array storing Y position of labels in worldunits 
+    Private RoundMaxY As Boolean  'Flag to check wether to round the MaxY value to the nearest higher 10's range 
+    Private MaxYRounded As Boolean  ' Flag to check wether the Series Maxval has been bet to nextbigger 10 multiple
 
  
-    Private iw As Integer  'Counter for number of rectanglebuttons visible 
-    Private jb As Single  'Minimum Y value of the section for data
-    Private jq As Single  'Specified element value in profile
-    Private kb As Single = 1 'x value set by user in profile
-    Private kd As Single  'y value set by user profile
-    Private lb As Single  'Factor used in SetSectionElevation
-    Private lv() As RectangleTool 'Rectangletoolobject required for label 
-    Private ᠠᙂ(0) As RectangleTool
-    Private ᡅᙂ() As Single   'Array storing X position of points in worldunits 
-    Private ᡆᙂ() As Single   'Array storing Y position of points in worldunits 
+    Private RectangleButtonCount As Integer  'Counter for number of rectanglebuttons visible 
+    Private DataMinY As Single  'Minimum Y value of the section for data
+    Private ProfileElementValue As Single  'Specified element value in profile
+    Private ProfileXValue As Single = 1 'x value set by user in profile
+    Private ProfileYValue As Single  'y value set by user profile
+    Private ElevationFactor As Single  'Factor used in SetSectionElevation
+    Private LabelTools() As RectangleTool 'Rectangletoolobject required for label 
+    Private RectangleButtons(0) As RectangleTool
+    Private PointX() As Single   'Array storing X position of points in worldunits 
+    Private PointY() As Single   'Array storing Y position of points in worldunits 
 
     ''' <summary>
-    ''' Hit-tests in a fixed order: series points, then dykes, then labels. The first hit sets hf to
+    ''' Hit-tests in a fixed order: series points, then dykes, then labels. The first hit sets FoundIndex to
     ''' its 1-based index and returns, so a point wins over a dyke or label under the same pixel.
     ''' Any runtime error jumps to L0 and ends the test with no selection change.
     ''' </summary>
@@ -97,22 +94,22 @@ Partial Public Class Section1
         Dim SizeY, SizeX, StartX, StartY, EndX, EndY As Single
         ' All label borders are hidden and made transparent first, so after the test only the
         ' label that was hit shows a border.
-        For n As Integer = 1 To ᣳ
-            lv(n).Shape.Pen.Visible = True
-            lv(n).Shape.Pen.Color = System.Drawing.Color.Black
-            lv(n).Shape.Pen.Visible = False
-            lv(n).Shape.Transparent = True
-            ᤈ = False
+        For n As Integer = 1 To LabelCount
+            LabelTools(n).Shape.Pen.Visible = True
+            LabelTools(n).Shape.Pen.Color = System.Drawing.Color.Black
+            LabelTools(n).Shape.Pen.Visible = False
+            LabelTools(n).Shape.Transparent = True
+            LabelSelected = False
         Next
-        For p As Integer = 1 To ᙦᙂ
-            If ᤎ(p) Then
-                SizeX = gw(p)
-                SizeY = gw(p)
-                ' The hit area is a square reaching gw(p) pixels each side of the point's current
+        For p As Integer = 1 To PointCount
+            If PointVisible(p) Then
+                SizeX = PointHitSizes(p)
+                SizeY = PointHitSizes(p)
+                ' The hit area is a square reaching PointHitSizes(p) pixels each side of the point's current
                 ' screen position.
-                If XPix >= Points1.CalcXPosValue(ᡅᙂ(p)) - SizeX And XPix <= Points1.CalcXPosValue(ᡅᙂ(p)) + SizeX And YPix >= Points1.CalcYPosValue(ᡆᙂ(p)) - SizeY And YPix <= Points1.CalcYPosValue(ᡆᙂ(p)) + SizeY Then
+                If XPix >= Points1.CalcXPosValue(PointX(p)) - SizeX And XPix <= Points1.CalcXPosValue(PointX(p)) + SizeX And YPix >= Points1.CalcYPosValue(PointY(p)) - SizeY And YPix <= Points1.CalcYPosValue(PointY(p)) + SizeY Then
                     DrawLine7.EnableDraw = False
-                    DrawLine7.Pen.Color = ᥗ
+                    DrawLine7.Pen.Color = ColorBeforeSelection
                     DrawLine7.Pen.Width = 1
                     DrawLine7.EnableSelect = False
                     DrawLine7.Active = True
@@ -123,19 +120,19 @@ Partial Public Class Section1
                     ' two screen-to-value conversions. If 5 px spans 0.5 world units and the point
                     ' is at X=100, the box runs from 99.5 to 100.5, so it is centred on the point
                     ' either way.
-                    StartX = ᙤᙂ(p) + SizeX
-                    StartX = CSng(ᡅᙂ(p) - (Points1.XScreenToValue(CInt(StartX)) - Points1.XScreenToValue(CInt(ᙤᙂ(p)))))
-                    StartY = ᙥᙂ(p) + SizeY
-                    StartY = CSng(ᡆᙂ(p) - (Points1.YScreenToValue(CInt(StartY)) - Points1.YScreenToValue(CInt(ᙥᙂ(p)))))
-                    EndX = ᙤᙂ(p) + SizeX
-                    EndX = CSng(ᡅᙂ(p) + (Points1.XScreenToValue(CInt(EndX)) - Points1.XScreenToValue(CInt(ᙤᙂ(p)))))
-                    EndY = ᙥᙂ(p) + SizeY
-                    EndY = CSng(ᡆᙂ(p) + (Points1.YScreenToValue(CInt(EndY)) - Points1.YScreenToValue(CInt(ᙥᙂ(p)))))
+                    StartX = PointXPix(p) + SizeX
+                    StartX = CSng(PointX(p) - (Points1.XScreenToValue(CInt(StartX)) - Points1.XScreenToValue(CInt(PointXPix(p)))))
+                    StartY = PointYPix(p) + SizeY
+                    StartY = CSng(PointY(p) - (Points1.YScreenToValue(CInt(StartY)) - Points1.YScreenToValue(CInt(PointYPix(p)))))
+                    EndX = PointXPix(p) + SizeX
+                    EndX = CSng(PointX(p) + (Points1.XScreenToValue(CInt(EndX)) - Points1.XScreenToValue(CInt(PointXPix(p)))))
+                    EndY = PointYPix(p) + SizeY
+                    EndY = CSng(PointY(p) + (Points1.YScreenToValue(CInt(EndY)) - Points1.YScreenToValue(CInt(PointYPix(p)))))
                     Items(0) = New DrawLineItem(DrawLine7)
                     Items(0).Style = DrawLineStyle.Rectangle
                     Items(0).StartPos = New PointDouble(StartX, StartY)
                     Items(0).EndPos = New PointDouble(EndX, EndY)
-                    hf = p
+                    FoundIndex = p
                     Items(0).DrawHandles()
                     Exit Sub
                 End If
@@ -144,51 +141,51 @@ Partial Public Class Section1
             ' after a successful point hit. With no series points it keeps its previous state.
             DrawLine7.Active = False
         Next
-        For d As Integer = 1 To ᣚ
-            If ᤏ(d) Then
+        For d As Integer = 1 To DykeCount
+            If DykeVisible(d) Then
                 ' The four tests cover the four corner orders of start and end, so a dyke is hit
                 ' whatever direction it was dragged in. Bounds are inclusive.
-                If XPix >= Points1.CalcXPosValue(ᣱ(d)) And XPix <= Points1.CalcXPosValue(ᣲ(d)) And YPix >= Points1.CalcYPosValue(gg(d)) And YPix <= Points1.CalcYPosValue(ᤂ(d)) Then
-                    ᤇ = True
-                    hf = d
+                If XPix >= Points1.CalcXPosValue(DykeStartX(d)) And XPix <= Points1.CalcXPosValue(DykeEndX(d)) And YPix >= Points1.CalcYPosValue(DykeStartY(d)) And YPix <= Points1.CalcYPosValue(DykeEndY(d)) Then
+                    DykeSelected = True
+                    FoundIndex = d
                     Exit Sub
                 End If
-                If XPix <= Points1.CalcXPosValue(ᣱ(d)) And XPix >= Points1.CalcXPosValue(ᣲ(d)) And YPix >= Points1.CalcYPosValue(gg(d)) And YPix <= Points1.CalcYPosValue(ᤂ(d)) Then
-                    ᤇ = True
-                    hf = d
+                If XPix <= Points1.CalcXPosValue(DykeStartX(d)) And XPix >= Points1.CalcXPosValue(DykeEndX(d)) And YPix >= Points1.CalcYPosValue(DykeStartY(d)) And YPix <= Points1.CalcYPosValue(DykeEndY(d)) Then
+                    DykeSelected = True
+                    FoundIndex = d
                     Exit Sub
                 End If
-                If XPix <= Points1.CalcXPosValue(ᣱ(d)) And XPix >= Points1.CalcXPosValue(ᣲ(d)) And YPix <= Points1.CalcYPosValue(gg(d)) And YPix >= Points1.CalcYPosValue(ᤂ(d)) Then
-                    hf = d
-                    ᤇ = True
+                If XPix <= Points1.CalcXPosValue(DykeStartX(d)) And XPix >= Points1.CalcXPosValue(DykeEndX(d)) And YPix <= Points1.CalcYPosValue(DykeStartY(d)) And YPix >= Points1.CalcYPosValue(DykeEndY(d)) Then
+                    FoundIndex = d
+                    DykeSelected = True
                     Exit Sub
                 End If
-                If XPix >= Points1.CalcXPosValue(ᣱ(d)) And XPix <= Points1.CalcXPosValue(ᣲ(d)) And YPix <= Points1.CalcYPosValue(gg(d)) And YPix >= Points1.CalcYPosValue(ᤂ(d)) Then
-                    hf = d
-                    ᤇ = True
+                If XPix >= Points1.CalcXPosValue(DykeStartX(d)) And XPix <= Points1.CalcXPosValue(DykeEndX(d)) And YPix <= Points1.CalcYPosValue(DykeStartY(d)) And YPix >= Points1.CalcYPosValue(DykeEndY(d)) Then
+                    FoundIndex = d
+                    DykeSelected = True
                     Exit Sub
                 End If
             End If
-            ᤇ = False
+            DykeSelected = False
         Next
-        For t As Integer = 1 To ᣳ
-            SizeX = lv(t).Width
-            SizeY = lv(t).Height
-            If gh(t) Then
+        For t As Integer = 1 To LabelCount
+            SizeX = LabelTools(t).Width
+            SizeY = LabelTools(t).Height
+            If LabelVisible(t) Then
                 ' The label hit area reaches right from the label's anchor by the tool's current
                 ' width, and half its height up and down, as the label is drawn centred on it.
-                If XPix >= Points1.CalcXPosValue(ឍᙂ(t)) And XPix <= Points1.CalcXPosValue(ឍᙂ(t)) + SizeX And YPix >= Points1.CalcYPosValue(ណᙂ(t)) - SizeY / 2 And YPix <= Points1.CalcYPosValue(ណᙂ(t)) + SizeY / 2 Then
-                    hf = t
-                    ᤈ = True
-                    hf = t
-                    lv(t).Shape.Pen.Visible = True
-                    lv(t).Shape.Pen.Color = System.Drawing.Color.Black
-                    lv(t).Shape.Pen.Visible = True
-                    lv(t).Shape.Transparent = False
+                If XPix >= Points1.CalcXPosValue(LabelX(t)) And XPix <= Points1.CalcXPosValue(LabelX(t)) + SizeX And YPix >= Points1.CalcYPosValue(LabelY(t)) - SizeY / 2 And YPix <= Points1.CalcYPosValue(LabelY(t)) + SizeY / 2 Then
+                    FoundIndex = t
+                    LabelSelected = True
+                    FoundIndex = t
+                    LabelTools(t).Shape.Pen.Visible = True
+                    LabelTools(t).Shape.Pen.Color = System.Drawing.Color.Black
+                    LabelTools(t).Shape.Pen.Visible = True
+                    LabelTools(t).Shape.Transparent = False
                     Exit Sub
                 End If
             End If
-            ᤈ = False
+            LabelSelected = False
         Next
         Exit Sub
 L0:
@@ -201,37 +198,36 @@ L0:
     ''' </summary>
     Public Sub RedrawSection()
         On Error GoTo L0
-        If ᠠᙂ(0) IsNot Nothing Then ᠠᙂ(0).Dispose()
-        For n As Integer = 1 To UBound(ᠠᙂ, 1)
-            ᠠᙂ(n).EndEdit()
-            ᠠᙂ(n).Active = False
-            ᠠᙂ(n).Dispose()
-            ᠠᙂ(n).Invalidate()
+        If RectangleButtons(0) IsNot Nothing Then RectangleButtons(0).Dispose()
+        For n As Integer = 1 To UBound(RectangleButtons, 1)
+            RectangleButtons(n).EndEdit()
+            RectangleButtons(n).Active = False
+            RectangleButtons(n).Dispose()
+            RectangleButtons(n).Invalidate()
         Next
-        ' Rebuilt with indices 0 to iw, every tool inactive.
-        ReDim ᠠᙂ(iw)
-        For k As Integer = 0 To iw
-            ᠠᙂ(k) = New RectangleTool(TChart1.Chart)
-            ᠠᙂ(k).Active = False
+        ' Rebuilt with indices 0 to RectangleButtonCount, every tool inactive.
+        ReDim RectangleButtons(RectangleButtonCount)
+        For k As Integer = 0 To RectangleButtonCount
+            RectangleButtons(k) = New RectangleTool(TChart1.Chart)
+            RectangleButtons(k).Active = False
         Next
-        ' When ឰᙂ is set, the global Y range is reset from the stored values before replotting.
-        If ឰᙂ Then
-            Module1.GlobYMinSect = ᝄᙂ
-            Module1.GlobYMaxSect = ᝅᙂ
-            Module1.GlobYMinSect = jb
+        ' When MaxYRounded is set, the global Y range is reset from the stored values before replotting.
+        If MaxYRounded Then
+            Module1.GlobYMinSect = SavedYMin
+            Module1.GlobYMaxSect = SavedYMax
+            Module1.GlobYMinSect = DataMinY
         End If
         SetVisible1()
         GetWidth1()
         CalcCoords()
         GetPlotType()
-        ' gb selects the elevation plot used by the profile window.
-        If gb Then
+        ' ProfileWindow selects the elevation plot used by the profile window.
+        If ProfileWindow Then
             PlotSectionElev()
         Else
             PlotSection()
         End If
         RedrawSection2()
-        ឋᙂ = 0
         Exit Sub
 L0:
     End Sub
@@ -243,17 +239,17 @@ L0:
     ''' </summary>
     Public Sub SetVisible1()
         On Error GoTo L0
-        For d As Integer = 1 To ᣚ
-            ReDim Preserve ᤏ(d)
-            ᤏ(d) = True
+        For d As Integer = 1 To DykeCount
+            ReDim Preserve DykeVisible(d)
+            DykeVisible(d) = True
         Next
-        For t As Integer = 1 To ᣳ
-            ReDim Preserve gh(t)
-            gh(t) = True
+        For t As Integer = 1 To LabelCount
+            ReDim Preserve LabelVisible(t)
+            LabelVisible(t) = True
         Next
-        For p As Integer = 1 To ᙦᙂ
-            ReDim Preserve ᤎ(p)
-            ᤎ(p) = True
+        For p As Integer = 1 To PointCount
+            ReDim Preserve PointVisible(p)
+            PointVisible(p) = True
         Next
         Exit Sub
 L0:
@@ -270,62 +266,62 @@ L0:
         Dim Rect As System.Drawing.Rectangle
         Dim Path As System.Drawing.Drawing2D.GraphicsPath
         Dim LineItem, BoxItem, EllipseItem, FilledEllipseItem, FilledBoxItem As DrawLineItem
-        For t As Integer = 1 To ᣳ
-            ReDim Preserve ᣮ(t)
-            ReDim Preserve ᣯ(t)
-            ReDim Preserve lv(t)
+        For t As Integer = 1 To LabelCount
+            ReDim Preserve LabelXPix(t)
+            ReDim Preserve LabelYPix(t)
+            ReDim Preserve LabelTools(t)
             ' The label tool of the last redraw is taken off the chart before its new one is made.
-            If lv(t) IsNot Nothing Then lv(t).Dispose()
-            lv(t) = New RectangleTool(TChart1.Chart)
-            lv(t).PositionUnits = PositionUnits.Pixels
-            lv(t).AllowResize = True
-            lv(t).AllowEdit = True
-            lv(t).AllowDrag = True
-            lv(t).AutoSize = True
-            lv(t).Shape.Transparent = True
-            lv(t).Shape.Font.Color = gs(t)
-            lv(t).Shape.Font.Name = gm(t)
-            lv(t).Shape.Font.Size = CInt(gn(t))
-            lv(t).Shape.Font.Bold = go(t)
-            lv(t).Shape.Font.Italic = gp(t)
-            lv(t).Shape.CustomPosition = True
-            lv(t).Text = ᣛ(t)
-            lv(t).EndEdit()
-            lv(t).Left = Points1.CalcXPosValue(ឍᙂ(t))
+            If LabelTools(t) IsNot Nothing Then LabelTools(t).Dispose()
+            LabelTools(t) = New RectangleTool(TChart1.Chart)
+            LabelTools(t).PositionUnits = PositionUnits.Pixels
+            LabelTools(t).AllowResize = True
+            LabelTools(t).AllowEdit = True
+            LabelTools(t).AllowDrag = True
+            LabelTools(t).AutoSize = True
+            LabelTools(t).Shape.Transparent = True
+            LabelTools(t).Shape.Font.Color = LabelFontColors(t)
+            LabelTools(t).Shape.Font.Name = LabelFontNames(t)
+            LabelTools(t).Shape.Font.Size = CInt(LabelFontSizes(t))
+            LabelTools(t).Shape.Font.Bold = LabelFontBold(t)
+            LabelTools(t).Shape.Font.Italic = LabelFontItalic(t)
+            LabelTools(t).Shape.CustomPosition = True
+            LabelTools(t).Text = LabelTexts(t)
+            LabelTools(t).EndEdit()
+            LabelTools(t).Left = Points1.CalcXPosValue(LabelX(t))
             ' Centres the label vertically on its anchor. For an anchor at 200 px and a box 20 px
             ' high, Top is 190.
-            lv(t).Top = CInt(Points1.CalcYPosValue(ណᙂ(t)) - lv(t).Bounds.Height / 2)
-            ᣮ(t) = Points1.CalcXPosValue(ឍᙂ(t))
-            ᣯ(t) = Points1.CalcYPosValue(ណᙂ(t))
-            lv(t).Shape.Visible = True
-            lv(t).Active = True
-            lv(t).Shape.Visible = True
+            LabelTools(t).Top = CInt(Points1.CalcYPosValue(LabelY(t)) - LabelTools(t).Bounds.Height / 2)
+            LabelXPix(t) = Points1.CalcXPosValue(LabelX(t))
+            LabelYPix(t) = Points1.CalcYPosValue(LabelY(t))
+            LabelTools(t).Shape.Visible = True
+            LabelTools(t).Active = True
+            LabelTools(t).Shape.Visible = True
         Next
-        For p As Integer = 1 To ᙦᙂ
-            ReDim Preserve ᙤᙂ(p)
-            ReDim Preserve ᙥᙂ(p)
-            ᙤᙂ(p) = Points1.CalcXPosValue(ᡅᙂ(p))
-            ᙥᙂ(p) = Points1.CalcYPosValue(ᡆᙂ(p))
+        For p As Integer = 1 To PointCount
+            ReDim Preserve PointXPix(p)
+            ReDim Preserve PointYPix(p)
+            PointXPix(p) = Points1.CalcXPosValue(PointX(p))
+            PointYPix(p) = Points1.CalcYPosValue(PointY(p))
         Next
-        For d As Integer = 1 To ᣚ
-            ReDim Preserve ᣩ(d)
-            ReDim Preserve ᣫ(d)
-            ReDim Preserve ᣪ(d)
-            ReDim Preserve ᣬ(d)
-            DrawLine1.Pen.Color = ᤊ(d)
-            DrawLine1.Pen.Width = CInt(ᣰ(d))
+        For d As Integer = 1 To DykeCount
+            ReDim Preserve DykeStartXPix(d)
+            ReDim Preserve DykeStartYPix(d)
+            ReDim Preserve DykeEndXPix(d)
+            ReDim Preserve DykeEndYPix(d)
+            DrawLine1.Pen.Color = DykeColors(d)
+            DrawLine1.Pen.Width = CInt(DykePenWidths(d))
             DrawLine1.Active = True
             DrawLine1.EnableSelect = False
             DrawLine1.EnableDraw = True
-            DrawLine1.Pen.Style = ᤄ(d)
-            StartPt.X = ᣱ(d)
-            StartPt.Y = gg(d)
-            EndPt.X = ᣲ(d)
-            EndPt.Y = ᤂ(d)
-            ᣩ(d) = Points1.CalcXPosValue(ᣱ(d))
-            ᣫ(d) = Points1.CalcYPosValue(gg(d))
-            ᣪ(d) = Points1.CalcXPosValue(ᣲ(d))
-            ᣬ(d) = Points1.CalcYPosValue(ᤂ(d))
+            DrawLine1.Pen.Style = DykeDashStyles(d)
+            StartPt.X = DykeStartX(d)
+            StartPt.Y = DykeStartY(d)
+            EndPt.X = DykeEndX(d)
+            EndPt.Y = DykeEndY(d)
+            DykeStartXPix(d) = Points1.CalcXPosValue(DykeStartX(d))
+            DykeStartYPix(d) = Points1.CalcYPosValue(DykeStartY(d))
+            DykeEndXPix(d) = Points1.CalcXPosValue(DykeEndX(d))
+            DykeEndYPix(d) = Points1.CalcYPosValue(DykeEndY(d))
             DiffX = CInt(Math.Abs(StartPt.X - EndPt.X))
             DiffY = CInt(Math.Abs(StartPt.Y - EndPt.Y))
             Rect = New System.Drawing.Rectangle()
@@ -344,7 +340,7 @@ L0:
             End If
             Path = New System.Drawing.Drawing2D.GraphicsPath()
             ' A style string other than these five adds no item for that dyke.
-            Select Case ᤅ(d)
+            Select Case DykeTypes(d)
                 Case "Line"
                     LineItem = New DrawLineItem(DrawLine1)
                     LineItem.Style = DrawLineStyle.Line
@@ -373,7 +369,7 @@ L0:
             End Select
         Next
         UndoDrawToolStripMenuItem.Enabled = False
-        PointsToolStripLabel3.Text = CStr(jq)
+        PointsToolStripLabel3.Text = CStr(ProfileElementValue)
         ' Drawing is switched off again after the rebuild, so mouse drags do not add new lines
         ' until a mode enables it.
         DrawLine1.EnableDraw = False
@@ -385,11 +381,11 @@ L0:
         Dim RoundUp As Boolean = True
         ' Any error leaves the previous readout in place.
         On Error GoTo L0
-        lb = 1
-        ' Maps the chart X value to the displayed X. For a value of 50, with ᝃᙂ=100, ᝂᙂ=0, kb=10
-        ' and kd=0, the readout is 0.5*10+0 = 5.
-        Dim XValue As Single = CSng((Points1.XScreenToValue(e.X) / ᝃᙂ - ᝂᙂ) * (kb - kd) + kd)
-        Select Case ហᙂ
+        ElevationFactor = 1
+        ' Maps the chart X value to the displayed X. For a value of 50, with ReadoutXScale=100,
+        ' ReadoutXOffset=0, ProfileXValue=10 and ProfileYValue=0, the readout is 0.5*10+0 = 5.
+        Dim XValue As Single = CSng((Points1.XScreenToValue(e.X) / ReadoutXScale - ReadoutXOffset) * (ProfileXValue - ProfileYValue) + ProfileYValue)
+        Select Case RoundMaxY
             Case False
                 YValue = CSng(Points1.YScreenToValue(e.Y))
             Case RoundUp
@@ -413,8 +409,8 @@ L0:
         ' A release at the same pixel as the press is a click, not a drag. In any draw or select
         ' mode it discards the item begun at mouse down by dropping the counter and shrinking the
         ' arrays.
-        If ᣥ = e.X And ᣦ = e.Y Then
-            If RectangleMode Or EllipseMode Or LineMode Or ih Or ᤋ Then
+        If MouseDownX = e.X And MouseDownY = e.Y Then
+            If RectangleMode Or EllipseMode Or LineMode Or TextSelectMode Or LineSelectMode Then
                 LineCount = LineCount - 1
                 UndoIndex = UndoIndex - 1
                 ReDim Preserve UndoList(UndoIndex)
@@ -435,7 +431,7 @@ L0:
         End If
         ' After a drag, stores the end point in pixels and in world units at index LineCount. The world
         ' values are what later redraws use.
-        If RectangleMode Or EllipseMode Or LineMode Or ih Or ᤋ Then
+        If RectangleMode Or EllipseMode Or LineMode Or TextSelectMode Or LineSelectMode Then
             ReDim Preserve LineEndXPix(LineCount)
             LineEndXPix(LineCount) = e.X
             ReDim Preserve LineEndYPix(LineCount)

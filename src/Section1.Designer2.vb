@@ -1,8 +1,8 @@
-' The section window's designer body (the constructor calls it as ᙃ): creates the controls the other
-' Section1 files declare; menu texts follow the handler names.
+' The section window's designer body, InitializeComponent: creates the controls the other Section1 files
+' declare; menu texts follow the handler names.
 Partial Public Class Section1
-    Private Sub ᙃ()
-        dk = New System.ComponentModel.Container
+    Private Sub InitializeComponent()
+        components = New System.ComponentModel.Container
         MenuStrip1 = New MenuStrip
         ToolStrip1 = New ToolStrip
         TChart1 = New Steema.TeeChart.TChart
@@ -30,10 +30,10 @@ Partial Public Class Section1
         PageSetupDialog1 = New PageSetupDialog
         SaveFileDialog1 = New SaveFileDialog
         OpenFileDialog1 = New OpenFileDialog
-        Timer1 = New Timer(dk)
-        Timer2 = New Timer(dk)
+        Timer1 = New Timer(components)
+        Timer2 = New Timer(components)
         For Each c As System.ComponentModel.IComponent In New System.ComponentModel.IComponent() {FontDialog1, ColorDialog1, PrintDialog1, PrintDocument1, PrintDocument2, PrintPreviewDialog1, PageSetupDialog1, SaveFileDialog1, OpenFileDialog1}
-            dk.Add(c)
+            components.Add(c)
         Next
 
         ' Toolbar

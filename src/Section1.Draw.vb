@@ -36,7 +36,7 @@ Partial Public Class Section1
 
     ' A text dragged with the mouse keeps the chart point it is dropped on (TextX at its left edge, TextY at its middle).
     Private Sub DropText(ByVal sender As Object, ByVal e As MouseEventArgs) Handles TChart1.MouseUp
-        If ᣥ = e.X And ᣦ = e.Y Then Exit Sub
+        If MouseDownX = e.X And MouseDownY = e.Y Then Exit Sub
         For i As Integer = 1 To TextCount
             If TextTools(i).Bounds.Contains(e.Location) Then
                 TextX(i) = Points1.XScreenToValue(TextTools(i).Left)
