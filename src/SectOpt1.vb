@@ -67,7 +67,7 @@ Public Class SectOpt1
         End If
         Close()
         Dim F As New Section1
-        ' Form_Load titles the window from the active child's caption, which may already be this window
+        ' Section1_Load titles the window from the active child's caption, which may already be this window
         F.Text = If(MDIForm1.ActiveMdiChild, F).Text
         F.MdiParent = MDIForm1
         F.Show()

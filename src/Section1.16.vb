@@ -345,7 +345,7 @@ Err:
     Private Sub TChart1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles TChart1.Resize
     End Sub
 
-    Private Sub Section1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TChart1.SizeChanged
+    Private Sub TChart1_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TChart1.SizeChanged
         'if form is to small, create scroll bars.
         If TChart1.Width > Me.Width Or TChart1.Height > Me.ClientSize.Height - ToolStrip1.Height - MenuStrip1.Height Then
             HScrollBar1.Height = 20
@@ -498,33 +498,29 @@ Err:
         Next LCtr1
     End Sub
 
-    ''' <summary>
-    ''' Despite its name, this handler is wired to the dip calculator menu item and opens
-    ''' AppDipCalc1. The handler below is the reverse.
-    ''' </summary>
-    Private Sub TrueVerticalDepthCalculatorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DipCalculatorToolStripMenuItem.Click
+    Private Sub DipCalculatorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DipCalculatorToolStripMenuItem.Click
         AppDipCalc1.Show()
     End Sub
 
-    Private Sub AppDipCalc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueVerticalDepthCalculatorToolStripMenuItem.Click
+    Private Sub TrueVerticalDepthCalculatorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueVerticalDepthCalculatorToolStripMenuItem.Click
         TrueDepth1.Show()
     End Sub
 
-    Private Sub Tru_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem.Click
+    Private Sub TrueCoordinatesOn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TrueToolStripMenuItem.Click
         ' True coordinates skip CalcCoords and go straight to InitXY and the resize.
         TrueCoordRead = True
         InitXY()
         Size_ChangedBU()
     End Sub
 
-    Private Sub X1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FalzseToolStripMenuItem.Click
+    Private Sub TrueCoordinatesOff_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FalzseToolStripMenuItem.Click
         TrueCoordRead = False
         CalcCoords()
         InitXY()
         Size_ChangedBU()
     End Sub
 
-    Private Sub _50_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem17.Click
+    Private Sub DivideBy50_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem17.Click
         ' The depth setting is passed as a text code in ChangeDepth. ChangeDepthFlag is set here
         ' and is not cleared anywhere in this file.
         ChangeDepth = "/50"
@@ -534,7 +530,7 @@ Err:
         Size_ChangedBU()
     End Sub
 
-    Private Sub x2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles X2ToolStripMenuItem.Click
+    Private Sub MultiplyBy2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles X2ToolStripMenuItem.Click
         ChangeDepth = "x2"
         ChangeDepthFlag = True
         CalcCoords()
@@ -542,7 +538,7 @@ Err:
         Size_ChangedBU()
     End Sub
 
-    Private Sub _10000_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LevelSurfaceToolStripMenuItem.Click
+    Private Sub LevelSurfaceToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LevelSurfaceToolStripMenuItem.Click
         ChangeDepth = "/10000"
         ChangeDepthFlag = True
         CalcCoords()
@@ -550,7 +546,7 @@ Err:
         Size_ChangedBU()
     End Sub
 
-    Private Sub x3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem18.Click
+    Private Sub DivideBy10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem18.Click
         ChangeDepth = "/10"
         ChangeDepthFlag = True
         CalcCoords()
@@ -558,7 +554,7 @@ Err:
         Size_ChangedBU()
     End Sub
 
-    Private Sub x4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem19.Click
+    Private Sub DivideBy5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem19.Click
         ChangeDepth = "/5"
         ChangeDepthFlag = True
         CalcCoords()
@@ -566,7 +562,7 @@ Err:
         Size_ChangedBU()
     End Sub
 
-    Private Sub x5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem20.Click
+    Private Sub DivideBy2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem20.Click
         ChangeDepth = "/2"
         ChangeDepthFlag = True
         CalcCoords()
@@ -574,7 +570,7 @@ Err:
         Size_ChangedBU()
     End Sub
 
-    Private Sub x6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles X1ToolStripMenuItem.Click
+    Private Sub DivideBy1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles X1ToolStripMenuItem.Click
         ChangeDepth = "/1"
         ChangeDepthFlag = True
         CalcCoords()
@@ -582,7 +578,7 @@ Err:
         Size_ChangedBU()
     End Sub
 
-    Private Sub x7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles X5ToolStripMenuItem.Click
+    Private Sub MultiplyBy5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles X5ToolStripMenuItem.Click
         ChangeDepth = "x5"
         ChangeDepthFlag = True
         CalcCoords()
@@ -590,7 +586,7 @@ Err:
         Size_ChangedBU()
     End Sub
 
-    Private Sub x8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles X10ToolStripMenuItem.Click
+    Private Sub MultiplyBy10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles X10ToolStripMenuItem.Click
         ChangeDepth = "x10"
         ChangeDepthFlag = True
         CalcCoords()
@@ -598,7 +594,7 @@ Err:
         Size_ChangedBU()
     End Sub
 
-    Private Sub x9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles X50ToolStripMenuItem.Click
+    Private Sub MultiplyBy50_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles X50ToolStripMenuItem.Click
         ChangeDepth = "x50"
         ChangeDepthFlag = True
         CalcCoords()

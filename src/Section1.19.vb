@@ -330,7 +330,7 @@ Error1:
 
     End Sub
 
-    Private Sub OptionsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Validated
+    Private Sub Section1_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Validated
 
     End Sub
 

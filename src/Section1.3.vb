@@ -82,28 +82,28 @@ Partial Public Class Section1
     Private Exiting As String
     Private hole() As RectangleTool
 
-    Private Sub Form3_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub Section1_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Activated
 
         Call UpdateZOrder()
 
     End Sub
 
-    Private Sub Form3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Click
+    Private Sub Section1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Click
 
     End Sub
 
-    Private Sub Form3_ControlRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.ControlEventArgs) Handles Me.ControlRemoved
+    Private Sub Section1_ControlRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.ControlEventArgs) Handles Me.ControlRemoved
 
     End Sub
 
-    Private Sub Form3_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Enter
+    Private Sub Section1_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Enter
 
     End Sub
     ''' <summary>
     ''' Only Yes or No can come back. No cancels the close; Yes falls to the Else branch, which
     ''' disposes the chart and then the form.
     ''' </summary>
-    Private Sub Form3_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub Section1_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Exiting = "Exiting will delete all. Do you want to close the cross section and delete all?"
         Dim NMessage1 As String = "Close Cross Section?"
         Dim response As DialogResult = MessageBox.Show(Exiting, NMessage1, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
@@ -118,7 +118,7 @@ Partial Public Class Section1
         End If
     End Sub
 
-    Private Sub Form3_HandleCreated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.HandleCreated
+    Private Sub Section1_HandleCreated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.HandleCreated
 
     End Sub
 

@@ -155,7 +155,7 @@ Err_:
     Private Sub Section1_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
     End Sub
 
-    Private Sub Form_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
+    Private Sub Section1_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
         ' An error in any called step jumps to Err_, so the later steps and TChart1.Draw are
         ' skipped with no message.
