@@ -354,14 +354,9 @@ error_GetLegendText:
     Private Sub TChart1_KeyDown(sender As Object, e As KeyEventArgs) Handles TChart1.KeyDown
         On Error GoTo error_TChart1_KeyDown
         'Shortcut key
-        Dim KeyCode As Keys = e.KeyCode
-
-        ' &H2E is 46, the Delete key code.
-        Const vbKeyDelete = &H2E
-
         'Delete object
-        Select Case KeyCode
-            Case vbKeyDelete
+        Select Case e.KeyCode
+            Case Keys.Delete
                 'Deleting curvelines
                 If DeleteLine = True Then
                     DrawLine1.DeleteSelected()

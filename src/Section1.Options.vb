@@ -91,8 +91,8 @@ Error1:
 
         ' Each SelectedText inserts at the caret with the current selection colour and font, so
         ' those must be set before the text they apply to.
-        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = (Chr(13))
-        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = (Chr(13))
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionColor = Drawing.Color.Black
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionFont = New Font("Arial", 12, FontStyle.Bold, GraphicsUnit.Pixel)
 
@@ -106,8 +106,8 @@ Error1:
 
         Dim txt1 As Integer
 
-        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = (Chr(13))
-        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = (Chr(13))
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
+        SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
 
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionAlignment = HorizontalAlignment.Left
 
@@ -120,7 +120,7 @@ Error1:
 
             ' SymbolLabel2 holds a character code that is drawn in that entry's symbol font.
             SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = (Chr(SymbolLabel2(txt1)))
-            SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = (Chr(13))
+            SymbLeg1.RichTextBoxPrintCtrl1.SelectedText = vbCr
         Next txt1
 
         SymbLeg1.RichTextBoxPrintCtrl1.SelectionStart = 1

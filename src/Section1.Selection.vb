@@ -378,7 +378,6 @@ L0:
 
     Private Sub TChart1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TChart1.MouseMove
         Dim YValue As Single
-        Dim RoundUp As Boolean = True
         ' Any error leaves the previous readout in place.
         On Error GoTo L0
         ElevationFactor = 1
@@ -388,7 +387,7 @@ L0:
         Select Case RoundMaxY
             Case False
                 YValue = CSng(Points1.YScreenToValue(e.Y))
-            Case RoundUp
+            Case True
                 YValue = CSng(Points1.YScreenToValue(e.Y))
         End Select
         ' Rounds to one decimal through a format round-trip, so 123.456 shows as 123.5. Both the
