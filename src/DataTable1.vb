@@ -1,10 +1,10 @@
 Public Class DataTable1
-    Dim OldSelectedHole As Integer
+    Dim SelectedHole As Integer
     Dim HoleID As String
     Dim RowMaintainer As Integer
     Dim ClickCount As Boolean
-    Dim OldSelectedHole2 As Integer
-    Dim OldUnselectedHole As Integer
+    Dim LastPickedHole As Integer
+    Dim PreviousHole As Integer
     Private Sub DataTable1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.DoubleClick
 
     End Sub
@@ -12,7 +12,7 @@ Public Class DataTable1
     Private Sub DataTable1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         UndoSection = False
         DrawSection = False
-        OldSelectedHole2 = 0
+        LastPickedHole = 0
         RowMaintainer = 1
         ClickCount = False
         Grid1.DefaultFont = New System.Drawing.Font("MS Sans Serif", 12, FontStyle.Regular)
@@ -68,15 +68,15 @@ Public Class DataTable1
     Private Sub Grid1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid1.DoubleClick
         ' Any error ends the handler silently, keeping whatever counters were already changed.
         On Error GoTo err_handler
-        If OldSelectedHole <= Numg Then
+        If SelectedHole <= Numg Then
             GlobSelHoles = GlobSelHoles + 1
             ' ReDim Preserve grows each array by one and keeps the earlier picks.
             ReDim Preserve GlobSelx(GlobSelHoles)
             ReDim Preserve GlobSElY(GlobSelHoles)
             ReDim Preserve GlobSelHoleID(GlobSelHoles)
-            GlobSelx(GlobSelHoles) = Min1g(OldSelectedHole)
-            GlobSElY(GlobSelHoles) = Min2g(OldSelectedHole)
-            GlobSelHoleID(GlobSelHoles) = Trim(SampleG(OldSelectedHole))
+            GlobSelx(GlobSelHoles) = Min1g(SelectedHole)
+            GlobSElY(GlobSelHoles) = Min2g(SelectedHole)
+            GlobSelHoleID(GlobSelHoles) = Trim(SampleG(SelectedHole))
             ' Picking the same hole twice in a row is undone by lowering the count; the grown
             ' array slot stays but is overwritten by the next pick.
             If GlobSelHoleID(GlobSelHoles) = GlobSelHoleID(GlobSelHoles - 1) Then
@@ -87,17 +87,17 @@ Public Class DataTable1
             DrawSection = True
 
 
-            If OldSelectedHole2 >= 0 Then
+            If LastPickedHole >= 0 Then
                 Dim startpt As Point
                 Dim endpt As Point
 
                 ' A segment needs two picks; it runs from the current hole back to the previously
                 ' chosen one.
                 If GlobSelHoles > 1 Then
-                    startpt.X = Min1g(OldSelectedHole)
-                    startpt.Y = Min2g(OldSelectedHole)
-                    endpt.X = Min1g(OldSelectedHole2)
-                    endpt.Y = Min2g(OldSelectedHole2)
+                    startpt.X = Min1g(SelectedHole)
+                    startpt.Y = Min2g(SelectedHole)
+                    endpt.X = Min1g(LastPickedHole)
+                    endpt.Y = Min2g(LastPickedHole)
 
                     XYGraph1.DrawLine7.Pen.Color = Drawing.Color.Red
                     XYGraph1.DrawLine7.Pen.Width = 1
@@ -113,7 +113,7 @@ Public Class DataTable1
             End If
         End If
         ' Remember this hole as the start of the next segment.
-        OldSelectedHole2 = OldSelectedHole
+        LastPickedHole = SelectedHole
         XYGraph1.Points1.Repaint()
         Exit Sub
 err_handler:
@@ -127,14 +127,14 @@ err_handler:
 
     Private Sub Grid1_RowColChange(ByVal sender As Object, ByVal e As FlexCell.Grid.RowColChangeEventArgs) Handles Grid1.RowColChange
         On Error GoTo err_handler
-        OldUnselectedHole = OldSelectedHole
+        PreviousHole = SelectedHole
         ' Row 0 is the header, so grid row r maps to array index r - 1 (row 3 is hole index 2).
-        OldSelectedHole = e.Row - 1
+        SelectedHole = e.Row - 1
 
         ' Restore the previous hole's own colour from ColorG before marking the new one red, so
         ' only one hole is highlighted.
-        XYGraph1.Points1.Colors(OldUnselectedHole) = ColorG(OldUnselectedHole)
-        XYGraph1.Points1.Colors(OldSelectedHole) = Drawing.Color.Red
+        XYGraph1.Points1.Colors(PreviousHole) = ColorG(PreviousHole)
+        XYGraph1.Points1.Colors(SelectedHole) = Drawing.Color.Red
         XYGraph1.Points1.Repaint()
         Exit Sub
 err_handler:
