@@ -33,7 +33,7 @@ Partial Public Class Grid
 
     Public Event RowColChange(sender As Object, e As RowColChangeEventArgs)
 
-    Private Data As New Dictionary(Of Long, CellData)
+    Private cells As New Dictionary(Of Long, CellData)
     Private widths As New Dictionary(Of Integer, Integer)
     Private mRows As Integer = 50
     Private mCols As Integer = 11
@@ -43,12 +43,13 @@ Partial Public Class Grid
     Private endC As Integer = 1
     Private topRow As Integer = 1
     Private leftCol As Integer = 1
+    ' What a left-button drag selects: -1 nothing, 0 cells, 1 whole rows, 2 whole columns, 3 the whole sheet.
     Private dragMode As Integer = -1
     Private mFont As Font = Control.DefaultFont
     Private boldFont As Font = New Font(Control.DefaultFont, FontStyle.Bold)
-    Private mRowNum As Boolean = True, editing As Boolean, syncing As Boolean
-    Private WithEvents vs As New VBar
-    Private WithEvents hs As New HBar
+    Private mDisplayRowNumber As Boolean = True, editing As Boolean, syncing As Boolean
+    Private WithEvents rowScrollBar As New VBar
+    Private WithEvents colScrollBar As New HBar
     Private edText As String
     Private ReadOnly sfLeft As New StringFormat(StringFormatFlags.NoWrap) With {.LineAlignment = StringAlignment.Center}
     Private ReadOnly sfMid As New StringFormat(StringFormatFlags.NoWrap) With {.LineAlignment = StringAlignment.Center, .Alignment = StringAlignment.Center}
@@ -61,11 +62,11 @@ Partial Public Class Grid
 
     Public Sub New()
         SetStyle(ControlStyles.Selectable Or ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
-        vs.Dock = DockStyle.Right
-        hs.Dock = DockStyle.Bottom
-        vs.TabStop = False
-        hs.TabStop = False
-        Controls.AddRange({vs, hs})
+        rowScrollBar.Dock = DockStyle.Right
+        colScrollBar.Dock = DockStyle.Bottom
+        rowScrollBar.TabStop = False
+        colScrollBar.TabStop = False
+        Controls.AddRange({rowScrollBar, colScrollBar})
         BackColor = SystemColors.Window
         SyncScroll()
     End Sub
@@ -122,10 +123,10 @@ Partial Public Class Grid
 
     Public Property DisplayRowNumber As Boolean
         Get
-            Return mRowNum
+            Return mDisplayRowNumber
         End Get
         Set(value As Boolean)
-            mRowNum = value
+            mDisplayRowNumber = value
             Invalidate()
         End Set
     End Property
@@ -144,13 +145,22 @@ Partial Public Class Grid
         End Get
     End Property
 
+    ' A cell's key: the row in the upper bits, the column in the lower 16.
     Private Shared Function Key(r As Integer, c As Integer) As Long
         Return (CLng(r) << 16) Or c
     End Function
 
+    Private Shared Function KeyRow(k As Long) As Integer
+        Return CInt(k >> 16)
+    End Function
+
+    Private Shared Function KeyCol(k As Long) As Integer
+        Return CInt(k And &HFFFF)
+    End Function
+
     Friend Function Item(r As Integer, c As Integer) As CellData
         Dim d As CellData = Nothing
-        Data.TryGetValue(Key(r, c), d)
+        cells.TryGetValue(Key(r, c), d)
         Return d
     End Function
 
@@ -163,20 +173,20 @@ Partial Public Class Grid
         If r < 0 OrElse c < 0 OrElse r >= mRows OrElse c >= mCols Then Return
         Dim k = Key(r, c)
         Dim d As CellData = Nothing
-        If Not Data.TryGetValue(k, d) Then
+        If Not cells.TryGetValue(k, d) Then
             d = New CellData
-            Data(k) = d
+            cells(k) = d
         End If
         If t IsNot Nothing Then d.Text = t
         If b.HasValue Then d.Bold = b.Value
-        If d.Text = "" AndAlso Not d.Bold Then Data.Remove(k)
+        If d.Text = "" AndAlso Not d.Bold Then cells.Remove(k)
         Invalidate()
     End Sub
 
     Private Sub Trim()
         EndEdit(True)
-        For Each k In New List(Of Long)(Data.Keys)
-            If (k >> 16) >= mRows OrElse (k And &HFFFF) >= mCols Then Data.Remove(k)
+        For Each k In New List(Of Long)(cells.Keys)
+            If KeyRow(k) >= mRows OrElse KeyCol(k) >= mCols Then cells.Remove(k)
         Next
         curR = Math.Min(curR, Math.Max(1, mRows - 1))
         curC = Math.Min(curC, Math.Max(1, mCols - 1))
@@ -188,36 +198,36 @@ Partial Public Class Grid
 
     Private Sub ShiftRows(from As Integer, n As Integer)
         Dim nd As New Dictionary(Of Long, CellData)
-        For Each kv In Data
-            Dim r = CInt(kv.Key >> 16)
+        For Each kv In cells
+            Dim r = KeyRow(kv.Key)
             If r >= from Then
                 If n < 0 AndAlso r < from - n Then Continue For
                 r += n
             End If
-            nd(Key(r, CInt(kv.Key And &HFFFF))) = kv.Value
+            nd(Key(r, KeyCol(kv.Key))) = kv.Value
         Next
-        Data = nd
+        cells = nd
     End Sub
 
     Private Sub LastUsed(ByRef lr As Integer, ByRef lc As Integer)
         lr = 0
         lc = 0
-        For Each kv In Data
+        For Each kv In cells
             If kv.Value.Text <> "" Then
-                lr = Math.Max(lr, CInt(kv.Key >> 16))
-                lc = Math.Max(lc, CInt(kv.Key And &HFFFF))
+                lr = Math.Max(lr, KeyRow(kv.Key))
+                lc = Math.Max(lc, KeyCol(kv.Key))
             End If
         Next
     End Sub
 
-    Private Function Sel() As Integer()
+    Private Function SelectionBounds() As Integer()
         Return {Math.Min(curR, endR), Math.Min(curC, endC), Math.Max(curR, endR), Math.Max(curC, endC)}
     End Function
 
     Friend Function ColW(c As Integer) As Integer
         Dim w As Integer
         If Not widths.TryGetValue(c, w) Then w = If(c = 0, 30, 80)
-        If c = 0 AndAlso mRowNum Then w = Math.Max(w, TextRenderer.MeasureText(Math.Max(1, mRows - 1).ToString(), mFont).Width + 12)
+        If c = 0 AndAlso mDisplayRowNumber Then w = Math.Max(w, TextRenderer.MeasureText(Math.Max(1, mRows - 1).ToString(), mFont).Width + 12)
         Return w
     End Function
 
@@ -229,8 +239,8 @@ Partial Public Class Grid
 
     Friend Sub AutoFitCol(c As Integer)
         Dim w = TextRenderer.MeasureText(If(c = 0, Math.Max(1, mRows - 1).ToString(), HeaderText(c)), mFont).Width
-        For Each kv In Data
-            If (kv.Key And &HFFFF) = c Then w = Math.Max(w, TextRenderer.MeasureText(kv.Value.Text, If(kv.Value.Bold, boldFont, mFont)).Width)
+        For Each kv In cells
+            If KeyCol(kv.Key) = c Then w = Math.Max(w, TextRenderer.MeasureText(kv.Value.Text, If(kv.Value.Bold, boldFont, mFont)).Width)
         Next
         SetColW(c, w + 12)
     End Sub
@@ -240,11 +250,11 @@ Partial Public Class Grid
     End Function
 
     Private Function AreaW() As Integer
-        Return ClientSize.Width - vs.Width
+        Return ClientSize.Width - rowScrollBar.Width
     End Function
 
     Private Function AreaH() As Integer
-        Return ClientSize.Height - hs.Height
+        Return ClientSize.Height - colScrollBar.Height
     End Function
 
     Private Function VisRows() As Integer
@@ -282,14 +292,14 @@ Partial Public Class Grid
             If x > AreaW() Then Exit For
             vc += 1
         Next
-        vs.Minimum = 1
-        vs.Maximum = Math.Max(1, mRows - 1)
-        vs.LargeChange = vr
-        vs.Value = Math.Min(topRow, vs.Maximum)
-        hs.Minimum = 1
-        hs.Maximum = Math.Max(1, mCols - 1)
-        hs.LargeChange = Math.Max(1, vc)
-        hs.Value = Math.Min(leftCol, hs.Maximum)
+        rowScrollBar.Minimum = 1
+        rowScrollBar.Maximum = Math.Max(1, mRows - 1)
+        rowScrollBar.LargeChange = vr
+        rowScrollBar.Value = Math.Min(topRow, rowScrollBar.Maximum)
+        colScrollBar.Minimum = 1
+        colScrollBar.Maximum = Math.Max(1, mCols - 1)
+        colScrollBar.LargeChange = Math.Max(1, vc)
+        colScrollBar.Value = Math.Min(leftCol, colScrollBar.Maximum)
         syncing = False
     End Sub
 
@@ -337,11 +347,11 @@ Partial Public Class Grid
         Invalidate()
     End Sub
 
-    Private Sub Scrolled(sender As Object, e As EventArgs) Handles vs.ValueChanged, hs.ValueChanged
+    Private Sub Scrolled(sender As Object, e As EventArgs) Handles rowScrollBar.ValueChanged, colScrollBar.ValueChanged
         If syncing Then Return
         EndEdit(True)
-        topRow = vs.Value
-        leftCol = hs.Value
+        topRow = rowScrollBar.Value
+        leftCol = colScrollBar.Value
         Invalidate()
     End Sub
 
@@ -356,7 +366,7 @@ Partial Public Class Grid
         Dim rh = RowH()
         Dim aw = AreaW()
         Dim ah = AreaH()
-        Dim s = Sel()
+        Dim s = SelectionBounds()
         g.SetClip(New Rectangle(0, 0, aw, ah))
         Dim y = 0
         Dim r = 0
@@ -368,7 +378,7 @@ Partial Public Class Grid
                 If r = 0 OrElse c = 0 Then
                     g.FillRectangle(SystemBrushes.Control, rc)
                     g.DrawRectangle(SystemPens.ControlDark, rc.X, rc.Y, rc.Width - 1, rc.Height - 1)
-                    Dim t = If(r = 0, If(c = 0, GetText(0, 0), HeaderText(c)), If(mRowNum, r.ToString(), GetText(r, 0)))
+                    Dim t = If(r = 0, If(c = 0, GetText(0, 0), HeaderText(c)), If(mDisplayRowNumber, r.ToString(), GetText(r, 0)))
                     g.DrawString(t, mFont, SystemBrushes.ControlText, rc, sfMid)
                 Else
                     If r >= s(0) AndAlso r <= s(2) AndAlso c >= s(1) AndAlso c <= s(3) AndAlso Not (r = curR AndAlso c = curC) Then
@@ -533,7 +543,7 @@ Partial Public Class Grid
             Case Keys.F2
                 BeginEdit(Nothing)
             Case Keys.Delete
-                Dim s = Sel()
+                Dim s = SelectionBounds()
                 ClearRange(s)
             Case Else
                 Return MyBase.ProcessCmdKey(msg, keyData)

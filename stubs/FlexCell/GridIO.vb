@@ -1,17 +1,17 @@
 ' Stand-in for the FlexCell grid control's clipboard, row, file and print work (outside library that can't be had here)
 Partial Public Class Grid
-    Private pages As New List(Of Integer()), pageNo As Integer
+    Private pageNo As Integer
 
     Private Sub ClearRange(s As Integer())
-        For Each k In New List(Of Long)(Data.Keys)
-            Dim r = CInt(k >> 16)
-            Dim c = CInt(k And &HFFFF)
+        For Each k In New List(Of Long)(cells.Keys)
+            Dim r = KeyRow(k)
+            Dim c = KeyCol(k)
             If r >= s(0) AndAlso r <= s(2) AndAlso c >= s(1) AndAlso c <= s(3) Then Store(r, c, "", Nothing)
         Next
     End Sub
 
     Friend Sub CopySel(cut As Boolean)
-        Dim s = Sel()
+        Dim s = SelectionBounds()
         Dim lr, lc As Integer
         Dim sb As New System.Text.StringBuilder
         LastUsed(lr, lc)
@@ -28,7 +28,7 @@ Partial Public Class Grid
     Friend Sub PasteSel()
         If Not Clipboard.ContainsText() Then Return
         Dim t = Clipboard.GetText().Replace(vbCrLf, vbLf).Replace(vbCr, vbLf)
-        Dim s = Sel()
+        Dim s = SelectionBounds()
         Dim w = 1
         If t.EndsWith(vbLf) Then t = t.Substring(0, t.Length - 1)
         Dim lines = t.Split(CChar(vbLf))
@@ -44,7 +44,7 @@ Partial Public Class Grid
     End Sub
 
     Friend Sub DeleteSelRows()
-        Dim s = Sel()
+        Dim s = SelectionBounds()
         Dim r1 = Math.Max(1, s(0))
         Dim n = s(2) - r1 + 1
         If n < 1 Then Return
@@ -54,7 +54,7 @@ Partial Public Class Grid
     End Sub
 
     Friend Sub InsertSelRows()
-        Dim s = Sel()
+        Dim s = SelectionBounds()
         Dim r1 = Math.Max(1, s(0))
         Dim n = s(2) - r1 + 1
         If n < 1 Then Return
@@ -90,8 +90,8 @@ Partial Public Class Grid
                 w.Write(kv.Key & ":" & kv.Value & vbTab)
             Next
             w.WriteLine()
-            For Each kv In Data
-                w.WriteLine((kv.Key >> 16) & vbTab & (kv.Key And &HFFFF) & vbTab & If(kv.Value.Bold, 1, 0) & vbTab & Esc(kv.Value.Text))
+            For Each kv In cells
+                w.WriteLine(KeyRow(kv.Key) & vbTab & KeyCol(kv.Key) & vbTab & If(kv.Value.Bold, 1, 0) & vbTab & Esc(kv.Value.Text))
             Next
         End Using
     End Sub
@@ -100,7 +100,7 @@ Partial Public Class Grid
         EndEdit(True)
         Dim lines = IO.File.ReadAllLines(fileName, System.Text.Encoding.UTF8)
         Dim f = lines(0).Split(CChar(vbTab))
-        Data.Clear()
+        cells.Clear()
         widths.Clear()
         mRows = CInt(f(0))
         mCols = CInt(f(1))
@@ -147,48 +147,48 @@ Partial Public Class Grid
 
     Public Sub PrintPreview()
         Dim ps = PageSetup
-        Dim w = If(ps.Landscape, 1100, 850)
-        Dim h = 1950 - w
-        Dim n = 0
-        Dim mb As New Rectangle(CInt(ps.LeftMargin * 100), CInt(ps.TopMargin * 100), w - CInt((ps.LeftMargin + ps.RightMargin) * 100), h - CInt((ps.TopMargin + ps.BottomMargin) * 100))
-        Dim f As New Form With {.Text = "Print Preview", .Size = New Size(700, 850), .StartPosition = FormStartPosition.CenterScreen, .ShowInTaskbar = False}
-        Dim pb As New PictureBox With {.Dock = DockStyle.Fill, .SizeMode = PictureBoxSizeMode.Zoom, .BackColor = Color.Gray}
+        Dim pageWidth = If(ps.Landscape, 1100, 850)
+        Dim pageHeight = 1950 - pageWidth
+        Dim page = 0
+        Dim marginBounds As New Rectangle(CInt(ps.LeftMargin * 100), CInt(ps.TopMargin * 100), pageWidth - CInt((ps.LeftMargin + ps.RightMargin) * 100), pageHeight - CInt((ps.TopMargin + ps.BottomMargin) * 100))
+        Dim preview As New Form With {.Text = "Print Preview", .Size = New Size(700, 850), .StartPosition = FormStartPosition.CenterScreen, .ShowInTaskbar = False}
+        Dim pageBox As New PictureBox With {.Dock = DockStyle.Fill, .SizeMode = PictureBoxSizeMode.Zoom, .BackColor = Color.Gray}
         Dim bar As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 32}
-        Dim pv As New Button With {.Text = "< Prev"}
-        Dim nx As New Button With {.Text = "Next >"}
-        Dim pr As New Button With {.Text = "Print"}
-        Dim cl As New Button With {.Text = "Close", .DialogResult = DialogResult.Cancel}
-        Dim show = Sub(d As Integer)
-                       n += d
-                       Dim bmp As New Bitmap(w, h), e As Drawing.Printing.PrintPageEventArgs
-                       bmp.SetResolution(100, 100)
-                       Using g = Graphics.FromImage(bmp)
-                           g.Clear(Color.White)
-                           e = New Drawing.Printing.PrintPageEventArgs(g, mb, New Rectangle(0, 0, w, h), Nothing)
-                           pageNo = n
-                           PrintPage(Nothing, e)
-                       End Using
-                       If pb.Image IsNot Nothing Then pb.Image.Dispose()
-                       pb.Image = bmp
-                       nx.Enabled = e.HasMorePages
-                       pv.Enabled = n > 0
-                       f.Text = "Print Preview - page " & (n + 1)
-                   End Sub
-        AddHandler pv.Click, Sub() show(-1)
-        AddHandler nx.Click, Sub() show(1)
-        AddHandler pr.Click, Sub()
-                                 Try
-                                     Print()
-                                 Catch ex As Exception
-                                     MessageBox.Show(ex.Message, "Print")
-                                 End Try
-                             End Sub
-        bar.Controls.AddRange({pv, nx, pr, cl})
-        f.Controls.AddRange({pb, bar})
-        f.CancelButton = cl
-        show(0)
-        f.ShowDialog(Me)
-        f.Dispose()
+        Dim prevButton As New Button With {.Text = "< Prev"}
+        Dim nextButton As New Button With {.Text = "Next >"}
+        Dim printButton As New Button With {.Text = "Print"}
+        Dim closeButton As New Button With {.Text = "Close", .DialogResult = DialogResult.Cancel}
+        Dim showPage = Sub(steps As Integer)
+                           page += steps
+                           Dim bmp As New Bitmap(pageWidth, pageHeight), e As Drawing.Printing.PrintPageEventArgs
+                           bmp.SetResolution(100, 100)
+                           Using g = Graphics.FromImage(bmp)
+                               g.Clear(Color.White)
+                               e = New Drawing.Printing.PrintPageEventArgs(g, marginBounds, New Rectangle(0, 0, pageWidth, pageHeight), Nothing)
+                               pageNo = page
+                               PrintPage(Nothing, e)
+                           End Using
+                           If pageBox.Image IsNot Nothing Then pageBox.Image.Dispose()
+                           pageBox.Image = bmp
+                           nextButton.Enabled = e.HasMorePages
+                           prevButton.Enabled = page > 0
+                           preview.Text = "Print Preview - page " & (page + 1)
+                       End Sub
+        AddHandler prevButton.Click, Sub() showPage(-1)
+        AddHandler nextButton.Click, Sub() showPage(1)
+        AddHandler printButton.Click, Sub()
+                                          Try
+                                              Print()
+                                          Catch ex As Exception
+                                              MessageBox.Show(ex.Message, "Print")
+                                          End Try
+                                      End Sub
+        bar.Controls.AddRange({prevButton, nextButton, printButton, closeButton})
+        preview.Controls.AddRange({pageBox, bar})
+        preview.CancelButton = closeButton
+        showPage(0)
+        preview.ShowDialog(Me)
+        preview.Dispose()
     End Sub
 
     Public Sub Print()
@@ -197,51 +197,51 @@ Partial Public Class Grid
 
     Private Sub PrintPage(sender As Object, e As Drawing.Printing.PrintPageEventArgs)
         Dim ps = PageSetup
-        Dim z = ps.Zoom / 100.0F
-        Dim k = 100.0F / 96.0F
-        Dim mb = e.MarginBounds
+        Dim zoom = ps.Zoom / 100.0F
+        Dim printScale = 100.0F / 96.0F
+        Dim marginBounds = e.MarginBounds
         Dim lr, lc As Integer
         LastUsed(lr, lc)
-        Dim r0 = 1
-        Dim c0 = 1
-        Dim rh = RowH() * k
-        Dim n = Math.Max(1, CInt(Math.Floor(mb.Height / (rh * z))))
+        Dim startRow = 1
+        Dim startCol = 1
+        Dim rh = RowH() * printScale
+        Dim rowsPerPage = Math.Max(1, CInt(Math.Floor(marginBounds.Height / (rh * zoom))))
         For c = 0 To lc
-            If GetText(0, c) <> "" Then r0 = 0
+            If GetText(0, c) <> "" Then startRow = 0
         Next
         For r = 0 To lr
-            If GetText(r, 0) <> "" Then c0 = 0
+            If GetText(r, 0) <> "" Then startCol = 0
         Next
         Dim blocks As New List(Of Integer())
         Dim x = 0.0F
-        Dim b0 = c0
-        For c = c0 To lc
-            If x > 0 AndAlso x + ColW(c) * k * z > mb.Width Then
-                blocks.Add({b0, c - 1})
-                b0 = c
+        Dim blockStart = startCol
+        For c = startCol To lc
+            If x > 0 AndAlso x + ColW(c) * printScale * zoom > marginBounds.Width Then
+                blocks.Add({blockStart, c - 1})
+                blockStart = c
                 x = 0
             End If
-            x += ColW(c) * k * z
+            x += ColW(c) * printScale * zoom
         Next
-        blocks.Add({b0, Math.Max(b0, lc)})
-        Dim rowPages = Math.Max(1, CInt(Math.Ceiling((lr - r0 + 1) / n)))
-        Dim blk = blocks(pageNo \ rowPages)
-        Dim ra = r0 + (pageNo Mod rowPages) * n
-        Dim rb = Math.Min(lr, ra + n - 1)
-        Dim bw = 0.0F
-        For c = blk(0) To blk(1)
-            bw += ColW(c) * k
+        blocks.Add({blockStart, Math.Max(blockStart, lc)})
+        Dim rowPages = Math.Max(1, CInt(Math.Ceiling((lr - startRow + 1) / rowsPerPage)))
+        Dim block = blocks(pageNo \ rowPages)
+        Dim firstRow = startRow + (pageNo Mod rowPages) * rowsPerPage
+        Dim lastRow = Math.Min(lr, firstRow + rowsPerPage - 1)
+        Dim blockWidth = 0.0F
+        For c = block(0) To block(1)
+            blockWidth += ColW(c) * printScale
         Next
         Dim g = e.Graphics
-        Dim ox = mb.Left + If(ps.CenterHorizontally, (mb.Width - bw * z) / 2, 0)
-        Dim oy = mb.Top + If(ps.CenterVertically, (mb.Height - (rb - ra + 1) * rh * z) / 2, 0)
+        Dim ox = marginBounds.Left + If(ps.CenterHorizontally, (marginBounds.Width - blockWidth * zoom) / 2, 0)
+        Dim oy = marginBounds.Top + If(ps.CenterVertically, (marginBounds.Height - (lastRow - firstRow + 1) * rh * zoom) / 2, 0)
         g.TranslateTransform(ox, oy)
-        g.ScaleTransform(z, z)
+        g.ScaleTransform(zoom, zoom)
         Dim y = 0.0F
-        For r = ra To rb
+        For r = firstRow To lastRow
             x = 0
-            For c = blk(0) To blk(1)
-                Dim rc As New RectangleF(x, y, ColW(c) * k, rh)
+            For c = block(0) To block(1)
+                Dim rc As New RectangleF(x, y, ColW(c) * printScale, rh)
                 Dim d = Item(r, c)
                 If ps.PrintGridLines Then g.DrawRectangle(Pens.Black, rc.X, rc.Y, rc.Width, rc.Height)
                 If d IsNot Nothing Then g.DrawString(d.Text, If(d.Bold, boldFont, mFont), Brushes.Black, New RectangleF(rc.X + 3, rc.Y, rc.Width - 4, rc.Height), sfLeft)

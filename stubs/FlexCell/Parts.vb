@@ -5,70 +5,70 @@ Public Enum EnterKeyMoveToEnum
 End Enum
 
 Public Class Cell
-    Private ReadOnly g As Grid, r As Integer, c As Integer
+    Private ReadOnly mGrid As Grid, mRow As Integer, mCol As Integer
     Friend Sub New(grid As Grid, row As Integer, col As Integer)
-        g = grid
-        r = row
-        c = col
+        mGrid = grid
+        mRow = row
+        mCol = col
     End Sub
     Public Property Text As String
         Get
-            Dim d = g.Item(r, c)
+            Dim d = mGrid.Item(mRow, mCol)
             Return If(d Is Nothing, "", d.Text)
         End Get
         Set(value As String)
-            g.Store(r, c, If(value, ""), Nothing)
+            mGrid.Store(mRow, mCol, If(value, ""), Nothing)
         End Set
     End Property
     Public Property FontBold As Boolean
         Get
-            Dim d = g.Item(r, c)
+            Dim d = mGrid.Item(mRow, mCol)
             Return d IsNot Nothing AndAlso d.Bold
         End Get
         Set(value As Boolean)
-            g.Store(r, c, Nothing, value)
+            mGrid.Store(mRow, mCol, Nothing, value)
         End Set
     End Property
 End Class
 
 Public Class Column
-    Private ReadOnly g As Grid, c As Integer
+    Private ReadOnly mGrid As Grid, mCol As Integer
     Friend Sub New(grid As Grid, col As Integer)
-        g = grid
-        c = col
+        mGrid = grid
+        mCol = col
     End Sub
     Public Property Width As Integer
         Get
-            Return g.ColW(c)
+            Return mGrid.ColW(mCol)
         End Get
         Set(value As Integer)
-            g.SetColW(c, value)
+            mGrid.SetColW(mCol, value)
         End Set
     End Property
     Public Sub AutoFit()
-        g.AutoFitCol(c)
+        mGrid.AutoFitCol(mCol)
     End Sub
 End Class
 
 Public Class Range
-    Private ReadOnly g As Grid
+    Private ReadOnly mGrid As Grid
     Friend Sub New(grid As Grid)
-        g = grid
+        mGrid = grid
     End Sub
     Public Sub CopyData()
-        g.CopySel(False)
+        mGrid.CopySel(False)
     End Sub
     Public Sub CutData()
-        g.CopySel(True)
+        mGrid.CopySel(True)
     End Sub
     Public Sub PasteData()
-        g.PasteSel()
+        mGrid.PasteSel()
     End Sub
     Public Sub DeleteByRow()
-        g.DeleteSelRows()
+        mGrid.DeleteSelRows()
     End Sub
     Public Sub InsertRows()
-        g.InsertSelRows()
+        mGrid.InsertSelRows()
     End Sub
 End Class
 
