@@ -45,8 +45,8 @@ Namespace Steema.TeeChart
     Public Class Axis
         Private ReadOnly Chart As Chart
         Friend ReadOnly Horizontal As Boolean
-        Private ReadOnly Other As Boolean
-        Private mMin As Double, mMax As Double, mDec As Integer
+        Private ReadOnly OtherSide As Boolean
+        Private mMin As Double, mMax As Double, mDecimals As Integer
         Public Property AutomaticMaximum As Boolean = True
         Public Property AutomaticMinimum As Boolean = True
         Public ReadOnly Property AxisPen As New Drawing.ChartPen
@@ -64,10 +64,10 @@ Namespace Steema.TeeChart
         Public ReadOnly Property Title As New AxisTitle
         Public Property Visible As Boolean = True
 
-        Friend Sub New(c As Chart, horizontal As Boolean, other As Boolean)
+        Friend Sub New(c As Chart, horizontal As Boolean, otherSide As Boolean)
             Chart = c
             Me.Horizontal = horizontal
-            Me.Other = other
+            Me.OtherSide = otherSide
         End Sub
 
         Public Property Minimum As Double
@@ -109,8 +109,8 @@ Namespace Steema.TeeChart
         End Property
 
         Friend Sub Range(ByRef lo As Double, ByRef hi As Double)
-            Dim dlo As Double, dhi As Double, pos As Double
-            Chart.Extent(Horizontal, dlo, dhi, pos)
+            Dim dlo As Double, dhi As Double, minPositive As Double
+            Chart.Extent(Horizontal, dlo, dhi, minPositive)
             Dim has As Boolean = dlo <= dhi
             lo = If(AutomaticMinimum AndAlso has, dlo, mMin)
             hi = If(AutomaticMaximum AndAlso has, dhi, mMax)
@@ -121,7 +121,7 @@ Namespace Steema.TeeChart
             End If
             If Logarithmic Then
                 If hi <= 0 Then hi = 1
-                If lo <= 0 Then lo = If(has AndAlso pos < hi, pos, hi / 1000)
+                If lo <= 0 Then lo = If(has AndAlso minPositive < hi, minPositive, hi / 1000)
                 If hi <= lo Then hi = lo * 10
             ElseIf hi - lo <= Math.Abs(hi) * 0.0000000001 Then
                 lo -= 1
@@ -164,7 +164,7 @@ Namespace Steema.TeeChart
         End Function
 
         Private Function Fmt(v As Double) As String
-            Return If(mDec < 0, v.ToString("#,##0.########"), v.ToString("N" & mDec))
+            Return If(mDecimals < 0, v.ToString("#,##0.########"), v.ToString("N" & mDecimals))
         End Function
 
         Private Shared Function Nice(x As Double) As Double
@@ -178,24 +178,24 @@ Namespace Steema.TeeChart
             Dim lo As Double, hi As Double
             Range(lo, hi)
             len = Math.Max(len, 1)
-            Dim maj As New List(Of Double)
+            Dim majors As New List(Of Double)
             Dim f As Font = Labels.Font.DrawingFont
-            Dim minPx As Double = If(Horizontal, Math.Max(Meas.MeasureString(lo.ToString("#,##0.##"), f).Width, Meas.MeasureString(hi.ToString("#,##0.##"), f).Width) + 12, f.Height + 4)
+            Dim minPx As Double = If(Horizontal, Math.Max(MeasureGraphics.MeasureString(lo.ToString("#,##0.##"), f).Width, MeasureGraphics.MeasureString(hi.ToString("#,##0.##"), f).Width) + 12, f.Height + 4)
             If Logarithmic Then
                 Dim bs As Double = If(LogarithmicBase > 1, LogarithmicBase, 10)
                 Dim k0 As Integer = CInt(Math.Ceiling(Math.Log(lo, bs) - 0.000001))
                 Dim k1 As Integer = CInt(Math.Floor(Math.Log(hi, bs) + 0.000001))
                 If k1 > k0 Then
-                    mDec = -1
+                    mDecimals = -1
                     Dim kst As Integer = CInt(Math.Max(1, Math.Ceiling((k1 - k0) * minPx / len)))
                     For k As Integer = k0 - 1 To k1
                         Dim v As Double = bs ^ k
-                        If k >= k0 AndAlso (k - k0) Mod kst = 0 Then maj.Add(v)
+                        If k >= k0 AndAlso (k - k0) Mod kst = 0 Then majors.Add(v)
                         For m As Integer = 2 To CInt(Math.Ceiling(bs)) - 1
                             If m * v >= lo AndAlso m * v <= hi Then minors.Add(m * v)
                         Next
                     Next
-                    Return maj
+                    Return majors
                 End If
             End If
             Dim need As Double = (hi - lo) * minPx / len
@@ -207,23 +207,23 @@ Namespace Steema.TeeChart
                     st *= 2
                 Loop
             End If
-            mDec = 0
-            Do While mDec < 10 AndAlso Math.Abs(st * 10 ^ mDec - Math.Round(st * 10 ^ mDec)) > 0.000001
-                mDec += 1
+            mDecimals = 0
+            Do While mDecimals < 10 AndAlso Math.Abs(st * 10 ^ mDecimals - Math.Round(st * 10 ^ mDecimals)) > 0.000001
+                mDecimals += 1
             Loop
             Dim v0 As Double = Math.Ceiling(lo / st - 0.000000001) * st
             For i As Integer = 0 To 1000
                 Dim v As Double = v0 + i * st
                 If Not v <= hi + st * 0.000000001 Then Exit For
-                maj.Add(If(Math.Abs(v) < st * 0.000000001, 0, v))
+                majors.Add(If(Math.Abs(v) < st * 0.000000001, 0, v))
             Next
-            For i As Integer = 0 To maj.Count
+            For i As Integer = 0 To majors.Count
                 For k As Integer = 1 To MinorTickCount
                     Dim v As Double = v0 + (i - 1) * st + k * st / (MinorTickCount + 1)
                     If v >= lo AndAlso v <= hi Then minors.Add(v)
                 Next
             Next
-            Return maj
+            Return majors
         End Function
 
         Friend Function Extent(len As Integer) As Integer
@@ -235,7 +235,7 @@ Namespace Steema.TeeChart
                 Else
                     Dim w As Single = 0
                     For Each v As Double In TickValues(len - MinimumOffset - MaximumOffset, New List(Of Double))
-                        w = Math.Max(w, Meas.MeasureString(Fmt(v), Labels.Font.DrawingFont).Width)
+                        w = Math.Max(w, MeasureGraphics.MeasureString(Fmt(v), Labels.Font.DrawingFont).Width)
                     Next
                     e += CInt(Math.Ceiling(w)) + 2
                 End If
@@ -253,43 +253,43 @@ Namespace Steema.TeeChart
             Dim R As Rectangle = Chart.Plot
             For Each v As Double In TickValues(Length(R), New List(Of Double))
                 Dim p As Single = CSng(CalcPos(v))
-                If Not Ok(p) Then Continue For
+                If Not Drawable(p) Then Continue For
                 If Horizontal Then g.DrawLine(Grid.DrawingPen, p, R.Top, p, R.Bottom) Else g.DrawLine(Grid.DrawingPen, R.Left, p, R.Right, p)
             Next
         End Sub
 
         Private Sub Tick(g As Graphics, t As TicksPen, v As Double, edge As Integer, dir As Integer)
             Dim p As Single = CSng(CalcPos(v))
-            If Not Ok(p) Then Return
+            If Not Drawable(p) Then Return
             If Horizontal Then g.DrawLine(t.DrawingPen, p, edge, p, edge + dir * t.Length) Else g.DrawLine(t.DrawingPen, edge, p, edge + dir * t.Length, p)
         End Sub
 
         Friend Sub PaintAxis(g As Graphics)
             If Not Visible Then Return
             Dim R As Rectangle = Chart.Plot
-            Dim dir As Integer = If(Horizontal Xor Other, 1, -1)
-            Dim edge As Integer = If(Horizontal, If(Other, R.Top, R.Bottom), If(Other, R.Right, R.Left))
+            Dim dir As Integer = If(Horizontal Xor OtherSide, 1, -1)
+            Dim edge As Integer = If(Horizontal, If(OtherSide, R.Top, R.Bottom), If(OtherSide, R.Right, R.Left))
             If AxisPen.Visible Then
                 If Horizontal Then g.DrawLine(AxisPen.DrawingPen, R.Left, edge, R.Right, edge) Else g.DrawLine(AxisPen.DrawingPen, edge, R.Top, edge, R.Bottom)
             End If
             Dim minors As New List(Of Double)
-            Dim maj As List(Of Double) = TickValues(Length(R), minors)
+            Dim majors As List(Of Double) = TickValues(Length(R), minors)
             If MinorTicks.Visible Then
                 For Each v As Double In minors
                     Tick(g, MinorTicks, v, edge, dir)
                 Next
             End If
             If Ticks.Visible Then
-                For Each v As Double In maj
+                For Each v As Double In majors
                     Tick(g, Ticks, v, edge, dir)
                 Next
             End If
             Dim off As Integer = edge + dir * (If(Ticks.Visible, Ticks.Length, 0) + 2)
             Dim ext As Single = 0
             If Labels.Visible Then
-                For Each v As Double In maj
+                For Each v As Double In majors
                     Dim p As Single = CSng(CalcPos(v))
-                    If Not Ok(p) Then Continue For
+                    If Not Drawable(p) Then Continue For
                     Dim s As String = Fmt(v)
                     If Horizontal Then
                         ext = Labels.Font.DrawingFont.Height
@@ -305,8 +305,8 @@ Namespace Steema.TeeChart
                 If Horizontal Then
                     g.TranslateTransform(R.Left, off + dir * (ext + 2))
                 Else
-                    g.TranslateTransform(off + dir * (ext + 2), If(Other, R.Top, R.Bottom))
-                    g.RotateTransform(If(Other, 90, -90))
+                    g.TranslateTransform(off + dir * (ext + 2), If(OtherSide, R.Top, R.Bottom))
+                    g.RotateTransform(If(OtherSide, 90, -90))
                 End If
                 Dim a As Single = CSng(Title.TextAlign) / 2
                 Title.Font.Draw(g, Title.Text, If(Horizontal, R.Width, R.Height) * a, 0, a, If(dir > 0 AndAlso Horizontal, 0, 1))

@@ -19,18 +19,18 @@ Namespace Steema.TeeChart.Styles
 
     Public Class ValueList
         Public Property Order As ValueListOrder
-        Friend ReadOnly V As New List(Of Double)
+        Friend ReadOnly Items As New List(Of Double)
     End Class
 
     Public Class ColorList
-        Friend ReadOnly C As New List(Of Color)
+        Friend ReadOnly Items As New List(Of Color)
 
         Default Public Property Item(index As Integer) As Color
             Get
-                Return C(index)
+                Return Items(index)
             End Get
             Set(value As Color)
-                C(index) = value
+                Items(index) = value
             End Set
         End Property
     End Class
@@ -67,7 +67,7 @@ Namespace Steema.TeeChart.Styles
         Public ReadOnly Property Marks As New SeriesMarks
         Public Property Visible As Boolean = True
         Private ReadOnly Labels As New List(Of String)
-        Private xlo, xhi, xpos, ylo, yhi, ypos As Double
+        Private xlo, xhi, xMinPositive, ylo, yhi, yMinPositive As Double
 
         Public Sub New()
             Clear()
@@ -81,34 +81,34 @@ Namespace Steema.TeeChart.Styles
 
         Public ReadOnly Property Count As Integer
             Get
-                Return XValues.V.Count
+                Return XValues.Items.Count
             End Get
         End Property
 
         Public Function Add(x As Double, y As Double, text As String, color As Color) As Integer
-            XValues.V.Add(x)
-            YValues.V.Add(y)
+            XValues.Items.Add(x)
+            YValues.Items.Add(y)
             Labels.Add(text)
-            Colors.C.Add(color)
+            Colors.Items.Add(color)
             xlo = Math.Min(xlo, x)
             xhi = Math.Max(xhi, x)
             ylo = Math.Min(ylo, y)
             yhi = Math.Max(yhi, y)
-            If x > 0 Then xpos = Math.Min(xpos, x)
-            If y > 0 Then ypos = Math.Min(ypos, y)
+            If x > 0 Then xMinPositive = Math.Min(xMinPositive, x)
+            If y > 0 Then yMinPositive = Math.Min(yMinPositive, y)
             Repaint()
             Return Count - 1
         End Function
 
         Public Sub Clear()
-            XValues.V.Clear()
-            YValues.V.Clear()
+            XValues.Items.Clear()
+            YValues.Items.Clear()
             Labels.Clear()
-            Colors.C.Clear()
+            Colors.Items.Clear()
             xlo = Double.MaxValue
             ylo = Double.MaxValue
-            xpos = Double.MaxValue
-            ypos = Double.MaxValue
+            xMinPositive = Double.MaxValue
+            yMinPositive = Double.MaxValue
             xhi = Double.MinValue
             yhi = Double.MinValue
             Repaint()
@@ -134,21 +134,21 @@ Namespace Steema.TeeChart.Styles
             Return mChart.Axes.Left.CalcValue(screen)
         End Function
 
-        Friend Sub Extent(horizontal As Boolean, ByRef lo As Double, ByRef hi As Double, ByRef pos As Double)
+        Friend Sub Extent(horizontal As Boolean, ByRef lo As Double, ByRef hi As Double, ByRef minPositive As Double)
             lo = Math.Min(lo, If(horizontal, xlo, ylo))
             hi = Math.Max(hi, If(horizontal, xhi, yhi))
-            pos = Math.Min(pos, If(horizontal, xpos, ypos))
+            minPositive = Math.Min(minPositive, If(horizontal, xMinPositive, yMinPositive))
         End Sub
 
         Friend Function LabelOf(i As Integer) As String
-            Return If(Labels(i) <> "", Labels(i), YValues.V(i).ToString("#,##0.###"))
+            Return If(Labels(i) <> "", Labels(i), YValues.Items(i).ToString("#,##0.###"))
         End Function
 
         Friend Function Position(i As Integer, ByRef p As Point) As Boolean
-            Dim x As Double = mChart.Axes.Bottom.CalcPos(XValues.V(i))
-            Dim y As Double = mChart.Axes.Left.CalcPos(YValues.V(i))
-            p = New Point(CInt(If(Ok(x), Math.Round(x), 0)), CInt(If(Ok(y), Math.Round(y), 0)))
-            Return Colors.C(i).A > 0 AndAlso Ok(x) AndAlso Ok(y)
+            Dim x As Double = mChart.Axes.Bottom.CalcPos(XValues.Items(i))
+            Dim y As Double = mChart.Axes.Left.CalcPos(YValues.Items(i))
+            p = New Point(CInt(If(Drawable(x), Math.Round(x), 0)), CInt(If(Drawable(y), Math.Round(y), 0)))
+            Return Colors.Items(i).A > 0 AndAlso Drawable(x) AndAlso Drawable(y)
         End Function
 
         Friend Overridable Sub Paint(g As Graphics)
@@ -172,7 +172,7 @@ Namespace Steema.TeeChart.Styles
                 If Pointer.Visible Then
                     Dim e As New GetPointerStyleEventArgs(i, Pointer.Style)
                     RaiseEvent GetPointerStyle(Me, e)
-                    DrawPointer(g, e.Style, p.X, p.Y, Colors.C(i))
+                    DrawPointer(g, e.Style, p.X, p.Y, Colors.Items(i))
                 End If
                 If Marks.Visible Then MarkFont.Draw(g, LabelOf(i), p.X, p.Y - Pointer.VertSize - 2, 0.5F, 1)
             Next

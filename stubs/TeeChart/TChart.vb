@@ -8,7 +8,7 @@ Namespace Steema.TeeChart
         Public Event AfterDraw(sender As Object, g As Drawing.Graphics3D)
         Public Event ClickSeries(sender As Object, s As Styles.Series, valueIndex As Integer, e As MouseEventArgs)
         Public Event GetLegendText(sender As Object, e As GetLegendTextEventArgs)
-        Private ReadOnly mCapture As New List(Of Global.Steema.TeeChart.Tools.Tool)
+        Private ReadOnly mCapture As New List(Of Tool)
 
         Public Sub New()
             Chart = New Chart(Me)
@@ -74,25 +74,25 @@ Namespace Steema.TeeChart
                 End If
             Next
             For i As Integer = Chart.Tools.Items.Count - 1 To 0 Step -1
-                Dim t As Global.Steema.TeeChart.Tools.Tool = Chart.Tools.Items(i)
+                Dim t As Tool = Chart.Tools.Items(i)
                 If t.Active AndAlso t.MouseDown(e) Then
                     mCapture.Add(t)
-                    If TypeOf t Is Global.Steema.TeeChart.Tools.Annotation Then Exit For
+                    If TypeOf t Is Annotation Then Exit For
                 End If
             Next
         End Sub
 
         Protected Overrides Sub OnMouseMove(e As MouseEventArgs)
             MyBase.OnMouseMove(e)
-            For Each t As Global.Steema.TeeChart.Tools.Tool In mCapture
+            For Each t As Tool In mCapture
                 t.MouseMove(e)
             Next
         End Sub
 
         Protected Overrides Sub OnMouseUp(e As MouseEventArgs)
-            Dim ts As Global.Steema.TeeChart.Tools.Tool() = mCapture.ToArray()
+            Dim ts As Tool() = mCapture.ToArray()
             mCapture.Clear()
-            For Each t As Global.Steema.TeeChart.Tools.Tool In ts
+            For Each t As Tool In ts
                 t.MouseUp(e)
             Next
             MyBase.OnMouseUp(e)
@@ -101,7 +101,7 @@ Namespace Steema.TeeChart
         Protected Overrides Sub OnMouseDoubleClick(e As MouseEventArgs)
             MyBase.OnMouseDoubleClick(e)
             For i As Integer = Chart.Tools.Items.Count - 1 To 0 Step -1
-                Dim t As Global.Steema.TeeChart.Tools.Tool = Chart.Tools.Items(i)
+                Dim t As Tool = Chart.Tools.Items(i)
                 If t.Active AndAlso t.DoubleClick(e) Then Exit For
             Next
         End Sub
@@ -126,9 +126,9 @@ Namespace Steema.TeeChart
         Public ReadOnly Property Walls As New Walls
         Public ReadOnly Property Tools As ToolsCollection
         Public ReadOnly Property Series As SeriesCollection
-        Friend PaintG As Graphics
+        Friend PaintGraphics As Graphics
         Private mPlot As Rectangle
-        Private mKey As Long = -1
+        Private mLayoutKey As Long = -1
         Private mLegendW As Integer
         Private mLegend As New List(Of String)
         Private ReadOnly HeaderFont As New Font("Arial", 12, FontStyle.Bold)
@@ -148,12 +148,12 @@ Namespace Steema.TeeChart
 
         Friend ReadOnly Property Plot As Rectangle
             Get
-                If PaintG Is Nothing AndAlso Key() <> mKey Then DoLayout()
+                If PaintGraphics Is Nothing AndAlso LayoutKey() <> mLayoutKey Then DoLayout()
                 Return mPlot
             End Get
         End Property
 
-        Private Function Key() As Long
+        Private Function LayoutKey() As Long
             Dim n As Integer = 0
             For Each s As Styles.Series In Series.Items
                 n += s.Count
@@ -161,12 +161,12 @@ Namespace Steema.TeeChart
             Return Hash(Owner.ClientSize, Header.Text, Legend.Visible, n, Aspect.Zoom, Axes.Left.Key(), Axes.Right.Key(), Axes.Top.Key(), Axes.Bottom.Key())
         End Function
 
-        Friend Sub Extent(horizontal As Boolean, ByRef lo As Double, ByRef hi As Double, ByRef pos As Double)
+        Friend Sub Extent(horizontal As Boolean, ByRef lo As Double, ByRef hi As Double, ByRef minPositive As Double)
             lo = Double.MaxValue
             hi = Double.MinValue
-            pos = Double.MaxValue
+            minPositive = Double.MaxValue
             For Each s As Styles.Series In Series.Items
-                s.Extent(horizontal, lo, hi, pos)
+                s.Extent(horizontal, lo, hi, minPositive)
             Next
         End Sub
 
@@ -180,7 +180,7 @@ Namespace Steema.TeeChart
         End Function
 
         Friend Sub DoLayout()
-            mKey = Key()
+            mLayoutKey = LayoutKey()
             Dim sz As Size = Owner.ClientSize
             Dim t As Integer = 8
             Dim b As Integer = 8
@@ -193,7 +193,7 @@ Namespace Steema.TeeChart
             If s IsNot Nothing Then
                 For i As Integer = 0 To Math.Min(s.Count, (sz.Height - t - 16) \ (LegendFont.Height + 2)) - 1
                     mLegend.Add(Owner.LegendText(i, s.LabelOf(i)))
-                    mLegendW = Math.Max(mLegendW, CInt(Meas.MeasureString(mLegend(i), LegendFont).Width) + 26)
+                    mLegendW = Math.Max(mLegendW, CInt(MeasureGraphics.MeasureString(mLegend(i), LegendFont).Width) + 26)
                 Next
                 r += mLegendW + 8
             End If
@@ -209,8 +209,8 @@ Namespace Steema.TeeChart
 
         ' The text boxes move with the plot when an axis is scrolled by dx, dy pixels.
         Friend Sub MoveTexts(dx As Integer, dy As Integer)
-            For Each t As Global.Steema.TeeChart.Tools.Tool In Tools.Items
-                Dim a As Global.Steema.TeeChart.Tools.Annotation = TryCast(t, Global.Steema.TeeChart.Tools.Annotation)
+            For Each t As Tool In Tools.Items
+                Dim a As Annotation = TryCast(t, Annotation)
                 If a Is Nothing Then Continue For
                 a.Left += dx
                 a.Top += dy
@@ -225,7 +225,7 @@ Namespace Steema.TeeChart
         Friend Sub Paint(g As Graphics)
             g.Clear(Owner.BackColor)
             DoLayout()
-            PaintG = g
+            PaintGraphics = g
             Try
                 Dim R As Rectangle = mPlot
                 If Header.Text <> "" Then g.DrawString(Header.Text, HeaderFont, Brushes.Black, (Owner.ClientSize.Width - g.MeasureString(Header.Text, HeaderFont).Width) / 2, 6)
@@ -255,19 +255,21 @@ Namespace Steema.TeeChart
                         g.DrawString(mLegend(i), LegendFont, Brushes.Black, box.Left + 22, box.Top + 3 + i * lh)
                     Next
                 End If
-                For Each t As Global.Steema.TeeChart.Tools.Tool In Tools.Items.ToArray()
+                For Each t As Tool In Tools.Items.ToArray()
                     If t.Active Then t.Paint(g)
                 Next
                 Owner.RaiseAfterDraw(New Drawing.Graphics3D(g))
             Finally
-                PaintG = Nothing
+                PaintGraphics = Nothing
             End Try
         End Sub
     End Class
 
     Friend Module Calc
-        Friend ReadOnly Meas As Graphics = Graphics.FromImage(New Bitmap(1, 1))
+        ' A surface to measure text on outside painting.
+        Friend ReadOnly MeasureGraphics As Graphics = Graphics.FromImage(New Bitmap(1, 1))
 
+        ' One number from all the values given: it changes when any of them does.
         Friend Function Hash(ParamArray v() As Object) As Long
             Dim r As Long = 17
             For Each o As Object In v
@@ -276,32 +278,33 @@ Namespace Steema.TeeChart
             Return r
         End Function
 
-        Friend Function Ok(p As Double) As Boolean
+        ' Whether a pixel position lies near enough to the chart to draw.
+        Friend Function Drawable(p As Double) As Boolean
             Return Math.Abs(p) < 100000
         End Function
     End Module
 
     Public Class ToolsCollection
         Private ReadOnly Chart As Chart
-        Friend ReadOnly Items As New List(Of Global.Steema.TeeChart.Tools.Tool)
+        Friend ReadOnly Items As New List(Of Tool)
 
         Friend Sub New(c As Chart)
             Chart = c
         End Sub
 
-        Default Public ReadOnly Property Item(index As Integer) As Global.Steema.TeeChart.Tools.Tool
+        Default Public ReadOnly Property Item(index As Integer) As Tool
             Get
                 Return Items(index)
             End Get
         End Property
 
-        Public Sub Add(tool As Global.Steema.TeeChart.Tools.Tool)
+        Public Sub Add(tool As Tool)
             tool.Chart = Chart
             Items.Add(tool)
             Chart.Invalidate()
         End Sub
 
-        Friend Sub Remove(tool As Global.Steema.TeeChart.Tools.Tool)
+        Friend Sub Remove(tool As Tool)
             Items.Remove(tool)
             Chart.Invalidate()
         End Sub

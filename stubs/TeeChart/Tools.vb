@@ -112,7 +112,7 @@ Namespace Steema.TeeChart.Tools
         Friend Function ToPixel(p As Drawing.PointDouble) As Point
             Dim x As Double = Chart.Axes.Bottom.CalcPos(p.X)
             Dim y As Double = Chart.Axes.Left.CalcPos(p.Y)
-            Return New Point(CInt(If(Ok(x), Math.Round(x), -99999)), CInt(If(Ok(y), Math.Round(y), -99999)))
+            Return New Point(CInt(If(Drawable(x), Math.Round(x), -99999)), CInt(If(Drawable(y), Math.Round(y), -99999)))
         End Function
 
         Friend Shared Sub Shape(g As Graphics, pen As Drawing.ChartPen, st As DrawLineStyle, a As Point, b As Point)
@@ -210,7 +210,7 @@ Namespace Steema.TeeChart.Tools
         End Property
 
         Public Sub DrawHandles()
-            Dim g As Graphics = If(Tool.Chart Is Nothing, Nothing, Tool.Chart.PaintG)
+            Dim g As Graphics = If(Tool.Chart Is Nothing, Nothing, Tool.Chart.PaintGraphics)
             If g Is Nothing Then
                 Tool.Invalidate()
                 Return
@@ -282,7 +282,7 @@ Namespace Steema.TeeChart.Tools
         Public ReadOnly Property Shape As New Drawing.TextShape
         Public Property Text As String = ""
         Public Event KeyDown(sender As Object, e As KeyEventArgs)
-        Private mW As Integer, mH As Integer, mGrab As Point, mResize As Boolean, mEdit As TextBox
+        Private mWidth As Integer, mHeight As Integer, mGrab As Point, mResize As Boolean, mEdit As TextBox
         Private mLeft As Double = 10
         Private mTop As Double = 10
 
@@ -321,13 +321,13 @@ Namespace Steema.TeeChart.Tools
 
         Public ReadOnly Property Width As Integer
             Get
-                Return If(AutoSize OrElse mW <= 0, Measure().Width, mW)
+                Return If(AutoSize OrElse mWidth <= 0, Measure().Width, mWidth)
             End Get
         End Property
 
         Public ReadOnly Property Height As Integer
             Get
-                Return If(AutoSize OrElse mH <= 0, Measure().Height, mH)
+                Return If(AutoSize OrElse mHeight <= 0, Measure().Height, mHeight)
             End Get
         End Property
 
@@ -338,7 +338,7 @@ Namespace Steema.TeeChart.Tools
         End Property
 
         Private Function Measure() As Size
-            Dim s As SizeF = Meas.MeasureString(Text, Shape.Font.DrawingFont)
+            Dim s As SizeF = MeasureGraphics.MeasureString(Text, Shape.Font.DrawingFont)
             Return New Size(CInt(Math.Ceiling(s.Width)) + 6, CInt(Math.Ceiling(s.Height)) + 4)
         End Function
 
@@ -378,8 +378,8 @@ Namespace Steema.TeeChart.Tools
 
         Friend Overrides Sub MouseMove(e As MouseEventArgs)
             If mResize Then
-                mW = Math.Max(8, e.X - Left)
-                mH = Math.Max(8, e.Y - Top)
+                mWidth = Math.Max(8, e.X - Left)
+                mHeight = Math.Max(8, e.Y - Top)
                 AutoSize = False
             ElseIf AllowDrag Then
                 Left = e.X - mGrab.X
