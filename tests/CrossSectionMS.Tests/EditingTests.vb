@@ -87,11 +87,11 @@ Public Class EditingTests
                        Item.PerformClick()
                    Next
                    M.ToolStripMenuItem17.PerformClick()
-                   F.SearchFor.Text1.Text = "a"
-                   F.SearchFor.cmdFind.PerformClick()
-                   F.SearchFor.Close()
+                   Forms.SearchFor.Text1.Text = "a"
+                   Forms.SearchFor.cmdFind.PerformClick()
+                   Forms.SearchFor.Close()
                    M.ToolStripMenuItem18.PerformClick()
-                   F.Sort1.cmdOK.PerformClick()
+                   Forms.Sort1.cmdOK.PerformClick()
                    ' Nor does any of them open a window.
                    Assert.Empty(M.MdiChildren)
                End Sub)
@@ -105,7 +105,7 @@ Public Class EditingTests
                    G.Cell(2, 2).Text = "Granite"
                    G.Cell(4, 3).Text = "granite dyke"
                    M.ToolStripMenuItem17.PerformClick()
-                   Dim S = F.SearchFor
+                   Dim S = Forms.SearchFor
                    S.Text1.Text = "granite"
                    S.cmdFind.PerformClick()
                    Assert.Equal({2, 2}, {G.Row, G.Col})
@@ -134,19 +134,19 @@ Public Class EditingTests
                    Dim G = UI.Fill("ID,Value", "A,10", "B,9", ",", "C,x", "D,100", "E,")
                    G.Cell(7, 3).Text = "e"
                    M.ToolStripMenuItem18.PerformClick()
-                   Assert.Equal("Column 2   Value", F.Sort1.Combo1.Items(1))
-                   F.Sort1.Combo1.SelectedIndex = 1
-                   F.Sort1.cmdOK.PerformClick()
+                   Assert.Equal("Column 2   Value", Forms.Sort1.Combo1.Items(1))
+                   Forms.Sort1.Combo1.SelectedIndex = 1
+                   Forms.Sort1.cmdOK.PerformClick()
                    Assert.Equal("ID,B,A,D,C,E,", Column(G, 1, 1, 7))
                    M.ToolStripMenuItem18.PerformClick()
-                   F.Sort1.Combo1.SelectedIndex = 1
-                   F.Sort1.Option2.Checked = True
-                   F.Sort1.cmdOK.PerformClick()
+                   Forms.Sort1.Combo1.SelectedIndex = 1
+                   Forms.Sort1.Option2.Checked = True
+                   Forms.Sort1.cmdOK.PerformClick()
                    Assert.Equal("ID,C,D,A,B,E,", Column(G, 1, 1, 7))
                    Assert.Equal("e", G.Cell(6, 3).Text)
                    G = Module1.NewSheet("Plot-Empty")
                    M.ToolStripMenuItem18.PerformClick()
-                   F.Sort1.cmdOK.PerformClick()
+                   Forms.Sort1.cmdOK.PerformClick()
                    Assert.Equal(",,", Column(G, 1, 1, 3))
                End Sub)
     End Sub

@@ -16,9 +16,9 @@ Public Class MapTests
     Private Function OpenMap(M As MDIForm1) As XYGraph1
         M.ClassificationPlotToolStripMenuItem.PerformClick()
         UI.Pump()
-        F.XYOpt.OKButton.PerformClick()
+        Forms.XYOpt.OKButton.PerformClick()
         UI.Pump(300)
-        Return F.XYGraph1
+        Return Forms.XYGraph1
     End Function
 
     Private Function FourHoles() As XYGraph1
@@ -33,11 +33,11 @@ Public Class MapTests
                    Dim Y() = {200, 250, 400, 100}
                    Dim C() = {2, 3, 13, 5}
                    Assert.True(Map.Visible)
-                   Assert.Same(F.MDIForm1, Map.MdiParent)
-                   Assert.True(F.DataTable1.Visible)
+                   Assert.Same(Forms.MDIForm1, Map.MdiParent)
+                   Assert.True(Forms.DataTable1.Visible)
                    ' The hole table fills the window inside its borders.
-                   F.DataTable1.Size = New Size(300, 400)
-                   Assert.Equal(F.DataTable1.ClientSize, F.DataTable1.Grid1.Size)
+                   Forms.DataTable1.Size = New Size(300, 400)
+                   Assert.Equal(Forms.DataTable1.ClientSize, Forms.DataTable1.Grid1.Size)
                    Assert.Equal(4, Map.Points1.Count)
                    Assert.Equal(4, Numg)
                    Assert.Equal(4, GlobNumHoles)
@@ -59,7 +59,7 @@ Public Class MapTests
     Public Sub SelectingARowMarksThatHoleRedAndRestoresThePrevious()
         UI.Run(Sub()
                    Dim Map = FourHoles()
-                   Dim G = F.DataTable1.Grid1
+                   Dim G = Forms.DataTable1.Grid1
                    G.Row = 3
                    Assert.Equal(Drawing.Color.Red, Map.Points1.Colors(2))
                    G.Row = 2
@@ -69,7 +69,7 @@ Public Class MapTests
     End Sub
 
     Private Sub DoubleClick(Row As Integer)
-        Dim G = F.DataTable1.Grid1
+        Dim G = Forms.DataTable1.Grid1
         G.Row = Row
         UI.Raise(G, "OnDoubleClick", EventArgs.Empty)
     End Sub
@@ -108,8 +108,8 @@ Public Class MapTests
                    Map.SectionButton.PerformClick()
                    UI.Pump()
                    Assert.False(PlotFile1)
-                   Assert.True(F.SectOpt1.Visible)
-                   F.SectOpt1.Close()
+                   Assert.True(Forms.SectOpt1.Visible)
+                   Forms.SectOpt1.Close()
                End Sub)
     End Sub
 
@@ -117,7 +117,7 @@ Public Class MapTests
     Public Sub ClosingTheMapClosesTheTableAndClearsThePicks()
         UI.Run(Sub()
                    Dim Map = FourHoles()
-                   Dim T = F.DataTable1
+                   Dim T = Forms.DataTable1
                    DoubleClick(2)
                    Assert.Equal(1, GlobSelHoles)
                    Map.Close()
@@ -145,7 +145,7 @@ Public Class MapTests
                            Assert.Null(Module1.Main)
                        End If
                    Next
-                   F.XYOpt.Close()
+                   Forms.XYOpt.Close()
                End Sub)
     End Sub
 End Class

@@ -4,10 +4,10 @@ Public Class OptionsTests
         UI.Run(Sub()
                    Dim M = UI.Fresh()
                    M.DefineColumnsToolStripMenuItem.PerformClick()
-                   Assert.Equal("11", F.DefCols.Box(11).Text)
-                   F.DefCols.Box(0).Text = "2"
-                   F.DefCols.Box(11).Text = "15"
-                   F.DefCols.cmdOK.PerformClick()
+                   Assert.Equal("11", Forms.DefCols.Box(11).Text)
+                   Forms.DefCols.Box(0).Text = "2"
+                   Forms.DefCols.Box(11).Text = "15"
+                   Forms.DefCols.cmdOK.PerformClick()
                    Assert.Equal(2S, SampleCol)
                    Assert.Equal(15S, Module2.BearCol)
                    UI.Answer(DialogResult.Yes)
@@ -27,7 +27,7 @@ Public Class OptionsTests
         UI.Run(Sub()
                    Dim M = UI.Fresh()
                    M.FormatToolStripMenuItem.PerformClick()
-                   Dim D = F.Format1
+                   Dim D = Forms.Format1
                    D.Box(0).Text = "5"
                    CType(D.Chk(0), CheckBox).Checked = True
                    UI.Answer(Sub(x)
@@ -53,10 +53,10 @@ Public Class OptionsTests
                    Dim M = UI.Fresh()
                    UI.Fill("ID #,Name,Symbol,Color,X", "H1,Granite,,,10", "H2,Basalt,,,20", "H3,Granite,,,x", "H4,,,,30")
                    M.StatisticsToolStripMenuItem.PerformClick()
-                   Dim L = F.Stats1.List1.Items
+                   Dim L = Forms.Stats1.List1.Items
                    Assert.Equal(1, L.Count)
                    Assert.Equal({"5", "X", "3", "10", "30", "20", "10"}, L(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(s) s.Text))
-                   F.Stats1.cmdClose.PerformClick()
+                   Forms.Stats1.cmdClose.PerformClick()
                End Sub)
     End Sub
 
@@ -66,11 +66,11 @@ Public Class OptionsTests
                    Dim M = UI.Fresh()
                    M.ColorsToolStripMenuItem1.PerformClick()
                    UI.Answer(Sub(x)
-                                 F.Colors1.ColorDialog1.Color = Drawing.Color.Red
+                                 Forms.Colors1.ColorDialog1.Color = Drawing.Color.Red
                                  x.DialogResult = DialogResult.OK
                              End Sub)
-                   CType(F.Colors1.Slot(3), Button).PerformClick()
-                   F.Colors1.cmdOK.PerformClick()
+                   CType(Forms.Colors1.Slot(3), Button).PerformClick()
+                   Forms.Colors1.cmdOK.PerformClick()
                    Assert.Equal(RGB(255, 0, 0), ColSet1(3))
                End Sub)
     End Sub
@@ -102,8 +102,8 @@ Public Class OptionsTests
     Public Sub SymbolsOpensTheListOfSymbolCodes()
         UI.Run(Sub()
                    UI.Fresh().SymbolsToolStripMenuItem1.PerformClick()
-                   Assert.True(F.Symbols2.Visible)
-                   F.Symbols2.cmdClose.PerformClick()
+                   Assert.True(Forms.Symbols2.Visible)
+                   Forms.Symbols2.cmdClose.PerformClick()
                End Sub)
     End Sub
 
@@ -130,18 +130,18 @@ Public Class OptionsTests
                    Dim M = UI.Fresh()
                    Dim C3 = ColSet1(3)
                    M.DefineColumnsToolStripMenuItem.PerformClick()
-                   F.DefCols.Box(0).Text = "9"
-                   F.DefCols.cmdCancel.PerformClick()
+                   Forms.DefCols.Box(0).Text = "9"
+                   Forms.DefCols.cmdCancel.PerformClick()
                    M.FormatToolStripMenuItem.PerformClick()
-                   F.Format1.Box(0).Text = "9"
-                   F.Format1.cmdCancel.PerformClick()
+                   Forms.Format1.Box(0).Text = "9"
+                   Forms.Format1.cmdCancel.PerformClick()
                    M.ColorsToolStripMenuItem1.PerformClick()
                    UI.Answer(Sub(x)
-                                 F.Colors1.ColorDialog1.Color = Drawing.Color.Red
+                                 Forms.Colors1.ColorDialog1.Color = Drawing.Color.Red
                                  x.DialogResult = DialogResult.OK
                              End Sub)
-                   CType(F.Colors1.Slot(3), Button).PerformClick()
-                   F.Colors1.cmdCancel.PerformClick()
+                   CType(Forms.Colors1.Slot(3), Button).PerformClick()
+                   Forms.Colors1.cmdCancel.PerformClick()
                    SymbSize1 = 30
                    UI.Answer(DialogResult.Cancel)
                    M.RestoreAllSettingsToolStripMenuItem.PerformClick()

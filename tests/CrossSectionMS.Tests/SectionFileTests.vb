@@ -1,7 +1,7 @@
 Public Class SectionFileTests
     Implements IDisposable
 
-    Private ReadOnly Tmp As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "csms" & Guid.NewGuid().ToString("N"))).FullName
+    Private ReadOnly Tmp As String = UI.NewTempFolder()
 
     ' After each test its section windows close (Yes to "Close Cross Section?").
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -11,15 +11,15 @@ Public Class SectionFileTests
     ' What a window shows drawn: each line's kind, ends, pen, type and fill; the text; the symbol.
     Private Shared Function Drawn(S As Section1) As String
         Dim R As New List(Of String)
-        Dim T = V(S, "TextTools")(1)
+        Dim T = Field(S, "TextTools")(1)
         Dim F = T.Shape.Font
         For i = 0 To S.DrawLine1.Lines.Count - 1
             With S.DrawLine1.Lines(i)
-                R.Add(String.Join(" ", .Style, .StartPos.X, .StartPos.Y, .EndPos.X, .EndPos.Y, .Pen.Color.Name, .Pen.Width, .Pen.Style, V(S, "LineTypes")(i + 1), V(S, "LineHatchStyles")(i + 1)))
+                R.Add(String.Join(" ", .Style, .StartPos.X, .StartPos.Y, .EndPos.X, .EndPos.Y, .Pen.Color.Name, .Pen.Width, .Pen.Style, Field(S, "LineTypes")(i + 1), Field(S, "LineHatchStyles")(i + 1)))
             End With
         Next
-        R.Add(String.Join(" ", T.Text, F.Name, F.Size, F.Bold, F.Color.Name, T.Left, T.Top, V(S, "TextCount")))
-        R.Add(String.Join(" ", V(S, "SymbolCount"), V(S, "SymbolX")(1), V(S, "SymbolCodes")(1), V(S, "SymbolFonts")(1), V(S, "SymbolColors")(1).Name, V(S, "SymbolStrikes")(1)))
+        R.Add(String.Join(" ", T.Text, F.Name, F.Size, F.Bold, F.Color.Name, T.Left, T.Top, Field(S, "TextCount")))
+        R.Add(String.Join(" ", Field(S, "SymbolCount"), Field(S, "SymbolX")(1), Field(S, "SymbolCodes")(1), Field(S, "SymbolFonts")(1), Field(S, "SymbolColors")(1).Name, Field(S, "SymbolStrikes")(1)))
         Return String.Join("|", R)
     End Function
 

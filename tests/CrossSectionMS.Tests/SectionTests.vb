@@ -28,15 +28,16 @@ Public Class SectionTests
 
     Private Sub Line(F As Section1, i As Integer, x1 As Double, y1 As Double, x2 As Double, y2 As Double)
         Dim L = F.DrawLine2.Lines(i)
-        Assert.Equal({x1, y1, x2, y2}, {L.StartPos.X, L.StartPos.Y, L.EndPos.X, L.EndPos.Y}, New Comparer)
+        Assert.Equal({x1, y1, x2, y2}, {L.StartPos.X, L.StartPos.Y, L.EndPos.X, L.EndPos.Y}, New CloseEnough)
     End Sub
 
-    Private Class Comparer
+    ' Values within 0.01 of each other count as equal.
+    Private Class CloseEnough
         Implements IEqualityComparer(Of Double)
-        Public Function Equals1(a As Double, b As Double) As Boolean Implements IEqualityComparer(Of Double).Equals
+        Public Overloads Function Equals(a As Double, b As Double) As Boolean Implements IEqualityComparer(Of Double).Equals
             Return Math.Abs(a - b) < 0.01
         End Function
-        Public Function GetHashCode1(a As Double) As Integer Implements IEqualityComparer(Of Double).GetHashCode
+        Public Overloads Function GetHashCode(a As Double) As Integer Implements IEqualityComparer(Of Double).GetHashCode
             Return 0
         End Function
     End Class

@@ -234,7 +234,7 @@ Public Class SectionViewTests
         UI.Run(Sub()
                    Dim F = UI.Section(True, {False, True}, Holes)
                    F.ToolStripMenuItem4.PerformClick()
-                   Dim R = UI.F.SymbLeg1.RichTextBoxPrintCtrl1
+                   Dim R = UI.Forms.SymbLeg1.RichTextBoxPrintCtrl1
                    Dim Lines = R.Lines.Where(Function(x) x <> "").ToArray
                    Assert.Equal({"Symbol/Pattern Legend", """", "!"}, Lines)
                    R.Select(R.Text.IndexOf("!"), 1)
@@ -253,7 +253,7 @@ Public Class SectionViewTests
                    E.Close()
                    F.DipCalculatorToolStripMenuItem.PerformClick()
                    F.TrueVerticalDepthCalculatorToolStripMenuItem.PerformClick()
-                   Assert.True(UI.F.AppDipCalc1.Visible And UI.F.TrueDepth1.Visible)
+                   Assert.True(UI.Forms.AppDipCalc1.Visible And UI.Forms.TrueDepth1.Visible)
                End Sub)
     End Sub
 End Class

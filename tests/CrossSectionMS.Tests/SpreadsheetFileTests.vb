@@ -1,5 +1,5 @@
 Public Class SpreadsheetFileTests
-    Private ReadOnly Tmp As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "csms" & Guid.NewGuid().ToString("N"))).FullName
+    Private ReadOnly Tmp As String = UI.NewTempFolder()
 
     ' A new start with a heading row, one hole and a cell further on in its sheet.
     Private Shared Function Sample() As MDIForm1
@@ -103,7 +103,7 @@ Public Class SpreadsheetFileTests
                    Dim P = IO.Path.Combine(Tmp, "i.txt")
                    IO.File.WriteAllLines(P, {"exported by a logger", "Hole;Cu %", "DH-1;0.5"})
                    M.mnuImport.PerformClick()
-                   Dim I = F.Import1
+                   Dim I = Forms.Import1
                    I.txtFile.Text = P
                    I.cboDelimiter.SelectedIndex = 2
                    I.txtSkip.Value = 1

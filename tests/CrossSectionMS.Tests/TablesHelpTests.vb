@@ -19,9 +19,9 @@ Public Class TablesHelpTests
     ' Waits for the one stand-in started since Before, ends it and says whether there was one.
     Private Shared Function StandInStarted(Before As List(Of Integer)) As Boolean
         For i = 1 To 100
-            Dim Now1 = StandIns().Except(Before).ToList
-            If Now1.Count = 1 Then
-                Process.GetProcessById(Now1(0)).Kill()
+            Dim NewIds = StandIns().Except(Before).ToList
+            If NewIds.Count = 1 Then
+                Process.GetProcessById(NewIds(0)).Kill()
                 Return True
             End If
             UI.Pump(50)
@@ -34,7 +34,7 @@ Public Class TablesHelpTests
         UI.Run(Sub()
                    Dim M = UI.Fresh()
                    M.PaleozoicToolStripMenuItem.PerformClick()
-                   Dim P = F.ShowPicture1
+                   Dim P = Forms.ShowPicture1
                    Assert.True(P.Visible)
                    M.ToolStripMenuItem13.PerformClick()
                    Assert.EndsWith("diagrams" & IO.Path.DirectorySeparatorChar & "Elements.jpg", GraphicsFile1)
@@ -48,7 +48,7 @@ Public Class TablesHelpTests
         UI.Run(Sub()
                    Dim M = UI.Fresh()
                    M.MineralsAllToolStripMenuItem.PerformClick()
-                   Dim D = F.dbases
+                   Dim D = Forms.dbases
                    Assert.True(D.Visible)
                    Assert.Equal(dbasePathmin, D.Text1(2).Text)
                    D.Text1(2).Text = Wizard
@@ -58,7 +58,7 @@ Public Class TablesHelpTests
                    Dim Before = StandIns()
                    M.MineralsAllToolStripMenuItem.PerformClick()
                    Assert.True(StandInStarted(Before))
-                   Assert.False(F.dbases.Visible)
+                   Assert.False(Forms.dbases.Visible)
                End Sub)
     End Sub
 
@@ -66,7 +66,7 @@ Public Class TablesHelpTests
     Public Sub DipCalculatorGivesTheApparentDip()
         UI.Run(Sub()
                    UI.Fresh().ToolStripMenuItem1.PerformClick()
-                   Dim C = F.AppDipCalc1
+                   Dim C = Forms.AppDipCalc1
                    C.Text1.Text = "45"
                    C.Text2.Text = "30"
                    C.cmdCalc.PerformClick()
@@ -79,7 +79,7 @@ Public Class TablesHelpTests
     Public Sub DepthCalculatorGivesDepthAndElevation()
         UI.Run(Sub()
                    UI.Fresh().ToolStripMenuItem2.PerformClick()
-                   Dim C = F.TrueDepth1
+                   Dim C = Forms.TrueDepth1
                    C.Text1.Text = "100"
                    C.Text2.Text = "-60"
                    C.Text3.Text = "500"
@@ -98,8 +98,8 @@ Public Class TablesHelpTests
                    M.ToolStripMenuItem14.PerformClick()
                    Assert.True(StandInStarted(Before))
                    M.ToolStripMenuItem16.PerformClick()
-                   Assert.Equal("Installed version: 1.0.0.0", F.Webconn.Label1.Text)
-                   F.Webconn.Close()
+                   Assert.Equal("Installed version: 1.0.0.0", Forms.Webconn.Label1.Text)
+                   Forms.Webconn.Close()
                End Sub)
     End Sub
 
@@ -125,8 +125,8 @@ Public Class TablesHelpTests
     Public Sub AboutShowsTheAboutBox()
         UI.Run(Sub()
                    UI.Fresh().AboutToolStripMenuItem.PerformClick()
-                   Assert.True(F.AboutBox1.Visible)
-                   F.AboutBox1.Close()
+                   Assert.True(Forms.AboutBox1.Visible)
+                   Forms.AboutBox1.Close()
                End Sub)
     End Sub
 End Class

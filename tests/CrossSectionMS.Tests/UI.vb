@@ -5,6 +5,9 @@ Public Module UI
     Private Ctl As Control
     Private ReadOnly Started As New ManualResetEvent(False)
     Private ReadOnly Pending As New List(Of System.Windows.Forms.Timer)
+    ' The window messages a key press sends: the key going down, and the character it types.
+    Private Const WM_KEYDOWN As Integer = &H100
+    Private Const WM_CHAR As Integer = &H102
 
     Public Sub Run(Body As Action)
         If Ctl Is Nothing Then
@@ -25,7 +28,7 @@ Public Module UI
                                                                  T.Join(10000)
                                                              End Sub
         End If
-        Dim Err As Exception = Nothing
+        Dim Failure As Exception = Nothing
         For Each T In Pending.ToArray()
             T.Dispose()
         Next
@@ -40,11 +43,11 @@ Public Module UI
                        Try
                            Body()
                        Catch ex As Exception
-                           Err = ex
+                           Failure = ex
                        End Try
                    End Sub)
         Watch.Dispose()
-        If Err IsNot Nothing Then Throw New Exception(Err.Message, Err)
+        If Failure IsNot Nothing Then Throw New Exception(Failure.Message, Failure)
     End Sub
 
     ' Lets the message loop run (paint, focus, timers) for a while.
@@ -78,13 +81,13 @@ Public Module UI
     End Sub
 
     ' The UI thread's default form instances (My.Forms is per thread).
-    Friend Function F() As CrossSectionMS.My.MyProject.MyForms
+    Friend Function Forms() As CrossSectionMS.My.MyProject.MyForms
         Return CrossSectionMS.My.MyProject.Forms
     End Function
 
     ' The main window as the program starts it, with its first spreadsheet.
     Public Function MainWindow() As MDIForm1
-        Dim M = F.MDIForm1
+        Dim M = Forms.MDIForm1
         If Not M.Visible Then M.Show()
         Pump()
         Return M
@@ -106,7 +109,7 @@ Public Module UI
     Public Sub Type(Text As String, Optional Target As Control = Nothing)
         Dim WndProc = GetType(Control).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance)
         For Each Ch As Char In Text
-            Dim C As Control = If(Target, If(Form.ActiveForm, F.MDIForm1))
+            Dim C As Control = If(Target, If(Form.ActiveForm, Forms.MDIForm1))
             Do While TypeOf C Is ContainerControl AndAlso CType(C, ContainerControl).ActiveControl IsNot Nothing
                 C = CType(C, ContainerControl).ActiveControl
             Loop
@@ -115,10 +118,10 @@ Public Module UI
                 C = CType(C, ContainerControl).ActiveControl
             Loop
             If Ch = "~"c Then
-                Dim M = Message.Create(C.Handle, &H100, New IntPtr(Keys.Return), IntPtr.Zero)
+                Dim M = Message.Create(C.Handle, WM_KEYDOWN, New IntPtr(Keys.Return), IntPtr.Zero)
                 If Not C.PreProcessMessage(M) Then WndProc.Invoke(C, {M})
             Else
-                WndProc.Invoke(C, {Message.Create(C.Handle, &H102, New IntPtr(AscW(Ch)), IntPtr.Zero)})
+                WndProc.Invoke(C, {Message.Create(C.Handle, WM_CHAR, New IntPtr(AscW(Ch)), IntPtr.Zero)})
             End If
             Pump(10)
         Next
@@ -139,7 +142,7 @@ Public Module UI
 
     ' A new start of the program: the old main window closes (Yes), saved settings are removed.
     Public Function Fresh() As MDIForm1
-        Dim Old = F.MDIForm1
+        Dim Old = Forms.MDIForm1
         ' The questions on the way out are a section window's, then "Close Down Now?".
         If Old.Visible Then AnswerYes(AddressOf Old.Close)
         Pump()
@@ -153,7 +156,7 @@ Public Module UI
     ' at the true vertical scale (/1), then the check boxes from the first (elevation, topographic scale, use bearing,
     ' true dip); the section window.
     Public Function PlotSection(M As MDIForm1, East As Boolean, FromMap As Boolean, ParamArray Checks() As Boolean) As Section1
-        Dim D = F.SectOpt1
+        Dim D = Forms.SectOpt1
         If FromMap Then D.Show() Else M.CrossSectionToolStripMenuItem.PerformClick()
         CType(D.Box(1), ComboBox).SelectedIndex = If(East, 0, 1)
         D.Box(2).Text = "/1"
@@ -175,7 +178,7 @@ Public Module UI
 
     ' Closes the section windows, answering Yes to "Close Cross Section?".
     Public Sub CloseSections()
-        For Each S In F.MDIForm1.MdiChildren.OfType(Of Section1)()
+        For Each S In Forms.MDIForm1.MdiChildren.OfType(Of Section1)()
             Answer(DialogResult.Yes)
             S.Close()
             Pump()
@@ -195,11 +198,11 @@ Public Module UI
     End Function
 
     ' Answers the next (Mono) file dialog, once it has listed its folder, with the file type entry and the name;
-    ' Th answers the dialog after it.
-    Public Sub AnswerFile(Path As String, Index As Integer, Optional Th As Action(Of Form) = Nothing)
+    ' AfterThat answers the dialog after it.
+    Public Sub AnswerFile(Path As String, Index As Integer, Optional AfterThat As Action(Of Form) = Nothing)
         Answer(Sub(D)
                    Pump(300)
-                   If Th IsNot Nothing Then Answer(Th)
+                   If AfterThat IsNot Nothing Then Answer(AfterThat)
                    Dim Boxes = D.Controls.OfType(Of ComboBox)().ToList()
                    Boxes(0).SelectedIndex = Index - 1
                    Boxes(1).Text = Path
@@ -217,8 +220,13 @@ Public Module UI
     End Sub
 
     ' A field of a section window that the window keeps to itself.
-    Public Function V(S As Section1, Name As String) As Object
+    Public Function Field(S As Section1, Name As String) As Object
         Return GetType(Section1).GetField(Name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(S)
+    End Function
+
+    ' A new empty folder in the system's temporary folder.
+    Public Function NewTempFolder() As String
+        Return IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), "csms" & Guid.NewGuid().ToString("N"))).FullName
     End Function
 
     Public Sub ClearSettings()
@@ -229,6 +237,6 @@ Public Module UI
     End Sub
 
     Public Function ActiveGrid() As FlexCell.Grid
-        Return CType(F.MDIForm1.ActiveMdiChild.ActiveControl, FlexCell.Grid)
+        Return CType(Forms.MDIForm1.ActiveMdiChild.ActiveControl, FlexCell.Grid)
     End Function
 End Module
