@@ -1,7 +1,6 @@
 Partial Class MDIForm1
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripMenuItem13 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MoreWindowsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

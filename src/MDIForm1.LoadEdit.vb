@@ -1,10 +1,6 @@
 Partial Public Class MDIForm1
     Inherits System.Windows.Forms.Form
 
-    Private c As System.Windows.Forms.ToolStripMenuItem
-    Private f As System.Windows.Forms.ToolStripMenuItem
-    Private t As System.Windows.Forms.StatusStrip
-
     Private Sub MDIForm1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Any failure while reading settings jumps to err_1, so the settings after the failing
         ' line are never read and GenNew is skipped.

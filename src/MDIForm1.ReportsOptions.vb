@@ -1,8 +1,6 @@
 Partial Class MDIForm1
     Inherits System.Windows.Forms.Form
 
-    Private MenuItem1 As System.Windows.Forms.ToolStripMenuItem
-
     ''' <summary>
     ''' Loads the igneous report template into the active spreadsheet, tags the window as an igneous
     ''' report, and applies the report font, bold labels and fixed grid size.

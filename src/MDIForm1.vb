@@ -4,10 +4,6 @@ Partial Public Class MDIForm1
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
 
-    Private extraMenuItem As System.Windows.Forms.ToolStripMenuItem
-
-    Dim itemCount As Integer = 0
-
     Public Sub New()
         InitializeComponent()
     End Sub
