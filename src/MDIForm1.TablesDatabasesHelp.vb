@@ -1,9 +1,9 @@
 Imports FlexCell
-Imports Tee
-Imports TeeChart
-Imports TeeChart.Styles
-Imports TeeChart.Functions
-Imports TeeChart.Draw3D
+Imports Steema
+Imports Steema.TeeChart
+Imports Steema.TeeChart.Styles
+Imports Steema.TeeChart.Functions
+Imports Steema.TeeChart.Drawing
 Imports System.Math
 Imports System.String
 Imports System.Windows.Forms
