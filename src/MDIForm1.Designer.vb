@@ -78,7 +78,7 @@ Partial Class MDIForm1
         Me.StatisticsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator20 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolStripMenuItem6 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.InsertDiamindHeadingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.InsertDrillholeHeadingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.InsertXYHeadingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator21 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
@@ -94,16 +94,16 @@ Partial Class MDIForm1
         Me.SymbolsToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator22 = New System.Windows.Forms.ToolStripSeparator()
         Me.RestoreAllSettingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.mnuDatabses = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuDatabases = New System.Windows.Forms.ToolStripMenuItem()
         Me.DatabaseOptionsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.EconomicMinerasToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EconomicMineralsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GeochemicalDatabaseToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MineralsAllToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MineralsRockFormingToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RocksToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.XRDMineralsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuTables = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ConglomeratesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RockTablesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ConglomeratesToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.DynamometamorphicToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.LamprophyresToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
@@ -136,7 +136,7 @@ Partial Class MDIForm1
         Me.PaleozoicToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PrecambrianToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuPlot = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ClassificationPlotToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DrillHoleSampleMapToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.CrossSectionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.WindowsMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.CascadeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -186,7 +186,7 @@ Partial Class MDIForm1
         '
         'MenuStrip
         '
-        Me.MenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuEdit, Me.mnuCore, Me.mnuOptions, Me.mnuDatabses, Me.mnuTables, Me.mnuPlot, Me.WindowsMenu, Me.HelpMenu})
+        Me.MenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuEdit, Me.mnuCore, Me.mnuOptions, Me.mnuDatabases, Me.mnuTables, Me.mnuPlot, Me.WindowsMenu, Me.HelpMenu})
         Me.MenuStrip.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip.MdiWindowListItem = Me.WindowsMenu
         Me.MenuStrip.Name = "MenuStrip"
@@ -553,7 +553,7 @@ Partial Class MDIForm1
         '
         'mnuOptions
         '
-        Me.mnuOptions.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripSeparator17, Me.DefineColumnsToolStripMenuItem, Me.ToolStripSeparator18, Me.GridToolStripMenuItem, Me.ToolStripSeparator19, Me.FormatToolStripMenuItem, Me.StatisticsToolStripMenuItem, Me.ToolStripSeparator20, Me.ToolStripMenuItem6, Me.InsertDiamindHeadingsToolStripMenuItem, Me.InsertXYHeadingsToolStripMenuItem, Me.ToolStripSeparator21, Me.ToolStripMenuItem1, Me.ToolStripMenuItem2, Me.ToolStripSeparator13, Me.ColorsToolStripMenuItem, Me.SymbolsToolStripMenuItem, Me.ToolStripSeparator22, Me.RestoreAllSettingsToolStripMenuItem})
+        Me.mnuOptions.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripSeparator17, Me.DefineColumnsToolStripMenuItem, Me.ToolStripSeparator18, Me.GridToolStripMenuItem, Me.ToolStripSeparator19, Me.FormatToolStripMenuItem, Me.StatisticsToolStripMenuItem, Me.ToolStripSeparator20, Me.ToolStripMenuItem6, Me.InsertDrillholeHeadingsToolStripMenuItem, Me.InsertXYHeadingsToolStripMenuItem, Me.ToolStripSeparator21, Me.ToolStripMenuItem1, Me.ToolStripMenuItem2, Me.ToolStripSeparator13, Me.ColorsToolStripMenuItem, Me.SymbolsToolStripMenuItem, Me.ToolStripSeparator22, Me.RestoreAllSettingsToolStripMenuItem})
         Me.mnuOptions.Name = "mnuOptions"
         Me.mnuOptions.Size = New System.Drawing.Size(61, 20)
         Me.mnuOptions.Text = "&Options"
@@ -644,11 +644,11 @@ Partial Class MDIForm1
         Me.ToolStripMenuItem6.Size = New System.Drawing.Size(241, 22)
         Me.ToolStripMenuItem6.Text = "Insert Cross Section Headings"
         '
-        'InsertDiamindHeadingsToolStripMenuItem
+        'InsertDrillholeHeadingsToolStripMenuItem
         '
-        Me.InsertDiamindHeadingsToolStripMenuItem.Name = "InsertDiamindHeadingsToolStripMenuItem"
-        Me.InsertDiamindHeadingsToolStripMenuItem.Size = New System.Drawing.Size(241, 22)
-        Me.InsertDiamindHeadingsToolStripMenuItem.Text = "Insert Drill&hole Headings"
+        Me.InsertDrillholeHeadingsToolStripMenuItem.Name = "InsertDrillholeHeadingsToolStripMenuItem"
+        Me.InsertDrillholeHeadingsToolStripMenuItem.Size = New System.Drawing.Size(241, 22)
+        Me.InsertDrillholeHeadingsToolStripMenuItem.Text = "Insert Drill&hole Headings"
         '
         'InsertXYHeadingsToolStripMenuItem
         '
@@ -740,12 +740,12 @@ Partial Class MDIForm1
         Me.RestoreAllSettingsToolStripMenuItem.Size = New System.Drawing.Size(241, 22)
         Me.RestoreAllSettingsToolStripMenuItem.Text = "R&estore All Settings"
         '
-        'mnuDatabses
+        'mnuDatabases
         '
-        Me.mnuDatabses.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DatabaseOptionsToolStripMenuItem, Me.EconomicMinerasToolStripMenuItem, Me.GeochemicalDatabaseToolStripMenuItem, Me.MineralsAllToolStripMenuItem, Me.MineralsRockFormingToolStripMenuItem, Me.RocksToolStripMenuItem, Me.XRDMineralsToolStripMenuItem})
-        Me.mnuDatabses.Name = "mnuDatabses"
-        Me.mnuDatabses.Size = New System.Drawing.Size(72, 20)
-        Me.mnuDatabses.Text = "&Databases"
+        Me.mnuDatabases.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DatabaseOptionsToolStripMenuItem, Me.EconomicMineralsToolStripMenuItem, Me.GeochemicalDatabaseToolStripMenuItem, Me.MineralsAllToolStripMenuItem, Me.MineralsRockFormingToolStripMenuItem, Me.RocksToolStripMenuItem, Me.XRDMineralsToolStripMenuItem})
+        Me.mnuDatabases.Name = "mnuDatabases"
+        Me.mnuDatabases.Size = New System.Drawing.Size(72, 20)
+        Me.mnuDatabases.Text = "&Databases"
         '
         'DatabaseOptionsToolStripMenuItem
         '
@@ -753,11 +753,11 @@ Partial Class MDIForm1
         Me.DatabaseOptionsToolStripMenuItem.Size = New System.Drawing.Size(204, 22)
         Me.DatabaseOptionsToolStripMenuItem.Text = "Database Options..."
         '
-        'EconomicMinerasToolStripMenuItem
+        'EconomicMineralsToolStripMenuItem
         '
-        Me.EconomicMinerasToolStripMenuItem.Name = "EconomicMinerasToolStripMenuItem"
-        Me.EconomicMinerasToolStripMenuItem.Size = New System.Drawing.Size(204, 22)
-        Me.EconomicMinerasToolStripMenuItem.Text = "Economic Minerals"
+        Me.EconomicMineralsToolStripMenuItem.Name = "EconomicMineralsToolStripMenuItem"
+        Me.EconomicMineralsToolStripMenuItem.Size = New System.Drawing.Size(204, 22)
+        Me.EconomicMineralsToolStripMenuItem.Text = "Economic Minerals"
         '
         'GeochemicalDatabaseToolStripMenuItem
         '
@@ -791,17 +791,17 @@ Partial Class MDIForm1
         '
         'mnuTables
         '
-        Me.mnuTables.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ConglomeratesToolStripMenuItem, Me.ToolStripSeparator24, Me.GrainSizeIgneousAndMetamorphicToolStripMenuItem, Me.GrainSizeSedimentaryToolStripMenuItem, Me.RoundnessToolStripMenuItem, Me.VolumeToolStripMenuItem, Me.ToolStripSeparator25, Me.BirefringenceToolStripMenuItem, Me.PeriodicTableToolStripMenuItem, Me.ToolStripMenuItem13, Me.RockColorToolStripMenuItem, Me.ToolStripSeparator26, Me.AgeSymbolsToolStripMenuItem, Me.MapSymbols1ToolStripMenuItem, Me.MapSymbols2ToolStripMenuItem, Me.PaleontologyMapSymbolsToolStripMenuItem, Me.SedimentarySymbolsToolStripMenuItem, Me.TimeScaleToolStripMenuItem})
+        Me.mnuTables.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RockTablesToolStripMenuItem, Me.ToolStripSeparator24, Me.GrainSizeIgneousAndMetamorphicToolStripMenuItem, Me.GrainSizeSedimentaryToolStripMenuItem, Me.RoundnessToolStripMenuItem, Me.VolumeToolStripMenuItem, Me.ToolStripSeparator25, Me.BirefringenceToolStripMenuItem, Me.PeriodicTableToolStripMenuItem, Me.ToolStripMenuItem13, Me.RockColorToolStripMenuItem, Me.ToolStripSeparator26, Me.AgeSymbolsToolStripMenuItem, Me.MapSymbols1ToolStripMenuItem, Me.MapSymbols2ToolStripMenuItem, Me.PaleontologyMapSymbolsToolStripMenuItem, Me.SedimentarySymbolsToolStripMenuItem, Me.TimeScaleToolStripMenuItem})
         Me.mnuTables.Name = "mnuTables"
         Me.mnuTables.Size = New System.Drawing.Size(53, 20)
         Me.mnuTables.Text = "&Tables"
         '
-        'ConglomeratesToolStripMenuItem
+        'RockTablesToolStripMenuItem
         '
-        Me.ConglomeratesToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ConglomeratesToolStripMenuItem1, Me.DynamometamorphicToolStripMenuItem1, Me.LamprophyresToolStripMenuItem1, Me.LimestonesToolStripMenuItem3, Me.MeteoritesToolStripMenuItem1, Me.MudstonesToolStripMenuItem1, Me.PhosphoritesToolStripMenuItem1, Me.PyroclasticsToolStripMenuItem2, Me.SubdivisionsToolStripMenuItem1, Me.VolcaniclasticsToolStripMenuItem})
-        Me.ConglomeratesToolStripMenuItem.Name = "ConglomeratesToolStripMenuItem"
-        Me.ConglomeratesToolStripMenuItem.Size = New System.Drawing.Size(276, 22)
-        Me.ConglomeratesToolStripMenuItem.Text = "&Rock Tables"
+        Me.RockTablesToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ConglomeratesToolStripMenuItem1, Me.DynamometamorphicToolStripMenuItem1, Me.LamprophyresToolStripMenuItem1, Me.LimestonesToolStripMenuItem3, Me.MeteoritesToolStripMenuItem1, Me.MudstonesToolStripMenuItem1, Me.PhosphoritesToolStripMenuItem1, Me.PyroclasticsToolStripMenuItem2, Me.SubdivisionsToolStripMenuItem1, Me.VolcaniclasticsToolStripMenuItem})
+        Me.RockTablesToolStripMenuItem.Name = "RockTablesToolStripMenuItem"
+        Me.RockTablesToolStripMenuItem.Size = New System.Drawing.Size(276, 22)
+        Me.RockTablesToolStripMenuItem.Text = "&Rock Tables"
         '
         'ConglomeratesToolStripMenuItem1
         '
@@ -989,16 +989,16 @@ Partial Class MDIForm1
         '
         'mnuPlot
         '
-        Me.mnuPlot.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ClassificationPlotToolStripMenuItem, Me.CrossSectionToolStripMenuItem})
+        Me.mnuPlot.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DrillHoleSampleMapToolStripMenuItem, Me.CrossSectionToolStripMenuItem})
         Me.mnuPlot.Name = "mnuPlot"
         Me.mnuPlot.Size = New System.Drawing.Size(40, 20)
         Me.mnuPlot.Text = "&Plot"
         '
-        'ClassificationPlotToolStripMenuItem
+        'DrillHoleSampleMapToolStripMenuItem
         '
-        Me.ClassificationPlotToolStripMenuItem.Name = "ClassificationPlotToolStripMenuItem"
-        Me.ClassificationPlotToolStripMenuItem.Size = New System.Drawing.Size(194, 22)
-        Me.ClassificationPlotToolStripMenuItem.Text = "Drill Hole/Sample Map"
+        Me.DrillHoleSampleMapToolStripMenuItem.Name = "DrillHoleSampleMapToolStripMenuItem"
+        Me.DrillHoleSampleMapToolStripMenuItem.Size = New System.Drawing.Size(194, 22)
+        Me.DrillHoleSampleMapToolStripMenuItem.Text = "Drill Hole/Sample Map"
         '
         'CrossSectionToolStripMenuItem
         '

@@ -45,7 +45,7 @@ Partial Class MDIForm1
     Friend WithEvents mnuOptions As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents mnuCore As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents mnuDatabses As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuDatabases As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuTables As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuPlot As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator

@@ -9,13 +9,13 @@ Partial Public Class MDIForm1
         Friend WithEvents PaleozoicToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents PrecambrianToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents DatabaseOptionsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents EconomicMinerasToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+        Friend WithEvents EconomicMineralsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents GeochemicalDatabaseToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents MineralsAllToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents MineralsRockFormingToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents RocksToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents XRDMineralsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents ClassificationPlotToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+        Friend WithEvents DrillHoleSampleMapToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         ''' <summary>
         ''' Separators are declared WithEvents like the menu items, but they only get handlers if a
         ''' Handles clause names them.

@@ -9,7 +9,7 @@ Partial Class MDIForm1
     Friend WithEvents FormatToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StatisticsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator20 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents InsertDiamindHeadingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InsertDrillholeHeadingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents InsertXYHeadingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator21 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents ColorsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -26,7 +26,7 @@ Partial Class MDIForm1
     Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
     Friend WithEvents mnuImport As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator10 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ConglomeratesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RockTablesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator24 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents GrainSizeIgneousAndMetamorphicToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents GrainSizeSedimentaryToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

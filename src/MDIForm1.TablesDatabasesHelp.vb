@@ -400,7 +400,7 @@ ErrHandler:
     Private Sub DatabaseOptionsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DatabaseOptionsToolStripMenuItem.Click
         dbases.Show()
     End Sub
-    Private Sub EconomicMinerasToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles EconomicMinerasToolStripMenuItem.Click
+    Private Sub EconomicMineralsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles EconomicMineralsToolStripMenuItem.Click
         ' If the path is empty or cannot be opened, the database options form is shown
         ' so the path can be set. The five handlers below follow the same pattern.
         On Error GoTo ErrHandler
@@ -504,10 +504,10 @@ ErrHandler:
     End Sub
     Private Sub mnuCore_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCore.Click
     End Sub
-    Private Sub ClassificationPlotToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ClassificationPlotToolStripMenuItem.Click
+    Private Sub DrillHoleSampleMapToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DrillHoleSampleMapToolStripMenuItem.Click
         XYOpt.Show()
     End Sub
-    Private Sub InsertDiamindHeadingsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles InsertDiamindHeadingsToolStripMenuItem.Click
+    Private Sub InsertDrillholeHeadingsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles InsertDrillholeHeadingsToolStripMenuItem.Click
         Dim j As Short
         Dim ActiveGrid As Grid
         If Not Main Is Nothing Then

@@ -182,7 +182,7 @@ Public Class EditingTests
         UI.Run(Sub()
                    Dim M = UI.Fresh()
                    Dim G = UI.ActiveGrid()
-                   M.InsertDiamindHeadingsToolStripMenuItem.PerformClick()
+                   M.InsertDrillholeHeadingsToolStripMenuItem.PerformClick()
                    Assert.Equal("ID #|Name|Symbol|Color|Easting|Northing|Data", Heading(G))
                    M.InsertXYHeadingsToolStripMenuItem.PerformClick()
                    Assert.Equal("ID #|Name|Symbol|Color|X|Y|Z", Heading(G))

@@ -14,7 +14,7 @@ Public Class MapTests
 
     ' Plot > Drill Hole/Sample Map, then XYOpt's OK.
     Private Function OpenMap(M As MDIForm1) As XYGraph1
-        M.ClassificationPlotToolStripMenuItem.PerformClick()
+        M.DrillHoleSampleMapToolStripMenuItem.PerformClick()
         UI.Pump()
         F.XYOpt.OKButton.PerformClick()
         UI.Pump(300)
