@@ -49,7 +49,7 @@ L0:
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Open File Error")
     End Sub
 
-    Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSaveAs.Click
+    Private Sub mnuSaveAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSaveAs.Click
         On Error GoTo L0
         Dim SaveFileDialog As New SaveFileDialog
         SaveFileDialog.Filter = "Flexcell Files (*.flx)|*.flx|CrossSectionMS File (*.plt)|*.plt|Tab Delimited File (*.txt)|*.txt|Comma Delimited File (*.csv)|*.csv|Excel File (*.xls)|*.xls|XML File (*.xml)|*.xml|Adobe PDF File (*.pdf)|*.pdf|HTML File (*.html)|*.html|All Files (*.*)|*.*"
@@ -65,7 +65,7 @@ L0:
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Save File Error")
     End Sub
 
-    Private Sub ExitToolsStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExitToolStripMenuItem.Click
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExitToolStripMenuItem.Click
         Me.Close()
     End Sub
 

@@ -163,7 +163,7 @@ err_1:
 
     End Sub
 
-    Private Sub ClearSpreadToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub QAPIgneousPlutonicToolStripMenuItem_Click(sender As Object, e As EventArgs)
         Dim Grid1 As FlexCell.Grid
         Dim x As Short
 

@@ -230,7 +230,7 @@ Partial Public Class MDIForm1
         End If
     End Sub
 
-    Private Sub FAPFIgneousPlutonicToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub FAPIgneousPlutonicToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         If Not (Main Is Nothing) Then
             Dim Grid1 As FlexCell.Grid = ActiveMdiChild.ActiveControl
             If (Grid1 IsNot Nothing) Then
@@ -426,7 +426,7 @@ Partial Public Class MDIForm1
         End If
     End Sub
 
-    Private Sub QtzGlayFeldQPSRocksToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub QtzClayFeldsSandstonesToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         If Not (Main Is Nothing) Then
             Dim Grid1 As FlexCell.Grid = ActiveMdiChild.ActiveControl
             If (Grid1 IsNot Nothing) Then
@@ -434,8 +434,8 @@ Partial Public Class MDIForm1
                 For i = 1 To 100
                     Grid1.Cell(CInt(1), CInt(i)).Text = ""
                 Next i
-                ' The stored type is "QtzClayFelds-Sandstones". The menu item name does not appear
-                ' in the stored value.
+                ' The stored type is "QtzClayFelds-Sandstones", with quartz, clay and feldspar in
+                ' columns 5 to 7.
                 FState(CInt(Val(ActiveMdiChild.Tag))).GraphType = "QtzClayFelds-Sandstones"
                 ToolStripStatusLabel1.Text = FState(CInt(Val(ActiveMdiChild.Tag))).GraphType
                 Grid1.Cell(CInt(1), CInt(1)).Text = "Sample #"
@@ -496,7 +496,7 @@ Partial Public Class MDIForm1
         End If
     End Sub
 
-    Private Sub WackestoneToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub WackesToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
         If Not (Main Is Nothing) Then
             Dim Grid1 As FlexCell.Grid = ActiveMdiChild.ActiveControl
             If (Grid1 IsNot Nothing) Then
