@@ -38,8 +38,8 @@ Partial Class MDIForm1
         Me.DeleteRowToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.InsertRowToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator7 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem17 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem18 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SearchToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SortToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator29 = New System.Windows.Forms.ToolStripSeparator()
         Me.SetNumberOfRowsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuCore = New System.Windows.Forms.ToolStripMenuItem()
@@ -77,12 +77,12 @@ Partial Class MDIForm1
         Me.FormatToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.StatisticsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator20 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem6 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.InsertCrossSectionHeadingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.InsertDrillholeHeadingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.InsertXYHeadingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator21 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DipCalculatorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TrueVerticalDepthCalculatorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator13 = New System.Windows.Forms.ToolStripSeparator()
         Me.ColorsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AssignColorsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -122,7 +122,7 @@ Partial Class MDIForm1
         Me.ToolStripSeparator25 = New System.Windows.Forms.ToolStripSeparator()
         Me.BirefringenceToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PeriodicTableToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem13 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ListOfElementsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RockColorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator26 = New System.Windows.Forms.ToolStripSeparator()
         Me.AgeSymbolsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -149,11 +149,11 @@ Partial Class MDIForm1
         Me.ToolStripSeparator28 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolStripMenuItem14 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem15 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem16 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HomePageToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UpdateToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator27 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem5 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem4 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DemoDrillHolePlotToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DemoCrossSectionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator15 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolStripMenuItem11 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
@@ -324,7 +324,7 @@ Partial Class MDIForm1
         '
         'mnuEdit
         '
-        Me.mnuEdit.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.UndoToolStripMenuItem, Me.ToolStripSeparator6, Me.CutToolStripMenuItem, Me.CopyToolStripMenuItem, Me.PasteToolStripMenuItem, Me.ToolStripSeparator11, Me.DeleteRowToolStripMenuItem, Me.InsertRowToolStripMenuItem, Me.ToolStripSeparator7, Me.ToolStripMenuItem17, Me.ToolStripMenuItem18, Me.ToolStripSeparator29, Me.SetNumberOfRowsToolStripMenuItem})
+        Me.mnuEdit.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.UndoToolStripMenuItem, Me.ToolStripSeparator6, Me.CutToolStripMenuItem, Me.CopyToolStripMenuItem, Me.PasteToolStripMenuItem, Me.ToolStripSeparator11, Me.DeleteRowToolStripMenuItem, Me.InsertRowToolStripMenuItem, Me.ToolStripSeparator7, Me.SearchToolStripMenuItem, Me.SortToolStripMenuItem, Me.ToolStripSeparator29, Me.SetNumberOfRowsToolStripMenuItem})
         Me.mnuEdit.Name = "mnuEdit"
         Me.mnuEdit.Size = New System.Drawing.Size(39, 20)
         Me.mnuEdit.Text = "&Edit"
@@ -395,17 +395,17 @@ Partial Class MDIForm1
         Me.ToolStripSeparator7.Name = "ToolStripSeparator7"
         Me.ToolStripSeparator7.Size = New System.Drawing.Size(188, 6)
         '
-        'ToolStripMenuItem17
+        'SearchToolStripMenuItem
         '
-        Me.ToolStripMenuItem17.Name = "ToolStripMenuItem17"
-        Me.ToolStripMenuItem17.Size = New System.Drawing.Size(191, 22)
-        Me.ToolStripMenuItem17.Text = "Search..."
+        Me.SearchToolStripMenuItem.Name = "SearchToolStripMenuItem"
+        Me.SearchToolStripMenuItem.Size = New System.Drawing.Size(191, 22)
+        Me.SearchToolStripMenuItem.Text = "Search..."
         '
-        'ToolStripMenuItem18
+        'SortToolStripMenuItem
         '
-        Me.ToolStripMenuItem18.Name = "ToolStripMenuItem18"
-        Me.ToolStripMenuItem18.Size = New System.Drawing.Size(191, 22)
-        Me.ToolStripMenuItem18.Text = "Sort..."
+        Me.SortToolStripMenuItem.Name = "SortToolStripMenuItem"
+        Me.SortToolStripMenuItem.Size = New System.Drawing.Size(191, 22)
+        Me.SortToolStripMenuItem.Text = "Sort..."
         '
         'ToolStripSeparator29
         '
@@ -553,7 +553,7 @@ Partial Class MDIForm1
         '
         'mnuOptions
         '
-        Me.mnuOptions.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripSeparator17, Me.DefineColumnsToolStripMenuItem, Me.ToolStripSeparator18, Me.GridToolStripMenuItem, Me.ToolStripSeparator19, Me.FormatToolStripMenuItem, Me.StatisticsToolStripMenuItem, Me.ToolStripSeparator20, Me.ToolStripMenuItem6, Me.InsertDrillholeHeadingsToolStripMenuItem, Me.InsertXYHeadingsToolStripMenuItem, Me.ToolStripSeparator21, Me.ToolStripMenuItem1, Me.ToolStripMenuItem2, Me.ToolStripSeparator13, Me.ColorsToolStripMenuItem, Me.SymbolsToolStripMenuItem, Me.ToolStripSeparator22, Me.RestoreAllSettingsToolStripMenuItem})
+        Me.mnuOptions.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripSeparator17, Me.DefineColumnsToolStripMenuItem, Me.ToolStripSeparator18, Me.GridToolStripMenuItem, Me.ToolStripSeparator19, Me.FormatToolStripMenuItem, Me.StatisticsToolStripMenuItem, Me.ToolStripSeparator20, Me.InsertCrossSectionHeadingsToolStripMenuItem, Me.InsertDrillholeHeadingsToolStripMenuItem, Me.InsertXYHeadingsToolStripMenuItem, Me.ToolStripSeparator21, Me.DipCalculatorToolStripMenuItem, Me.TrueVerticalDepthCalculatorToolStripMenuItem, Me.ToolStripSeparator13, Me.ColorsToolStripMenuItem, Me.SymbolsToolStripMenuItem, Me.ToolStripSeparator22, Me.RestoreAllSettingsToolStripMenuItem})
         Me.mnuOptions.Name = "mnuOptions"
         Me.mnuOptions.Size = New System.Drawing.Size(61, 20)
         Me.mnuOptions.Text = "&Options"
@@ -638,11 +638,11 @@ Partial Class MDIForm1
         Me.ToolStripSeparator20.Name = "ToolStripSeparator20"
         Me.ToolStripSeparator20.Size = New System.Drawing.Size(238, 6)
         '
-        'ToolStripMenuItem6
+        'InsertCrossSectionHeadingsToolStripMenuItem
         '
-        Me.ToolStripMenuItem6.Name = "ToolStripMenuItem6"
-        Me.ToolStripMenuItem6.Size = New System.Drawing.Size(241, 22)
-        Me.ToolStripMenuItem6.Text = "Insert Cross Section Headings"
+        Me.InsertCrossSectionHeadingsToolStripMenuItem.Name = "InsertCrossSectionHeadingsToolStripMenuItem"
+        Me.InsertCrossSectionHeadingsToolStripMenuItem.Size = New System.Drawing.Size(241, 22)
+        Me.InsertCrossSectionHeadingsToolStripMenuItem.Text = "Insert Cross Section Headings"
         '
         'InsertDrillholeHeadingsToolStripMenuItem
         '
@@ -661,17 +661,17 @@ Partial Class MDIForm1
         Me.ToolStripSeparator21.Name = "ToolStripSeparator21"
         Me.ToolStripSeparator21.Size = New System.Drawing.Size(238, 6)
         '
-        'ToolStripMenuItem1
+        'DipCalculatorToolStripMenuItem
         '
-        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
-        Me.ToolStripMenuItem1.Size = New System.Drawing.Size(241, 22)
-        Me.ToolStripMenuItem1.Text = "Dip Calculator..."
+        Me.DipCalculatorToolStripMenuItem.Name = "DipCalculatorToolStripMenuItem"
+        Me.DipCalculatorToolStripMenuItem.Size = New System.Drawing.Size(241, 22)
+        Me.DipCalculatorToolStripMenuItem.Text = "Dip Calculator..."
         '
-        'ToolStripMenuItem2
+        'TrueVerticalDepthCalculatorToolStripMenuItem
         '
-        Me.ToolStripMenuItem2.Name = "ToolStripMenuItem2"
-        Me.ToolStripMenuItem2.Size = New System.Drawing.Size(241, 22)
-        Me.ToolStripMenuItem2.Text = "True Vertical Depth Calculator..."
+        Me.TrueVerticalDepthCalculatorToolStripMenuItem.Name = "TrueVerticalDepthCalculatorToolStripMenuItem"
+        Me.TrueVerticalDepthCalculatorToolStripMenuItem.Size = New System.Drawing.Size(241, 22)
+        Me.TrueVerticalDepthCalculatorToolStripMenuItem.Text = "True Vertical Depth Calculator..."
         '
         'ToolStripSeparator13
         '
@@ -791,7 +791,7 @@ Partial Class MDIForm1
         '
         'mnuTables
         '
-        Me.mnuTables.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RockTablesToolStripMenuItem, Me.ToolStripSeparator24, Me.GrainSizeIgneousAndMetamorphicToolStripMenuItem, Me.GrainSizeSedimentaryToolStripMenuItem, Me.RoundnessToolStripMenuItem, Me.VolumeToolStripMenuItem, Me.ToolStripSeparator25, Me.BirefringenceToolStripMenuItem, Me.PeriodicTableToolStripMenuItem, Me.ToolStripMenuItem13, Me.RockColorToolStripMenuItem, Me.ToolStripSeparator26, Me.AgeSymbolsToolStripMenuItem, Me.MapSymbols1ToolStripMenuItem, Me.MapSymbols2ToolStripMenuItem, Me.PaleontologyMapSymbolsToolStripMenuItem, Me.SedimentarySymbolsToolStripMenuItem, Me.TimeScaleToolStripMenuItem})
+        Me.mnuTables.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RockTablesToolStripMenuItem, Me.ToolStripSeparator24, Me.GrainSizeIgneousAndMetamorphicToolStripMenuItem, Me.GrainSizeSedimentaryToolStripMenuItem, Me.RoundnessToolStripMenuItem, Me.VolumeToolStripMenuItem, Me.ToolStripSeparator25, Me.BirefringenceToolStripMenuItem, Me.PeriodicTableToolStripMenuItem, Me.ListOfElementsToolStripMenuItem, Me.RockColorToolStripMenuItem, Me.ToolStripSeparator26, Me.AgeSymbolsToolStripMenuItem, Me.MapSymbols1ToolStripMenuItem, Me.MapSymbols2ToolStripMenuItem, Me.PaleontologyMapSymbolsToolStripMenuItem, Me.SedimentarySymbolsToolStripMenuItem, Me.TimeScaleToolStripMenuItem})
         Me.mnuTables.Name = "mnuTables"
         Me.mnuTables.Size = New System.Drawing.Size(53, 20)
         Me.mnuTables.Text = "&Tables"
@@ -909,11 +909,11 @@ Partial Class MDIForm1
         Me.PeriodicTableToolStripMenuItem.Size = New System.Drawing.Size(276, 22)
         Me.PeriodicTableToolStripMenuItem.Text = "Periodic Table"
         '
-        'ToolStripMenuItem13
+        'ListOfElementsToolStripMenuItem
         '
-        Me.ToolStripMenuItem13.Name = "ToolStripMenuItem13"
-        Me.ToolStripMenuItem13.Size = New System.Drawing.Size(276, 22)
-        Me.ToolStripMenuItem13.Text = "List of Elements"
+        Me.ListOfElementsToolStripMenuItem.Name = "ListOfElementsToolStripMenuItem"
+        Me.ListOfElementsToolStripMenuItem.Size = New System.Drawing.Size(276, 22)
+        Me.ListOfElementsToolStripMenuItem.Text = "List of Elements"
         '
         'RockColorToolStripMenuItem
         '
@@ -1045,7 +1045,7 @@ Partial Class MDIForm1
         '
         'HelpMenu
         '
-        Me.HelpMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ContentsToolStripMenuItem, Me.ToolStripSeparator28, Me.ToolStripMenuItem14, Me.ToolStripSeparator8, Me.ToolStripMenuItem15, Me.ToolStripMenuItem16, Me.ToolStripSeparator27, Me.ToolStripMenuItem5, Me.ToolStripMenuItem4, Me.ToolStripSeparator15, Me.ToolStripMenuItem11, Me.ToolStripMenuItem3, Me.ToolStripSeparator14, Me.AboutToolStripMenuItem})
+        Me.HelpMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ContentsToolStripMenuItem, Me.ToolStripSeparator28, Me.ToolStripMenuItem14, Me.ToolStripSeparator8, Me.HomePageToolStripMenuItem, Me.UpdateToolStripMenuItem, Me.ToolStripSeparator27, Me.DemoDrillHolePlotToolStripMenuItem, Me.DemoCrossSectionToolStripMenuItem, Me.ToolStripSeparator15, Me.ToolStripMenuItem11, Me.ToolStripMenuItem3, Me.ToolStripSeparator14, Me.AboutToolStripMenuItem})
         Me.HelpMenu.Name = "HelpMenu"
         Me.HelpMenu.Size = New System.Drawing.Size(44, 20)
         Me.HelpMenu.Text = "&Help"
@@ -1073,34 +1073,34 @@ Partial Class MDIForm1
         Me.ToolStripSeparator8.Name = "ToolStripSeparator8"
         Me.ToolStripSeparator8.Size = New System.Drawing.Size(218, 6)
         '
-        'ToolStripMenuItem15
+        'HomePageToolStripMenuItem
         '
-        Me.ToolStripMenuItem15.Name = "ToolStripMenuItem15"
-        Me.ToolStripMenuItem15.Size = New System.Drawing.Size(221, 22)
-        Me.ToolStripMenuItem15.Text = "Internet Home Page..."
+        Me.HomePageToolStripMenuItem.Name = "HomePageToolStripMenuItem"
+        Me.HomePageToolStripMenuItem.Size = New System.Drawing.Size(221, 22)
+        Me.HomePageToolStripMenuItem.Text = "Internet Home Page..."
         '
-        'ToolStripMenuItem16
+        'UpdateToolStripMenuItem
         '
-        Me.ToolStripMenuItem16.Name = "ToolStripMenuItem16"
-        Me.ToolStripMenuItem16.Size = New System.Drawing.Size(221, 22)
-        Me.ToolStripMenuItem16.Text = "Update..."
+        Me.UpdateToolStripMenuItem.Name = "UpdateToolStripMenuItem"
+        Me.UpdateToolStripMenuItem.Size = New System.Drawing.Size(221, 22)
+        Me.UpdateToolStripMenuItem.Text = "Update..."
         '
         'ToolStripSeparator27
         '
         Me.ToolStripSeparator27.Name = "ToolStripSeparator27"
         Me.ToolStripSeparator27.Size = New System.Drawing.Size(218, 6)
         '
-        'ToolStripMenuItem5
+        'DemoDrillHolePlotToolStripMenuItem
         '
-        Me.ToolStripMenuItem5.Name = "ToolStripMenuItem5"
-        Me.ToolStripMenuItem5.Size = New System.Drawing.Size(221, 22)
-        Me.ToolStripMenuItem5.Text = "Demo Data (Drill Hole Plot)"
+        Me.DemoDrillHolePlotToolStripMenuItem.Name = "DemoDrillHolePlotToolStripMenuItem"
+        Me.DemoDrillHolePlotToolStripMenuItem.Size = New System.Drawing.Size(221, 22)
+        Me.DemoDrillHolePlotToolStripMenuItem.Text = "Demo Data (Drill Hole Plot)"
         '
-        'ToolStripMenuItem4
+        'DemoCrossSectionToolStripMenuItem
         '
-        Me.ToolStripMenuItem4.Name = "ToolStripMenuItem4"
-        Me.ToolStripMenuItem4.Size = New System.Drawing.Size(221, 22)
-        Me.ToolStripMenuItem4.Text = "Demo Data (Cross Section)"
+        Me.DemoCrossSectionToolStripMenuItem.Name = "DemoCrossSectionToolStripMenuItem"
+        Me.DemoCrossSectionToolStripMenuItem.Size = New System.Drawing.Size(221, 22)
+        Me.DemoCrossSectionToolStripMenuItem.Text = "Demo Data (Cross Section)"
         '
         'ToolStripSeparator15
         '

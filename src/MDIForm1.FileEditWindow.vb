@@ -2,7 +2,7 @@ Partial Class MDIForm1
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ListOfElementsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MoreWindowsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 

@@ -22,15 +22,15 @@ Partial Public Class MDIForm1
         ''' </summary>
         Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
         Friend WithEvents ToolStripMenuItem14 As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents ToolStripMenuItem15 As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents ToolStripMenuItem16 As System.Windows.Forms.ToolStripMenuItem
+        Friend WithEvents HomePageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+        Friend WithEvents UpdateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator
-        Friend WithEvents ToolStripMenuItem17 As System.Windows.Forms.ToolStripMenuItem
+        Friend WithEvents SearchToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents ToolStripSeparator29 As System.Windows.Forms.ToolStripSeparator
         Friend WithEvents ColumnHeadersToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents LettersToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents NumbersToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents ToolStripMenuItem18 As System.Windows.Forms.ToolStripMenuItem
+        Friend WithEvents SortToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents ToolStripSeparator17 As System.Windows.Forms.ToolStripSeparator
         Friend WithEvents AutoColorsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents ReportsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -53,15 +53,15 @@ Partial Public Class MDIForm1
         Friend WithEvents ToolStripMenuItem34 As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents ToolStripMenuItem35 As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents CrossSectionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+        Friend WithEvents DipCalculatorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
-        Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+        Friend WithEvents TrueVerticalDepthCalculatorToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents ToolStripSeparator14 As System.Windows.Forms.ToolStripSeparator
-        Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripMenuItem
+        Friend WithEvents DemoCrossSectionToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents ToolStripSeparator15 As System.Windows.Forms.ToolStripSeparator
-        Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
-        Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
+        Friend WithEvents DemoDrillHolePlotToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+        Friend WithEvents InsertCrossSectionHeadingsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
 #End Region
 

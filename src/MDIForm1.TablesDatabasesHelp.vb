@@ -34,7 +34,7 @@ Partial Public Class MDIForm1
         ' AutoSize makes the picture box take the image's own pixel size.
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
-    Private Sub ToolStripMenuItem13_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem13.Click
+    Private Sub ListOfElementsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ListOfElementsToolStripMenuItem.Click
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath + "\diagrams\Elements.jpg"
@@ -372,7 +372,7 @@ ErrHandler:
 ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
-    Private Sub ToolStripMenuItem15_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem15.Click
+    Private Sub HomePageToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles HomePageToolStripMenuItem.Click
         On Error GoTo ErrHandler
         Dim process1 As New System.Diagnostics.Process
         process1.StartInfo.UseShellExecute = True
@@ -388,13 +388,13 @@ ErrHandler:
     Private Sub AboutToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AboutToolStripMenuItem.Click
         AboutBox1.Show()
     End Sub
-    Private Sub ToolStripMenuItem18_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem18.Click
+    Private Sub SortToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SortToolStripMenuItem.Click
         Sort1.Show()
     End Sub
-    Private Sub ToolStripMenuItem17_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem17.Click
+    Private Sub SearchToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SearchToolStripMenuItem.Click
         SearchFor.Show()
     End Sub
-    Private Sub ToolStripMenuItem16_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem16.Click
+    Private Sub UpdateToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles UpdateToolStripMenuItem.Click
         Webconn.Show()
     End Sub
     Private Sub DatabaseOptionsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DatabaseOptionsToolStripMenuItem.Click
@@ -531,7 +531,7 @@ ErrHandler:
             End If
         End If
     End Sub
-    Private Sub ToolStripMenuItem6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem6.Click
+    Private Sub InsertCrossSectionHeadingsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles InsertCrossSectionHeadingsToolStripMenuItem.Click
         Dim j As Short
         Dim ActiveGrid As Grid
         If Not Main Is Nothing Then
@@ -562,10 +562,10 @@ ErrHandler:
         PlotFile1 = True
         SectOpt1.Show()
     End Sub
-    Private Sub ToolStripMenuItem1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem1.Click
+    Private Sub DipCalculatorToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DipCalculatorToolStripMenuItem.Click
         AppDipCalc1.Show()
     End Sub
-    Private Sub ToolStripMenuItem2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem2.Click
+    Private Sub TrueVerticalDepthCalculatorToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TrueVerticalDepthCalculatorToolStripMenuItem.Click
         TrueDepth1.Show()
     End Sub
     Private Sub MDIForm1_MenuStart(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.MenuStart
@@ -576,10 +576,10 @@ ErrHandler:
     Private Sub ToolStripMenuItem11_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem11.Click
         DeactivateLicense()
     End Sub
-    Private Sub ToolStripMenuItem4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem4.Click
+    Private Sub DemoCrossSectionToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DemoCrossSectionToolStripMenuItem.Click
         OpenDemo("drillhole2.plt")
     End Sub
-    Private Sub ToolStripMenuItem5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem5.Click
+    Private Sub DemoDrillHolePlotToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DemoDrillHolePlotToolStripMenuItem.Click
         OpenDemo("drillhole1.plt")
     End Sub
     ' Help > Demo Data: opens the demo file FileName of the data folder, the cross-section or the drill-hole plot one.

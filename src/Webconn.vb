@@ -12,6 +12,6 @@ Public Class Webconn
     End Sub
 
     Private Sub cmdWeb_Click(sender As Object, e As EventArgs) Handles cmdWeb.Click
-        MDIForm1.ToolStripMenuItem15.PerformClick()
+        MDIForm1.HomePageToolStripMenuItem.PerformClick()
     End Sub
 End Class

@@ -83,14 +83,14 @@ Public Class EditingTests
                    M.CloseAllToolStripMenuItem.PerformClick()
                    ' None of them fails for want of a spreadsheet.
                    For Each Item In {M.CutToolStripMenuItem, M.CopyToolStripMenuItem, M.PasteToolStripMenuItem, M.DeleteRowToolStripMenuItem,
-                                     M.InsertRowToolStripMenuItem, M.SetNumberOfRowsToolStripMenuItem, M.ToolStripMenuItem6, M.mnuPrintPreview}
+                                     M.InsertRowToolStripMenuItem, M.SetNumberOfRowsToolStripMenuItem, M.InsertCrossSectionHeadingsToolStripMenuItem, M.mnuPrintPreview}
                        Item.PerformClick()
                    Next
-                   M.ToolStripMenuItem17.PerformClick()
+                   M.SearchToolStripMenuItem.PerformClick()
                    F.SearchFor.Text1.Text = "a"
                    F.SearchFor.cmdFind.PerformClick()
                    F.SearchFor.Close()
-                   M.ToolStripMenuItem18.PerformClick()
+                   M.SortToolStripMenuItem.PerformClick()
                    F.Sort1.cmdOK.PerformClick()
                    ' Nor does any of them open a window.
                    Assert.Empty(M.MdiChildren)
@@ -104,7 +104,7 @@ Public Class EditingTests
                    Dim G = UI.ActiveGrid()
                    G.Cell(2, 2).Text = "Granite"
                    G.Cell(4, 3).Text = "granite dyke"
-                   M.ToolStripMenuItem17.PerformClick()
+                   M.SearchToolStripMenuItem.PerformClick()
                    Dim S = F.SearchFor
                    S.Text1.Text = "granite"
                    S.cmdFind.PerformClick()
@@ -133,19 +133,19 @@ Public Class EditingTests
                    Dim M = UI.Fresh()
                    Dim G = UI.Fill("ID,Value", "A,10", "B,9", ",", "C,x", "D,100", "E,")
                    G.Cell(7, 3).Text = "e"
-                   M.ToolStripMenuItem18.PerformClick()
+                   M.SortToolStripMenuItem.PerformClick()
                    Assert.Equal("Column 2   Value", F.Sort1.Combo1.Items(1))
                    F.Sort1.Combo1.SelectedIndex = 1
                    F.Sort1.cmdOK.PerformClick()
                    Assert.Equal("ID,B,A,D,C,E,", Column(G, 1, 1, 7))
-                   M.ToolStripMenuItem18.PerformClick()
+                   M.SortToolStripMenuItem.PerformClick()
                    F.Sort1.Combo1.SelectedIndex = 1
                    F.Sort1.Option2.Checked = True
                    F.Sort1.cmdOK.PerformClick()
                    Assert.Equal("ID,C,D,A,B,E,", Column(G, 1, 1, 7))
                    Assert.Equal("e", G.Cell(6, 3).Text)
                    G = Module1.NewSheet("Plot-Empty")
-                   M.ToolStripMenuItem18.PerformClick()
+                   M.SortToolStripMenuItem.PerformClick()
                    F.Sort1.cmdOK.PerformClick()
                    Assert.Equal(",,", Column(G, 1, 1, 3))
                End Sub)
@@ -188,7 +188,7 @@ Public Class EditingTests
                    Assert.Equal("ID #|Name|Symbol|Color|X|Y|Z", Heading(G))
                    Assert.Equal("XY Plot", M.ToolStripStatusLabel1.Text)
                    Module2.DataCol = 15
-                   M.ToolStripMenuItem6.PerformClick()
+                   M.InsertCrossSectionHeadingsToolStripMenuItem.PerformClick()
                    Assert.Equal("Sample #|Name|Symbol|Color|X|Y|Top|Bottom|Length|Datum|Bearing|Inclination|||Data", Heading(G))
                    Assert.Equal("Cross Section", Module1.FState(Val(M.ActiveMdiChild.Tag)).GraphType)
                End Sub)

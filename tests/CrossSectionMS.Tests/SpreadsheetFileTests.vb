@@ -149,7 +149,7 @@ Public Class SpreadsheetFileTests
     Public Sub DemoDataOpensTheDrillHoleFiles()
         UI.Run(Sub()
                    Dim M = UI.Fresh()
-                   For Each D In {(M.ToolStripMenuItem4, "drillhole2.plt"), (M.ToolStripMenuItem5, "drillhole1.plt")}
+                   For Each D In {(M.DemoCrossSectionToolStripMenuItem, "drillhole2.plt"), (M.DemoDrillHolePlotToolStripMenuItem, "drillhole1.plt")}
                        D.Item1.PerformClick()
                        Dim G = UI.ActiveGrid()
                        Assert.EndsWith(D.Item2, M.ActiveMdiChild.Text)

@@ -36,7 +36,7 @@ Public Class TablesHelpTests
                    M.PaleozoicToolStripMenuItem.PerformClick()
                    Dim P = F.ShowPicture1
                    Assert.True(P.Visible)
-                   M.ToolStripMenuItem13.PerformClick()
+                   M.ListOfElementsToolStripMenuItem.PerformClick()
                    Assert.EndsWith("diagrams" & IO.Path.DirectorySeparatorChar & "Elements.jpg", GraphicsFile1)
                    Assert.NotNull(P.PictureBox1.Image)
                    P.Close()
@@ -65,7 +65,7 @@ Public Class TablesHelpTests
     <Fact>
     Public Sub DipCalculatorGivesTheApparentDip()
         UI.Run(Sub()
-                   UI.Fresh().ToolStripMenuItem1.PerformClick()
+                   UI.Fresh().DipCalculatorToolStripMenuItem.PerformClick()
                    Dim C = F.AppDipCalc1
                    C.Text1.Text = "45"
                    C.Text2.Text = "30"
@@ -78,7 +78,7 @@ Public Class TablesHelpTests
     <Fact>
     Public Sub DepthCalculatorGivesDepthAndElevation()
         UI.Run(Sub()
-                   UI.Fresh().ToolStripMenuItem2.PerformClick()
+                   UI.Fresh().TrueVerticalDepthCalculatorToolStripMenuItem.PerformClick()
                    Dim C = F.TrueDepth1
                    C.Text1.Text = "100"
                    C.Text2.Text = "-60"
@@ -97,7 +97,7 @@ Public Class TablesHelpTests
                    Dim Before = StandIns()
                    M.ToolStripMenuItem14.PerformClick()
                    Assert.True(StandInStarted(Before))
-                   M.ToolStripMenuItem16.PerformClick()
+                   M.UpdateToolStripMenuItem.PerformClick()
                    Assert.Equal("Installed version: 1.0.0.0", F.Webconn.Label1.Text)
                    F.Webconn.Close()
                End Sub)

@@ -168,7 +168,7 @@ Public Module UI
     ' A new start with Rows in its sheet (or, with none, Help > Demo Data's holes), then PlotSection; the section window.
     Public Function Section(East As Boolean, Checks() As Boolean, ParamArray Rows() As String) As Section1
         Dim M = Fresh()
-        If Rows.Length = 0 Then M.ToolStripMenuItem4.PerformClick()
+        If Rows.Length = 0 Then M.DemoCrossSectionToolStripMenuItem.PerformClick()
         Fill(Rows)
         Return PlotSection(M, East, False, Checks)
     End Function
