@@ -147,7 +147,7 @@ Partial Class MDIForm1
         Me.HelpMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ContentsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator28 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem14 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RockClassificationWizardToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
         Me.HomePageToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UpdateToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -1045,7 +1045,7 @@ Partial Class MDIForm1
         '
         'HelpMenu
         '
-        Me.HelpMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ContentsToolStripMenuItem, Me.ToolStripSeparator28, Me.ToolStripMenuItem14, Me.ToolStripSeparator8, Me.HomePageToolStripMenuItem, Me.UpdateToolStripMenuItem, Me.ToolStripSeparator27, Me.DemoDrillHolePlotToolStripMenuItem, Me.DemoCrossSectionToolStripMenuItem, Me.ToolStripSeparator15, Me.ToolStripMenuItem11, Me.ToolStripMenuItem3, Me.ToolStripSeparator14, Me.AboutToolStripMenuItem})
+        Me.HelpMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ContentsToolStripMenuItem, Me.ToolStripSeparator28, Me.RockClassificationWizardToolStripMenuItem, Me.ToolStripSeparator8, Me.HomePageToolStripMenuItem, Me.UpdateToolStripMenuItem, Me.ToolStripSeparator27, Me.DemoDrillHolePlotToolStripMenuItem, Me.DemoCrossSectionToolStripMenuItem, Me.ToolStripSeparator15, Me.ToolStripMenuItem11, Me.ToolStripMenuItem3, Me.ToolStripSeparator14, Me.AboutToolStripMenuItem})
         Me.HelpMenu.Name = "HelpMenu"
         Me.HelpMenu.Size = New System.Drawing.Size(44, 20)
         Me.HelpMenu.Text = "&Help"
@@ -1062,11 +1062,11 @@ Partial Class MDIForm1
         Me.ToolStripSeparator28.Name = "ToolStripSeparator28"
         Me.ToolStripSeparator28.Size = New System.Drawing.Size(218, 6)
         '
-        'ToolStripMenuItem14
+        'RockClassificationWizardToolStripMenuItem
         '
-        Me.ToolStripMenuItem14.Name = "ToolStripMenuItem14"
-        Me.ToolStripMenuItem14.Size = New System.Drawing.Size(221, 22)
-        Me.ToolStripMenuItem14.Text = "Rock Classification Wizard..."
+        Me.RockClassificationWizardToolStripMenuItem.Name = "RockClassificationWizardToolStripMenuItem"
+        Me.RockClassificationWizardToolStripMenuItem.Size = New System.Drawing.Size(221, 22)
+        Me.RockClassificationWizardToolStripMenuItem.Text = "Rock Classification Wizard..."
         '
         'ToolStripSeparator8
         '

@@ -21,7 +21,7 @@ Partial Public Class MDIForm1
         ''' Handles clause names them.
         ''' </summary>
         Friend WithEvents ToolStripSeparator28 As System.Windows.Forms.ToolStripSeparator
-        Friend WithEvents ToolStripMenuItem14 As System.Windows.Forms.ToolStripMenuItem
+        Friend WithEvents RockClassificationWizardToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents HomePageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents UpdateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
         Friend WithEvents ToolStripSeparator27 As System.Windows.Forms.ToolStripSeparator

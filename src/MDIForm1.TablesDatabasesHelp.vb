@@ -362,7 +362,7 @@ ErrHandler:
 ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
-    Private Sub ToolStripMenuItem14_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem14.Click
+    Private Sub RockClassificationWizardToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles RockClassificationWizardToolStripMenuItem.Click
         On Error GoTo ErrHandler
         Dim ShellExecute As Integer
         ' With Wait set to False, Shell returns as soon as the wizard starts and does not wait for

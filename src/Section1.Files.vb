@@ -181,7 +181,7 @@ L0:
     End Sub
 
     Private Sub RockClassificationWizardToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles RockClassificationWizardToolStripMenuItem.Click
-        MDIForm1.ToolStripMenuItem14.PerformClick()
+        MDIForm1.RockClassificationWizardToolStripMenuItem.PerformClick()
     End Sub
 
     Private Sub AboutContourMSToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AboutContourMSToolStripMenuItem.Click

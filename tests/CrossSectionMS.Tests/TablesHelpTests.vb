@@ -95,7 +95,7 @@ Public Class TablesHelpTests
         UI.Run(Sub()
                    Dim M = UI.Fresh()
                    Dim Before = StandIns()
-                   M.ToolStripMenuItem14.PerformClick()
+                   M.RockClassificationWizardToolStripMenuItem.PerformClick()
                    Assert.True(StandInStarted(Before))
                    M.UpdateToolStripMenuItem.PerformClick()
                    Assert.Equal("Installed version: 1.0.0.0", F.Webconn.Label1.Text)
