@@ -14,7 +14,7 @@ Partial Class MDIForm1
         ' OpenTextFile receives the Delimiter1, Skip1 and Filter1 fields just set above, and they
         ' stay in Module1 afterwards for later imports. Templates are tab-delimited and no leading
         ' lines are skipped.
-        Module1.OpenTextFile(Module1.AppPath & "\templates\1171Ig.wrr", Module1.Delimiter1, Module1.Skip1, CShort(Module1.Filter1))
+        Module1.OpenTextFile(Module1.AppPath & "\templates\1171Ig.wrr", Module1.Delimiter1, Module1.Skip1, Module1.Filter1)
         If Module1.Main IsNot Nothing Then
             ' Precondition: an MDI child must be active and its focused control must be a
             ' FlexCell.Grid. CType throws for any other control, so the Nothing test below only
@@ -92,7 +92,7 @@ Partial Class MDIForm1
         Module1.Filter1 = 2
         Module1.Delimiter1 = vbTab
         Module1.Skip1 = 0
-        Module1.OpenTextFile(Module1.AppPath & "\templates\1175pyro.wrr", Module1.Delimiter1, Module1.Skip1, CShort(Module1.Filter1))
+        Module1.OpenTextFile(Module1.AppPath & "\templates\1175pyro.wrr", Module1.Delimiter1, Module1.Skip1, Module1.Filter1)
         If Module1.Main IsNot Nothing Then
             Dim grid As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If grid IsNot Nothing Then
@@ -151,7 +151,7 @@ Partial Class MDIForm1
         Module1.Filter1 = 2
         Module1.Delimiter1 = vbTab
         Module1.Skip1 = 0
-        Module1.OpenTextFile(Module1.AppPath & "\templates\1172met.wrr", Module1.Delimiter1, Module1.Skip1, CShort(Module1.Filter1))
+        Module1.OpenTextFile(Module1.AppPath & "\templates\1172met.wrr", Module1.Delimiter1, Module1.Skip1, Module1.Filter1)
         If Module1.Main IsNot Nothing Then
             Dim grid As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If grid IsNot Nothing Then
@@ -208,7 +208,7 @@ Partial Class MDIForm1
         Module1.Filter1 = 2
         Module1.Delimiter1 = vbTab
         Module1.Skip1 = 0
-        Module1.OpenTextFile(Module1.AppPath & "\templates\1173sed.wrr", Module1.Delimiter1, Module1.Skip1, CShort(Module1.Filter1))
+        Module1.OpenTextFile(Module1.AppPath & "\templates\1173sed.wrr", Module1.Delimiter1, Module1.Skip1, Module1.Filter1)
         If Module1.Main IsNot Nothing Then
             Dim grid As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If grid IsNot Nothing Then
@@ -275,7 +275,7 @@ Partial Class MDIForm1
         Module1.Filter1 = 2
         Module1.Delimiter1 = vbTab
         Module1.Skip1 = 0
-        Module1.OpenTextFile(Module1.AppPath & "\templates\1174lime.wrr", Module1.Delimiter1, Module1.Skip1, CShort(Module1.Filter1))
+        Module1.OpenTextFile(Module1.AppPath & "\templates\1174lime.wrr", Module1.Delimiter1, Module1.Skip1, Module1.Filter1)
         If Module1.Main IsNot Nothing Then
             Dim grid As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If grid IsNot Nothing Then
@@ -340,7 +340,7 @@ Partial Class MDIForm1
         Module1.Filter1 = 2
         Module1.Delimiter1 = vbTab
         Module1.Skip1 = 0
-        Module1.OpenTextFile(Module1.AppPath & "\templates\1176ore.wrr", Module1.Delimiter1, Module1.Skip1, CShort(Module1.Filter1))
+        Module1.OpenTextFile(Module1.AppPath & "\templates\1176ore.wrr", Module1.Delimiter1, Module1.Skip1, Module1.Filter1)
         If Module1.Main IsNot Nothing Then
             Dim grid As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If grid IsNot Nothing Then
