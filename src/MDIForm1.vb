@@ -19,7 +19,7 @@ Partial Public Class MDIForm1
     Sub Init1()
         ' Any runtime error jumps to the label and returns silently, leaving the remaining
         ' defaults unset and the cursor unchanged.
-        On Error GoTo err_Renamed
+        On Error GoTo ErrHandler
         SmallFonts = "MS Sans Serif"
         SampleCol = 1
         NameCol = 2
@@ -118,6 +118,6 @@ Partial Public Class MDIForm1
         ' This is reached only when no error occurred.
         Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
         Exit Sub
-err_Renamed:
+ErrHandler:
     End Sub
 End Class
