@@ -132,10 +132,10 @@ L0:
         On Error GoTo L0
         Dim Msg As String = "Close Down Now?"
         Dim Title As String = "Exit Now?"
-        Dim Response As String = MessageBox.Show(Msg, Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        ' 6 is the value of DialogResult.Yes. Any other answer cancels the close and returns
+        Dim Response As DialogResult = MessageBox.Show(Msg, Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+        ' Any answer other than Yes cancels the close and returns
         ' before any setting is written, so settings are saved only on a confirmed exit.
-        If Response = 6 Then
+        If Response = DialogResult.Yes Then
             e.Cancel = False
         Else
             e.Cancel = True

@@ -207,9 +207,7 @@ err_1:
 
         Grid1 = ActiveMdiChild.ActiveControl
 
-        ' The value 1 is paired with moving down. The value 0 in MoveRight is paired with moving
-        ' right.
-        If Not Grid1 Is Nothing Then Grid1.EnterKeyMoveTo = 1
+        If Not Grid1 Is Nothing Then Grid1.EnterKeyMoveTo = FlexCell.EnterKeyMoveToEnum.NextRow
 
     End Sub
 
@@ -224,7 +222,7 @@ err_1:
 
         Grid1 = ActiveMdiChild.ActiveControl
 
-        If Not Grid1 Is Nothing Then Grid1.EnterKeyMoveTo = 0
+        If Not Grid1 Is Nothing Then Grid1.EnterKeyMoveTo = FlexCell.EnterKeyMoveToEnum.NextCol
 
     End Sub
 
@@ -248,7 +246,7 @@ done_undo:
         Exit Sub
 
 err_undo:
-        MsgBox("UnDo Error", 48, "Undo Error")
+        MsgBox("UnDo Error", MsgBoxStyle.Exclamation, "Undo Error")
 
     End Sub
 

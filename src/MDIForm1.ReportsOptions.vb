@@ -512,18 +512,16 @@ Partial Class MDIForm1
         Module1.AxesTitle(2) = "Z"
         Module1.Prec1 = 3
         Module1.MRight = False
-        ' -1 is the integer form of True in Visual Basic. DTables, Fieldlines1, Tickmarks1 and
-        ' DisplayLabels1 take it, while NamedFile and NewFile are reset to 0.
-        Module1.DTables = -1
+        Module1.DTables = True
         ' QBColor(0) is black, the same value as RGB(0, 0, 0).
         Module1.DefaultColor = QBColor(0)
         Module1.FontColor1 = QBColor(0)
         Module1.View = False
-        Module1.Fieldlines1 = -1
+        Module1.Fieldlines1 = True
         Module1.NamedFile = 0
         Module1.NewFile = 0
-        Module1.Tickmarks1 = -1
-        Module1.DisplayLabels1 = -1
+        Module1.Tickmarks1 = True
+        Module1.DisplayLabels1 = True
         Module1.GraphSize1 = "Medium"
         Module1.AxesFont1 = "Microsoft Sans Serif"
         Module1.AxesFontSize1 = 6.0F

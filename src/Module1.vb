@@ -85,7 +85,7 @@ Partial Module Module1
         F.Tag = i
         F.Text = Caption
         F.MdiParent = MDIForm1
-        F.Grid1.EnterKeyMoveTo = IIf(MRight, 0, 1)
+        F.Grid1.EnterKeyMoveTo = IIf(MRight, FlexCell.EnterKeyMoveToEnum.NextCol, FlexCell.EnterKeyMoveToEnum.NextRow)
         F.Grid1.DefaultFont = New Font(SpreadFont1, SpreadFontSize, CType(-SpreadFontBold * FontStyle.Bold - SpreadFontItalic * FontStyle.Italic, FontStyle))
         Main = F
         F.Show()
