@@ -364,10 +364,9 @@ ErrHandler:
     End Sub
     Private Sub RockClassificationWizardToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles RockClassificationWizardToolStripMenuItem.Click
         On Error GoTo ErrHandler
-        Dim ShellExecute As Integer
         ' With Wait set to False, Shell returns as soon as the wizard starts and does not wait for
         ' it to exit.
-        ShellExecute = Shell(AppPath + "/windows/wrwizard.exe", vbNormalFocus, False, -1)
+        Shell(AppPath + "/windows/wrwizard.exe", vbNormalFocus, False, -1)
         Exit Sub
 ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -487,15 +486,12 @@ ErrHandler:
     Private Sub ToolStripMenuItem33_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem33.Click
     End Sub
     Private Sub AutoColorsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AutoColorsToolStripMenuItem.Click
-        Dim value1 As Boolean
-        value1 = True
-        ' The menu tick and AutoColor are flipped together so they always agree; value1 is simply
-        ' True.
+        ' The menu tick and AutoColor are flipped together so they always agree.
         Select Case AutoColorsToolStripMenuItem.Checked
             Case False
                 AutoColorsToolStripMenuItem.Checked = True
                 AutoColor = True
-            Case value1
+            Case True
                 AutoColorsToolStripMenuItem.Checked = False
                 AutoColor = False
         End Select
