@@ -277,24 +277,24 @@ err_undo:
         If Main Is Nothing Then Exit Sub
 
         Dim Grid1 As FlexCell.Grid
-        Dim XX As String
-        Dim ZZ As Integer
+        Dim Answer As String
+        Dim NewRows As Integer
 
         Grid1 = ActiveMdiChild.ActiveControl
 
         If Not Grid1 Is Nothing Then
             ' The prompt is pre-filled with the current row count. Cancel returns an empty string.
-            XX = InputBox("Warning! This operation may affect your data. Please input the number of rows, ranging from 1 to 10,000,000:", , Grid1.Rows)
-            If XX = "" Then Exit Sub
+            Answer = InputBox("Warning! This operation may affect your data. Please input the number of rows, ranging from 1 to 10,000,000:", , Grid1.Rows)
+            If Answer = "" Then Exit Sub
 
             ' Text that is not numeric gives 0, which the range check rejects.
-            ZZ = Val(XX)
-            If ZZ = Grid1.Rows Or ZZ < 1 Or ZZ > 10000000 Then
+            NewRows = Val(Answer)
+            If NewRows = Grid1.Rows Or NewRows < 1 Or NewRows > 10000000 Then
                 Exit Sub
             Else
                 ' Rows is set one above the entered count. For example, entering 50 gives Rows =
                 ' 51.
-                Grid1.Rows = ZZ + 1
+                Grid1.Rows = NewRows + 1
             End If
         End If
 
@@ -305,15 +305,15 @@ err_undo:
         If Main Is Nothing Then Exit Sub
 
         Dim Grid1 As FlexCell.Grid
-        Dim XX As String
-        Dim ZZ As Short
+        Dim Answer As String
+        Dim SortCol As Short
 
         Grid1 = ActiveMdiChild.ActiveControl
 
         If Not Grid1 Is Nothing Then
-            XX = InputBox("Please input the column to sort, ranging from 1 to 100:", , "1")
-            ZZ = CShort(XX)
-            ZZ = ZZ + 1
+            Answer = InputBox("Please input the column to sort, ranging from 1 to 100:", , "1")
+            SortCol = CShort(Answer)
+            SortCol = SortCol + 1
 
         End If
     End Sub
