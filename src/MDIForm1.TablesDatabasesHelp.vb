@@ -14,10 +14,6 @@ Imports System.Drawing
 Partial Public Class MDIForm1
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-
-#End Region
     ''' <summary>
     ''' Each chart handler shows the viewer first, then gives it a new Bitmap read from
     ''' AppPath\diagrams. If the file is missing, the Bitmap constructor throws and the exception
