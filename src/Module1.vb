@@ -65,7 +65,7 @@ Partial Module Module1
     Public XplotSize, YplotSize As Single
     Public AutosizeMap1, LinePlot, bUncert, bu As Boolean
     Public XtextArr(), YtextArr(), XTextArr4(), YtextArr4(), Xarray3(), YArray3() As Single
-    Public mycoloor() As System.Drawing.Color
+    Public LinePointColor() As System.Drawing.Color
 
     ' Opens a new empty spreadsheet window named UNNAMED 1, 2, 3...
     Public Sub GenNew()

@@ -542,7 +542,7 @@ ErrorHandler:
 		Points1.YValues.Order = ValueListOrder.None
 		For Count = 1 To UndoNumTotal	' Get  the array count for that line - don't want the flag 33,33
 			ConvertSymbol(Count)
-			Points1.Add(Xarray3(Count), YArray3(Count), "", mycoloor(Count))	' Plot the line
+			Points1.Add(Xarray3(Count), YArray3(Count), "", LinePointColor(Count))	' Plot the line
 		Next Count
 		Count = Points1.Count
 		' With no points, a transparent point at 33,33 keeps the series non-empty.
