@@ -24,10 +24,10 @@ Partial Class MDIForm1
         Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
         Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator9 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem7 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem8 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem9 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem10 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RecentFile1ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RecentFile2ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RecentFile3ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RecentFile4ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuEdit = New System.Windows.Forms.ToolStripMenuItem()
         Me.UndoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator6 = New System.Windows.Forms.ToolStripSeparator()
@@ -196,7 +196,7 @@ Partial Class MDIForm1
         '
         'mnuFile
         '
-        Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewToolStripMenuItem, Me.OpenToolStripMenuItem, Me.ToolStripSeparator3, Me.mnuImport, Me.ToolStripSeparator10, Me.mnuSave, Me.mnuSaveAs, Me.ToolStripSeparator4, Me.PrintSetupToolStripMenuItem, Me.mnuPrintPreview, Me.PrintToolStripMenuItem, Me.ToolStripSeparator5, Me.ExitToolStripMenuItem, Me.ToolStripSeparator9, Me.ToolStripMenuItem7, Me.ToolStripMenuItem8, Me.ToolStripMenuItem9, Me.ToolStripMenuItem10})
+        Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewToolStripMenuItem, Me.OpenToolStripMenuItem, Me.ToolStripSeparator3, Me.mnuImport, Me.ToolStripSeparator10, Me.mnuSave, Me.mnuSaveAs, Me.ToolStripSeparator4, Me.PrintSetupToolStripMenuItem, Me.mnuPrintPreview, Me.PrintToolStripMenuItem, Me.ToolStripSeparator5, Me.ExitToolStripMenuItem, Me.ToolStripSeparator9, Me.RecentFile1ToolStripMenuItem, Me.RecentFile2ToolStripMenuItem, Me.RecentFile3ToolStripMenuItem, Me.RecentFile4ToolStripMenuItem})
         Me.mnuFile.ImageTransparentColor = System.Drawing.SystemColors.ActiveBorder
         Me.mnuFile.Name = "mnuFile"
         Me.mnuFile.Size = New System.Drawing.Size(37, 20)
@@ -298,29 +298,29 @@ Partial Class MDIForm1
         Me.ToolStripSeparator9.Name = "ToolStripSeparator9"
         Me.ToolStripSeparator9.Size = New System.Drawing.Size(162, 6)
         '
-        'ToolStripMenuItem7
+        'RecentFile1ToolStripMenuItem
         '
-        Me.ToolStripMenuItem7.Name = "ToolStripMenuItem7"
-        Me.ToolStripMenuItem7.Size = New System.Drawing.Size(165, 22)
-        Me.ToolStripMenuItem7.Text = " "
+        Me.RecentFile1ToolStripMenuItem.Name = "RecentFile1ToolStripMenuItem"
+        Me.RecentFile1ToolStripMenuItem.Size = New System.Drawing.Size(165, 22)
+        Me.RecentFile1ToolStripMenuItem.Text = " "
         '
-        'ToolStripMenuItem8
+        'RecentFile2ToolStripMenuItem
         '
-        Me.ToolStripMenuItem8.Name = "ToolStripMenuItem8"
-        Me.ToolStripMenuItem8.Size = New System.Drawing.Size(165, 22)
-        Me.ToolStripMenuItem8.Text = " "
+        Me.RecentFile2ToolStripMenuItem.Name = "RecentFile2ToolStripMenuItem"
+        Me.RecentFile2ToolStripMenuItem.Size = New System.Drawing.Size(165, 22)
+        Me.RecentFile2ToolStripMenuItem.Text = " "
         '
-        'ToolStripMenuItem9
+        'RecentFile3ToolStripMenuItem
         '
-        Me.ToolStripMenuItem9.Name = "ToolStripMenuItem9"
-        Me.ToolStripMenuItem9.Size = New System.Drawing.Size(165, 22)
-        Me.ToolStripMenuItem9.Text = " "
+        Me.RecentFile3ToolStripMenuItem.Name = "RecentFile3ToolStripMenuItem"
+        Me.RecentFile3ToolStripMenuItem.Size = New System.Drawing.Size(165, 22)
+        Me.RecentFile3ToolStripMenuItem.Text = " "
         '
-        'ToolStripMenuItem10
+        'RecentFile4ToolStripMenuItem
         '
-        Me.ToolStripMenuItem10.Name = "ToolStripMenuItem10"
-        Me.ToolStripMenuItem10.Size = New System.Drawing.Size(165, 22)
-        Me.ToolStripMenuItem10.Text = " "
+        Me.RecentFile4ToolStripMenuItem.Name = "RecentFile4ToolStripMenuItem"
+        Me.RecentFile4ToolStripMenuItem.Size = New System.Drawing.Size(165, 22)
+        Me.RecentFile4ToolStripMenuItem.Text = " "
         '
         'mnuEdit
         '

@@ -118,14 +118,14 @@ Partial Public Class MDIForm1
         ToolStripStatusLabel1.Text = "Not Defined"
         ' All four recent-file items are shown whether or not a path was saved, so an empty slot
         ' appears as a blank item.
-        ToolStripMenuItem7.Text = Filen(1)
-        ToolStripMenuItem7.Visible = True
-        ToolStripMenuItem8.Text = Filen(2)
-        ToolStripMenuItem8.Visible = True
-        ToolStripMenuItem9.Text = Filen(3)
-        ToolStripMenuItem9.Visible = True
-        ToolStripMenuItem10.Text = Filen(4)
-        ToolStripMenuItem10.Visible = True
+        RecentFile1ToolStripMenuItem.Text = Filen(1)
+        RecentFile1ToolStripMenuItem.Visible = True
+        RecentFile2ToolStripMenuItem.Text = Filen(2)
+        RecentFile2ToolStripMenuItem.Visible = True
+        RecentFile3ToolStripMenuItem.Text = Filen(3)
+        RecentFile3ToolStripMenuItem.Visible = True
+        RecentFile4ToolStripMenuItem.Text = Filen(4)
+        RecentFile4ToolStripMenuItem.Visible = True
 
         ' Both menu checks are set from MRight so that exactly one direction is ticked.
         Select Case MRight
@@ -152,10 +152,10 @@ err_1:
 
     End Sub
 
-    Private Sub ToolStripMenuItem7_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem7.Click
+    Private Sub RecentFile1ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RecentFile1ToolStripMenuItem.Click
         ' The menu item's text is the file path. Recent files always reopen as tab-delimited, with
         ' no lines skipped and filter 2.
-        Filename1 = ToolStripMenuItem7.Text
+        Filename1 = RecentFile1ToolStripMenuItem.Text
         Filter1 = 2
         Delimiter1 = vbTab
         Skip1 = 0
@@ -323,8 +323,8 @@ err_undo:
 
     End Sub
 
-    Private Sub ToolStripMenuItem8_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem8.Click
-        Filename1 = ToolStripMenuItem8.Text
+    Private Sub RecentFile2ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RecentFile2ToolStripMenuItem.Click
+        Filename1 = RecentFile2ToolStripMenuItem.Text
         Filter1 = 2
         Delimiter1 = vbTab
         Skip1 = 0
@@ -332,8 +332,8 @@ err_undo:
 
     End Sub
 
-    Private Sub ToolStripMenuItem9_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem9.Click
-        Filename1 = ToolStripMenuItem9.Text
+    Private Sub RecentFile3ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RecentFile3ToolStripMenuItem.Click
+        Filename1 = RecentFile3ToolStripMenuItem.Text
         Filter1 = 2
         Delimiter1 = vbTab
         Skip1 = 0
@@ -341,8 +341,8 @@ err_undo:
 
     End Sub
 
-    Private Sub ToolStripMenuItem10_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem10.Click
-        Filename1 = ToolStripMenuItem10.Text
+    Private Sub RecentFile4ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RecentFile4ToolStripMenuItem.Click
+        Filename1 = RecentFile4ToolStripMenuItem.Text
         Filter1 = 2
         Delimiter1 = vbTab
         Skip1 = 0

@@ -49,10 +49,10 @@ Partial Class MDIForm1
     Friend WithEvents mnuTables As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuPlot As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RecentFile1ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RecentFile2ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RecentFile3ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RecentFile4ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents DeleteRowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents InsertRowToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -548,14 +548,14 @@ Partial Class MDIForm1
         Module1.Filen(2) = ""
         Module1.Filen(3) = ""
         Module1.Filen(4) = ""
-        ToolStripMenuItem7.Text = Module1.Filen(1)
-        ToolStripMenuItem7.Visible = True
-        ToolStripMenuItem8.Text = Module1.Filen(2)
-        ToolStripMenuItem8.Visible = True
-        ToolStripMenuItem9.Text = Module1.Filen(3)
-        ToolStripMenuItem9.Visible = True
-        ToolStripMenuItem10.Text = Module1.Filen(4)
-        ToolStripMenuItem10.Visible = True
+        RecentFile1ToolStripMenuItem.Text = Module1.Filen(1)
+        RecentFile1ToolStripMenuItem.Visible = True
+        RecentFile2ToolStripMenuItem.Text = Module1.Filen(2)
+        RecentFile2ToolStripMenuItem.Visible = True
+        RecentFile3ToolStripMenuItem.Text = Module1.Filen(3)
+        RecentFile3ToolStripMenuItem.Visible = True
+        RecentFile4ToolStripMenuItem.Text = Module1.Filen(4)
+        RecentFile4ToolStripMenuItem.Visible = True
         ' Entries are integers in the RGB() layout, where RGB(r, g, b) = r + g*256 + b*65536. For
         ' example, RGB(0, 0, 128) = 128*65536 = 8388608. Slots are assigned out of numeric order,
         ' but each of 1 to 14 is set exactly once.

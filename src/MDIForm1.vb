@@ -90,14 +90,14 @@ Partial Public Class MDIForm1
         TitleFontColor1 = QBColor(0)
         ' The Filen entries must be filled before this point because the four recent-file menu
         ' items take their text from them.
-        ToolStripMenuItem7.Text = Filen(1)
-        ToolStripMenuItem7.Visible = True
-        ToolStripMenuItem8.Text = Filen(2)
-        ToolStripMenuItem8.Visible = True
-        ToolStripMenuItem9.Text = Filen(3)
-        ToolStripMenuItem9.Visible = True
-        ToolStripMenuItem10.Text = Filen(4)
-        ToolStripMenuItem10.Visible = True
+        RecentFile1ToolStripMenuItem.Text = Filen(1)
+        RecentFile1ToolStripMenuItem.Visible = True
+        RecentFile2ToolStripMenuItem.Text = Filen(2)
+        RecentFile2ToolStripMenuItem.Visible = True
+        RecentFile3ToolStripMenuItem.Text = Filen(3)
+        RecentFile3ToolStripMenuItem.Visible = True
+        RecentFile4ToolStripMenuItem.Text = Filen(4)
+        RecentFile4ToolStripMenuItem.Visible = True
         ' Slots 1 to 14 are filled out of order and slot 0 is left untouched. RGB puts red in the
         ' low byte, so RGB(0, 0, 128) is 128 * 65536 = 8388608.
         ColSet1(1) = RGB(0, 0, 0)

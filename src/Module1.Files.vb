@@ -154,9 +154,9 @@ Partial Module Module1
             Filen(i) = Filen(i - 1)
         Next
         Filen(1) = FileName
-        MDIForm1.ToolStripMenuItem7.Text = Filen(1)
-        MDIForm1.ToolStripMenuItem8.Text = Filen(2)
-        MDIForm1.ToolStripMenuItem9.Text = Filen(3)
-        MDIForm1.ToolStripMenuItem10.Text = Filen(4)
+        MDIForm1.RecentFile1ToolStripMenuItem.Text = Filen(1)
+        MDIForm1.RecentFile2ToolStripMenuItem.Text = Filen(2)
+        MDIForm1.RecentFile3ToolStripMenuItem.Text = Filen(3)
+        MDIForm1.RecentFile4ToolStripMenuItem.Text = Filen(4)
     End Sub
 End Module

@@ -27,8 +27,8 @@ Public Class SpreadsheetFileTests
                        AssertSample(UI.ActiveGrid())
                    Next
                    ' Only the tab-delimited files, which the recent items reopen, are on the list.
-                   Assert.Equal({"s3.txt", "s2.plt", "", ""}, {M.ToolStripMenuItem7.Text, M.ToolStripMenuItem8.Text, M.ToolStripMenuItem9.Text, M.ToolStripMenuItem10.Text}.Select(Function(T) IO.Path.GetFileName(T)))
-                   Assert.Equal(M.ToolStripMenuItem7.Text, Filen(1))
+                   Assert.Equal({"s3.txt", "s2.plt", "", ""}, {M.RecentFile1ToolStripMenuItem.Text, M.RecentFile2ToolStripMenuItem.Text, M.RecentFile3ToolStripMenuItem.Text, M.RecentFile4ToolStripMenuItem.Text}.Select(Function(T) IO.Path.GetFileName(T)))
+                   Assert.Equal(M.RecentFile1ToolStripMenuItem.Text, Filen(1))
                End Sub)
     End Sub
 
@@ -83,13 +83,13 @@ Public Class SpreadsheetFileTests
                    M.Close()
                    UI.Pump()
                    M = UI.MainWindow()
-                   Assert.Equal(P, M.ToolStripMenuItem7.Text)
-                   M.ToolStripMenuItem7.PerformClick()
+                   Assert.Equal(P, M.RecentFile1ToolStripMenuItem.Text)
+                   M.RecentFile1ToolStripMenuItem.PerformClick()
                    Assert.Equal("Plot-" & P, M.ActiveMdiChild.Text)
                    AssertSample(UI.ActiveGrid())
                    IO.File.Delete(P)
                    UI.Answer(AddressOf Note)
-                   M.ToolStripMenuItem7.PerformClick()
+                   M.RecentFile1ToolStripMenuItem.PerformClick()
                    Assert.Equal("Cannot Open", Said)
                    Assert.Equal(2, M.MdiChildren.Length)
                    UI.ClearSettings()
