@@ -24,10 +24,10 @@ Partial Class MDIForm1
         Me.ToolStripSeparator5 = New System.Windows.Forms.ToolStripSeparator()
         Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator9 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem7 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem8 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem9 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem10 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RecentFile1ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RecentFile2ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RecentFile3ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RecentFile4ToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuEdit = New System.Windows.Forms.ToolStripMenuItem()
         Me.UndoToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator6 = New System.Windows.Forms.ToolStripSeparator()
@@ -38,8 +38,8 @@ Partial Class MDIForm1
         Me.DeleteRowToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.InsertRowToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator7 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem17 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem18 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SearchToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.SortToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator29 = New System.Windows.Forms.ToolStripSeparator()
         Me.SetNumberOfRowsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuCore = New System.Windows.Forms.ToolStripMenuItem()
@@ -77,12 +77,12 @@ Partial Class MDIForm1
         Me.FormatToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.StatisticsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator20 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem6 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.InsertDiamindHeadingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.InsertCrossSectionHeadingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.InsertDrillholeHeadingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.InsertXYHeadingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator21 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DipCalculatorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.TrueVerticalDepthCalculatorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator13 = New System.Windows.Forms.ToolStripSeparator()
         Me.ColorsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AssignColorsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -94,16 +94,16 @@ Partial Class MDIForm1
         Me.SymbolsToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator22 = New System.Windows.Forms.ToolStripSeparator()
         Me.RestoreAllSettingsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.mnuDatabses = New System.Windows.Forms.ToolStripMenuItem()
+        Me.mnuDatabases = New System.Windows.Forms.ToolStripMenuItem()
         Me.DatabaseOptionsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.EconomicMinerasToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.EconomicMineralsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.GeochemicalDatabaseToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MineralsAllToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MineralsRockFormingToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RocksToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.XRDMineralsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuTables = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ConglomeratesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RockTablesToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ConglomeratesToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.DynamometamorphicToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.LamprophyresToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
@@ -122,7 +122,7 @@ Partial Class MDIForm1
         Me.ToolStripSeparator25 = New System.Windows.Forms.ToolStripSeparator()
         Me.BirefringenceToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PeriodicTableToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem13 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ListOfElementsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.RockColorToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator26 = New System.Windows.Forms.ToolStripSeparator()
         Me.AgeSymbolsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -136,7 +136,7 @@ Partial Class MDIForm1
         Me.PaleozoicToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.PrecambrianToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuPlot = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ClassificationPlotToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DrillHoleSampleMapToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.CrossSectionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.WindowsMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.CascadeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -147,13 +147,13 @@ Partial Class MDIForm1
         Me.HelpMenu = New System.Windows.Forms.ToolStripMenuItem()
         Me.ContentsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator28 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem14 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.RockClassificationWizardToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem15 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem16 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.HomePageToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.UpdateToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator27 = New System.Windows.Forms.ToolStripSeparator()
-        Me.ToolStripMenuItem5 = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem4 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DemoDrillHolePlotToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.DemoCrossSectionToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator15 = New System.Windows.Forms.ToolStripSeparator()
         Me.ToolStripMenuItem11 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripMenuItem()
@@ -186,7 +186,7 @@ Partial Class MDIForm1
         '
         'MenuStrip
         '
-        Me.MenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuEdit, Me.mnuCore, Me.mnuOptions, Me.mnuDatabses, Me.mnuTables, Me.mnuPlot, Me.WindowsMenu, Me.HelpMenu})
+        Me.MenuStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuFile, Me.mnuEdit, Me.mnuCore, Me.mnuOptions, Me.mnuDatabases, Me.mnuTables, Me.mnuPlot, Me.WindowsMenu, Me.HelpMenu})
         Me.MenuStrip.Location = New System.Drawing.Point(0, 0)
         Me.MenuStrip.MdiWindowListItem = Me.WindowsMenu
         Me.MenuStrip.Name = "MenuStrip"
@@ -196,7 +196,7 @@ Partial Class MDIForm1
         '
         'mnuFile
         '
-        Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewToolStripMenuItem, Me.OpenToolStripMenuItem, Me.ToolStripSeparator3, Me.mnuImport, Me.ToolStripSeparator10, Me.mnuSave, Me.mnuSaveAs, Me.ToolStripSeparator4, Me.PrintSetupToolStripMenuItem, Me.mnuPrintPreview, Me.PrintToolStripMenuItem, Me.ToolStripSeparator5, Me.ExitToolStripMenuItem, Me.ToolStripSeparator9, Me.ToolStripMenuItem7, Me.ToolStripMenuItem8, Me.ToolStripMenuItem9, Me.ToolStripMenuItem10})
+        Me.mnuFile.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.NewToolStripMenuItem, Me.OpenToolStripMenuItem, Me.ToolStripSeparator3, Me.mnuImport, Me.ToolStripSeparator10, Me.mnuSave, Me.mnuSaveAs, Me.ToolStripSeparator4, Me.PrintSetupToolStripMenuItem, Me.mnuPrintPreview, Me.PrintToolStripMenuItem, Me.ToolStripSeparator5, Me.ExitToolStripMenuItem, Me.ToolStripSeparator9, Me.RecentFile1ToolStripMenuItem, Me.RecentFile2ToolStripMenuItem, Me.RecentFile3ToolStripMenuItem, Me.RecentFile4ToolStripMenuItem})
         Me.mnuFile.ImageTransparentColor = System.Drawing.SystemColors.ActiveBorder
         Me.mnuFile.Name = "mnuFile"
         Me.mnuFile.Size = New System.Drawing.Size(37, 20)
@@ -298,33 +298,33 @@ Partial Class MDIForm1
         Me.ToolStripSeparator9.Name = "ToolStripSeparator9"
         Me.ToolStripSeparator9.Size = New System.Drawing.Size(162, 6)
         '
-        'ToolStripMenuItem7
+        'RecentFile1ToolStripMenuItem
         '
-        Me.ToolStripMenuItem7.Name = "ToolStripMenuItem7"
-        Me.ToolStripMenuItem7.Size = New System.Drawing.Size(165, 22)
-        Me.ToolStripMenuItem7.Text = " "
+        Me.RecentFile1ToolStripMenuItem.Name = "RecentFile1ToolStripMenuItem"
+        Me.RecentFile1ToolStripMenuItem.Size = New System.Drawing.Size(165, 22)
+        Me.RecentFile1ToolStripMenuItem.Text = " "
         '
-        'ToolStripMenuItem8
+        'RecentFile2ToolStripMenuItem
         '
-        Me.ToolStripMenuItem8.Name = "ToolStripMenuItem8"
-        Me.ToolStripMenuItem8.Size = New System.Drawing.Size(165, 22)
-        Me.ToolStripMenuItem8.Text = " "
+        Me.RecentFile2ToolStripMenuItem.Name = "RecentFile2ToolStripMenuItem"
+        Me.RecentFile2ToolStripMenuItem.Size = New System.Drawing.Size(165, 22)
+        Me.RecentFile2ToolStripMenuItem.Text = " "
         '
-        'ToolStripMenuItem9
+        'RecentFile3ToolStripMenuItem
         '
-        Me.ToolStripMenuItem9.Name = "ToolStripMenuItem9"
-        Me.ToolStripMenuItem9.Size = New System.Drawing.Size(165, 22)
-        Me.ToolStripMenuItem9.Text = " "
+        Me.RecentFile3ToolStripMenuItem.Name = "RecentFile3ToolStripMenuItem"
+        Me.RecentFile3ToolStripMenuItem.Size = New System.Drawing.Size(165, 22)
+        Me.RecentFile3ToolStripMenuItem.Text = " "
         '
-        'ToolStripMenuItem10
+        'RecentFile4ToolStripMenuItem
         '
-        Me.ToolStripMenuItem10.Name = "ToolStripMenuItem10"
-        Me.ToolStripMenuItem10.Size = New System.Drawing.Size(165, 22)
-        Me.ToolStripMenuItem10.Text = " "
+        Me.RecentFile4ToolStripMenuItem.Name = "RecentFile4ToolStripMenuItem"
+        Me.RecentFile4ToolStripMenuItem.Size = New System.Drawing.Size(165, 22)
+        Me.RecentFile4ToolStripMenuItem.Text = " "
         '
         'mnuEdit
         '
-        Me.mnuEdit.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.UndoToolStripMenuItem, Me.ToolStripSeparator6, Me.CutToolStripMenuItem, Me.CopyToolStripMenuItem, Me.PasteToolStripMenuItem, Me.ToolStripSeparator11, Me.DeleteRowToolStripMenuItem, Me.InsertRowToolStripMenuItem, Me.ToolStripSeparator7, Me.ToolStripMenuItem17, Me.ToolStripMenuItem18, Me.ToolStripSeparator29, Me.SetNumberOfRowsToolStripMenuItem})
+        Me.mnuEdit.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.UndoToolStripMenuItem, Me.ToolStripSeparator6, Me.CutToolStripMenuItem, Me.CopyToolStripMenuItem, Me.PasteToolStripMenuItem, Me.ToolStripSeparator11, Me.DeleteRowToolStripMenuItem, Me.InsertRowToolStripMenuItem, Me.ToolStripSeparator7, Me.SearchToolStripMenuItem, Me.SortToolStripMenuItem, Me.ToolStripSeparator29, Me.SetNumberOfRowsToolStripMenuItem})
         Me.mnuEdit.Name = "mnuEdit"
         Me.mnuEdit.Size = New System.Drawing.Size(39, 20)
         Me.mnuEdit.Text = "&Edit"
@@ -395,17 +395,17 @@ Partial Class MDIForm1
         Me.ToolStripSeparator7.Name = "ToolStripSeparator7"
         Me.ToolStripSeparator7.Size = New System.Drawing.Size(188, 6)
         '
-        'ToolStripMenuItem17
+        'SearchToolStripMenuItem
         '
-        Me.ToolStripMenuItem17.Name = "ToolStripMenuItem17"
-        Me.ToolStripMenuItem17.Size = New System.Drawing.Size(191, 22)
-        Me.ToolStripMenuItem17.Text = "Search..."
+        Me.SearchToolStripMenuItem.Name = "SearchToolStripMenuItem"
+        Me.SearchToolStripMenuItem.Size = New System.Drawing.Size(191, 22)
+        Me.SearchToolStripMenuItem.Text = "Search..."
         '
-        'ToolStripMenuItem18
+        'SortToolStripMenuItem
         '
-        Me.ToolStripMenuItem18.Name = "ToolStripMenuItem18"
-        Me.ToolStripMenuItem18.Size = New System.Drawing.Size(191, 22)
-        Me.ToolStripMenuItem18.Text = "Sort..."
+        Me.SortToolStripMenuItem.Name = "SortToolStripMenuItem"
+        Me.SortToolStripMenuItem.Size = New System.Drawing.Size(191, 22)
+        Me.SortToolStripMenuItem.Text = "Sort..."
         '
         'ToolStripSeparator29
         '
@@ -553,7 +553,7 @@ Partial Class MDIForm1
         '
         'mnuOptions
         '
-        Me.mnuOptions.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripSeparator17, Me.DefineColumnsToolStripMenuItem, Me.ToolStripSeparator18, Me.GridToolStripMenuItem, Me.ToolStripSeparator19, Me.FormatToolStripMenuItem, Me.StatisticsToolStripMenuItem, Me.ToolStripSeparator20, Me.ToolStripMenuItem6, Me.InsertDiamindHeadingsToolStripMenuItem, Me.InsertXYHeadingsToolStripMenuItem, Me.ToolStripSeparator21, Me.ToolStripMenuItem1, Me.ToolStripMenuItem2, Me.ToolStripSeparator13, Me.ColorsToolStripMenuItem, Me.SymbolsToolStripMenuItem, Me.ToolStripSeparator22, Me.RestoreAllSettingsToolStripMenuItem})
+        Me.mnuOptions.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripSeparator17, Me.DefineColumnsToolStripMenuItem, Me.ToolStripSeparator18, Me.GridToolStripMenuItem, Me.ToolStripSeparator19, Me.FormatToolStripMenuItem, Me.StatisticsToolStripMenuItem, Me.ToolStripSeparator20, Me.InsertCrossSectionHeadingsToolStripMenuItem, Me.InsertDrillholeHeadingsToolStripMenuItem, Me.InsertXYHeadingsToolStripMenuItem, Me.ToolStripSeparator21, Me.DipCalculatorToolStripMenuItem, Me.TrueVerticalDepthCalculatorToolStripMenuItem, Me.ToolStripSeparator13, Me.ColorsToolStripMenuItem, Me.SymbolsToolStripMenuItem, Me.ToolStripSeparator22, Me.RestoreAllSettingsToolStripMenuItem})
         Me.mnuOptions.Name = "mnuOptions"
         Me.mnuOptions.Size = New System.Drawing.Size(61, 20)
         Me.mnuOptions.Text = "&Options"
@@ -638,17 +638,17 @@ Partial Class MDIForm1
         Me.ToolStripSeparator20.Name = "ToolStripSeparator20"
         Me.ToolStripSeparator20.Size = New System.Drawing.Size(238, 6)
         '
-        'ToolStripMenuItem6
+        'InsertCrossSectionHeadingsToolStripMenuItem
         '
-        Me.ToolStripMenuItem6.Name = "ToolStripMenuItem6"
-        Me.ToolStripMenuItem6.Size = New System.Drawing.Size(241, 22)
-        Me.ToolStripMenuItem6.Text = "Insert Cross Section Headings"
+        Me.InsertCrossSectionHeadingsToolStripMenuItem.Name = "InsertCrossSectionHeadingsToolStripMenuItem"
+        Me.InsertCrossSectionHeadingsToolStripMenuItem.Size = New System.Drawing.Size(241, 22)
+        Me.InsertCrossSectionHeadingsToolStripMenuItem.Text = "Insert Cross Section Headings"
         '
-        'InsertDiamindHeadingsToolStripMenuItem
+        'InsertDrillholeHeadingsToolStripMenuItem
         '
-        Me.InsertDiamindHeadingsToolStripMenuItem.Name = "InsertDiamindHeadingsToolStripMenuItem"
-        Me.InsertDiamindHeadingsToolStripMenuItem.Size = New System.Drawing.Size(241, 22)
-        Me.InsertDiamindHeadingsToolStripMenuItem.Text = "Insert Drill&hole Headings"
+        Me.InsertDrillholeHeadingsToolStripMenuItem.Name = "InsertDrillholeHeadingsToolStripMenuItem"
+        Me.InsertDrillholeHeadingsToolStripMenuItem.Size = New System.Drawing.Size(241, 22)
+        Me.InsertDrillholeHeadingsToolStripMenuItem.Text = "Insert Drill&hole Headings"
         '
         'InsertXYHeadingsToolStripMenuItem
         '
@@ -661,17 +661,17 @@ Partial Class MDIForm1
         Me.ToolStripSeparator21.Name = "ToolStripSeparator21"
         Me.ToolStripSeparator21.Size = New System.Drawing.Size(238, 6)
         '
-        'ToolStripMenuItem1
+        'DipCalculatorToolStripMenuItem
         '
-        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
-        Me.ToolStripMenuItem1.Size = New System.Drawing.Size(241, 22)
-        Me.ToolStripMenuItem1.Text = "Dip Calculator..."
+        Me.DipCalculatorToolStripMenuItem.Name = "DipCalculatorToolStripMenuItem"
+        Me.DipCalculatorToolStripMenuItem.Size = New System.Drawing.Size(241, 22)
+        Me.DipCalculatorToolStripMenuItem.Text = "Dip Calculator..."
         '
-        'ToolStripMenuItem2
+        'TrueVerticalDepthCalculatorToolStripMenuItem
         '
-        Me.ToolStripMenuItem2.Name = "ToolStripMenuItem2"
-        Me.ToolStripMenuItem2.Size = New System.Drawing.Size(241, 22)
-        Me.ToolStripMenuItem2.Text = "True Vertical Depth Calculator..."
+        Me.TrueVerticalDepthCalculatorToolStripMenuItem.Name = "TrueVerticalDepthCalculatorToolStripMenuItem"
+        Me.TrueVerticalDepthCalculatorToolStripMenuItem.Size = New System.Drawing.Size(241, 22)
+        Me.TrueVerticalDepthCalculatorToolStripMenuItem.Text = "True Vertical Depth Calculator..."
         '
         'ToolStripSeparator13
         '
@@ -740,12 +740,12 @@ Partial Class MDIForm1
         Me.RestoreAllSettingsToolStripMenuItem.Size = New System.Drawing.Size(241, 22)
         Me.RestoreAllSettingsToolStripMenuItem.Text = "R&estore All Settings"
         '
-        'mnuDatabses
+        'mnuDatabases
         '
-        Me.mnuDatabses.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DatabaseOptionsToolStripMenuItem, Me.EconomicMinerasToolStripMenuItem, Me.GeochemicalDatabaseToolStripMenuItem, Me.MineralsAllToolStripMenuItem, Me.MineralsRockFormingToolStripMenuItem, Me.RocksToolStripMenuItem, Me.XRDMineralsToolStripMenuItem})
-        Me.mnuDatabses.Name = "mnuDatabses"
-        Me.mnuDatabses.Size = New System.Drawing.Size(72, 20)
-        Me.mnuDatabses.Text = "&Databases"
+        Me.mnuDatabases.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DatabaseOptionsToolStripMenuItem, Me.EconomicMineralsToolStripMenuItem, Me.GeochemicalDatabaseToolStripMenuItem, Me.MineralsAllToolStripMenuItem, Me.MineralsRockFormingToolStripMenuItem, Me.RocksToolStripMenuItem, Me.XRDMineralsToolStripMenuItem})
+        Me.mnuDatabases.Name = "mnuDatabases"
+        Me.mnuDatabases.Size = New System.Drawing.Size(72, 20)
+        Me.mnuDatabases.Text = "&Databases"
         '
         'DatabaseOptionsToolStripMenuItem
         '
@@ -753,11 +753,11 @@ Partial Class MDIForm1
         Me.DatabaseOptionsToolStripMenuItem.Size = New System.Drawing.Size(204, 22)
         Me.DatabaseOptionsToolStripMenuItem.Text = "Database Options..."
         '
-        'EconomicMinerasToolStripMenuItem
+        'EconomicMineralsToolStripMenuItem
         '
-        Me.EconomicMinerasToolStripMenuItem.Name = "EconomicMinerasToolStripMenuItem"
-        Me.EconomicMinerasToolStripMenuItem.Size = New System.Drawing.Size(204, 22)
-        Me.EconomicMinerasToolStripMenuItem.Text = "Economic Minerals"
+        Me.EconomicMineralsToolStripMenuItem.Name = "EconomicMineralsToolStripMenuItem"
+        Me.EconomicMineralsToolStripMenuItem.Size = New System.Drawing.Size(204, 22)
+        Me.EconomicMineralsToolStripMenuItem.Text = "Economic Minerals"
         '
         'GeochemicalDatabaseToolStripMenuItem
         '
@@ -791,17 +791,17 @@ Partial Class MDIForm1
         '
         'mnuTables
         '
-        Me.mnuTables.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ConglomeratesToolStripMenuItem, Me.ToolStripSeparator24, Me.GrainSizeIgneousAndMetamorphicToolStripMenuItem, Me.GrainSizeSedimentaryToolStripMenuItem, Me.RoundnessToolStripMenuItem, Me.VolumeToolStripMenuItem, Me.ToolStripSeparator25, Me.BirefringenceToolStripMenuItem, Me.PeriodicTableToolStripMenuItem, Me.ToolStripMenuItem13, Me.RockColorToolStripMenuItem, Me.ToolStripSeparator26, Me.AgeSymbolsToolStripMenuItem, Me.MapSymbols1ToolStripMenuItem, Me.MapSymbols2ToolStripMenuItem, Me.PaleontologyMapSymbolsToolStripMenuItem, Me.SedimentarySymbolsToolStripMenuItem, Me.TimeScaleToolStripMenuItem})
+        Me.mnuTables.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RockTablesToolStripMenuItem, Me.ToolStripSeparator24, Me.GrainSizeIgneousAndMetamorphicToolStripMenuItem, Me.GrainSizeSedimentaryToolStripMenuItem, Me.RoundnessToolStripMenuItem, Me.VolumeToolStripMenuItem, Me.ToolStripSeparator25, Me.BirefringenceToolStripMenuItem, Me.PeriodicTableToolStripMenuItem, Me.ListOfElementsToolStripMenuItem, Me.RockColorToolStripMenuItem, Me.ToolStripSeparator26, Me.AgeSymbolsToolStripMenuItem, Me.MapSymbols1ToolStripMenuItem, Me.MapSymbols2ToolStripMenuItem, Me.PaleontologyMapSymbolsToolStripMenuItem, Me.SedimentarySymbolsToolStripMenuItem, Me.TimeScaleToolStripMenuItem})
         Me.mnuTables.Name = "mnuTables"
         Me.mnuTables.Size = New System.Drawing.Size(53, 20)
         Me.mnuTables.Text = "&Tables"
         '
-        'ConglomeratesToolStripMenuItem
+        'RockTablesToolStripMenuItem
         '
-        Me.ConglomeratesToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ConglomeratesToolStripMenuItem1, Me.DynamometamorphicToolStripMenuItem1, Me.LamprophyresToolStripMenuItem1, Me.LimestonesToolStripMenuItem3, Me.MeteoritesToolStripMenuItem1, Me.MudstonesToolStripMenuItem1, Me.PhosphoritesToolStripMenuItem1, Me.PyroclasticsToolStripMenuItem2, Me.SubdivisionsToolStripMenuItem1, Me.VolcaniclasticsToolStripMenuItem})
-        Me.ConglomeratesToolStripMenuItem.Name = "ConglomeratesToolStripMenuItem"
-        Me.ConglomeratesToolStripMenuItem.Size = New System.Drawing.Size(276, 22)
-        Me.ConglomeratesToolStripMenuItem.Text = "&Rock Tables"
+        Me.RockTablesToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ConglomeratesToolStripMenuItem1, Me.DynamometamorphicToolStripMenuItem1, Me.LamprophyresToolStripMenuItem1, Me.LimestonesToolStripMenuItem3, Me.MeteoritesToolStripMenuItem1, Me.MudstonesToolStripMenuItem1, Me.PhosphoritesToolStripMenuItem1, Me.PyroclasticsToolStripMenuItem2, Me.SubdivisionsToolStripMenuItem1, Me.VolcaniclasticsToolStripMenuItem})
+        Me.RockTablesToolStripMenuItem.Name = "RockTablesToolStripMenuItem"
+        Me.RockTablesToolStripMenuItem.Size = New System.Drawing.Size(276, 22)
+        Me.RockTablesToolStripMenuItem.Text = "&Rock Tables"
         '
         'ConglomeratesToolStripMenuItem1
         '
@@ -909,11 +909,11 @@ Partial Class MDIForm1
         Me.PeriodicTableToolStripMenuItem.Size = New System.Drawing.Size(276, 22)
         Me.PeriodicTableToolStripMenuItem.Text = "Periodic Table"
         '
-        'ToolStripMenuItem13
+        'ListOfElementsToolStripMenuItem
         '
-        Me.ToolStripMenuItem13.Name = "ToolStripMenuItem13"
-        Me.ToolStripMenuItem13.Size = New System.Drawing.Size(276, 22)
-        Me.ToolStripMenuItem13.Text = "List of Elements"
+        Me.ListOfElementsToolStripMenuItem.Name = "ListOfElementsToolStripMenuItem"
+        Me.ListOfElementsToolStripMenuItem.Size = New System.Drawing.Size(276, 22)
+        Me.ListOfElementsToolStripMenuItem.Text = "List of Elements"
         '
         'RockColorToolStripMenuItem
         '
@@ -989,16 +989,16 @@ Partial Class MDIForm1
         '
         'mnuPlot
         '
-        Me.mnuPlot.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ClassificationPlotToolStripMenuItem, Me.CrossSectionToolStripMenuItem})
+        Me.mnuPlot.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.DrillHoleSampleMapToolStripMenuItem, Me.CrossSectionToolStripMenuItem})
         Me.mnuPlot.Name = "mnuPlot"
         Me.mnuPlot.Size = New System.Drawing.Size(40, 20)
         Me.mnuPlot.Text = "&Plot"
         '
-        'ClassificationPlotToolStripMenuItem
+        'DrillHoleSampleMapToolStripMenuItem
         '
-        Me.ClassificationPlotToolStripMenuItem.Name = "ClassificationPlotToolStripMenuItem"
-        Me.ClassificationPlotToolStripMenuItem.Size = New System.Drawing.Size(194, 22)
-        Me.ClassificationPlotToolStripMenuItem.Text = "Drill Hole/Sample Map"
+        Me.DrillHoleSampleMapToolStripMenuItem.Name = "DrillHoleSampleMapToolStripMenuItem"
+        Me.DrillHoleSampleMapToolStripMenuItem.Size = New System.Drawing.Size(194, 22)
+        Me.DrillHoleSampleMapToolStripMenuItem.Text = "Drill Hole/Sample Map"
         '
         'CrossSectionToolStripMenuItem
         '
@@ -1045,7 +1045,7 @@ Partial Class MDIForm1
         '
         'HelpMenu
         '
-        Me.HelpMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ContentsToolStripMenuItem, Me.ToolStripSeparator28, Me.ToolStripMenuItem14, Me.ToolStripSeparator8, Me.ToolStripMenuItem15, Me.ToolStripMenuItem16, Me.ToolStripSeparator27, Me.ToolStripMenuItem5, Me.ToolStripMenuItem4, Me.ToolStripSeparator15, Me.ToolStripMenuItem11, Me.ToolStripMenuItem3, Me.ToolStripSeparator14, Me.AboutToolStripMenuItem})
+        Me.HelpMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ContentsToolStripMenuItem, Me.ToolStripSeparator28, Me.RockClassificationWizardToolStripMenuItem, Me.ToolStripSeparator8, Me.HomePageToolStripMenuItem, Me.UpdateToolStripMenuItem, Me.ToolStripSeparator27, Me.DemoDrillHolePlotToolStripMenuItem, Me.DemoCrossSectionToolStripMenuItem, Me.ToolStripSeparator15, Me.ToolStripMenuItem11, Me.ToolStripMenuItem3, Me.ToolStripSeparator14, Me.AboutToolStripMenuItem})
         Me.HelpMenu.Name = "HelpMenu"
         Me.HelpMenu.Size = New System.Drawing.Size(44, 20)
         Me.HelpMenu.Text = "&Help"
@@ -1062,45 +1062,45 @@ Partial Class MDIForm1
         Me.ToolStripSeparator28.Name = "ToolStripSeparator28"
         Me.ToolStripSeparator28.Size = New System.Drawing.Size(218, 6)
         '
-        'ToolStripMenuItem14
+        'RockClassificationWizardToolStripMenuItem
         '
-        Me.ToolStripMenuItem14.Name = "ToolStripMenuItem14"
-        Me.ToolStripMenuItem14.Size = New System.Drawing.Size(221, 22)
-        Me.ToolStripMenuItem14.Text = "Rock Classification Wizard..."
+        Me.RockClassificationWizardToolStripMenuItem.Name = "RockClassificationWizardToolStripMenuItem"
+        Me.RockClassificationWizardToolStripMenuItem.Size = New System.Drawing.Size(221, 22)
+        Me.RockClassificationWizardToolStripMenuItem.Text = "Rock Classification Wizard..."
         '
         'ToolStripSeparator8
         '
         Me.ToolStripSeparator8.Name = "ToolStripSeparator8"
         Me.ToolStripSeparator8.Size = New System.Drawing.Size(218, 6)
         '
-        'ToolStripMenuItem15
+        'HomePageToolStripMenuItem
         '
-        Me.ToolStripMenuItem15.Name = "ToolStripMenuItem15"
-        Me.ToolStripMenuItem15.Size = New System.Drawing.Size(221, 22)
-        Me.ToolStripMenuItem15.Text = "Internet Home Page..."
+        Me.HomePageToolStripMenuItem.Name = "HomePageToolStripMenuItem"
+        Me.HomePageToolStripMenuItem.Size = New System.Drawing.Size(221, 22)
+        Me.HomePageToolStripMenuItem.Text = "Internet Home Page..."
         '
-        'ToolStripMenuItem16
+        'UpdateToolStripMenuItem
         '
-        Me.ToolStripMenuItem16.Name = "ToolStripMenuItem16"
-        Me.ToolStripMenuItem16.Size = New System.Drawing.Size(221, 22)
-        Me.ToolStripMenuItem16.Text = "Update..."
+        Me.UpdateToolStripMenuItem.Name = "UpdateToolStripMenuItem"
+        Me.UpdateToolStripMenuItem.Size = New System.Drawing.Size(221, 22)
+        Me.UpdateToolStripMenuItem.Text = "Update..."
         '
         'ToolStripSeparator27
         '
         Me.ToolStripSeparator27.Name = "ToolStripSeparator27"
         Me.ToolStripSeparator27.Size = New System.Drawing.Size(218, 6)
         '
-        'ToolStripMenuItem5
+        'DemoDrillHolePlotToolStripMenuItem
         '
-        Me.ToolStripMenuItem5.Name = "ToolStripMenuItem5"
-        Me.ToolStripMenuItem5.Size = New System.Drawing.Size(221, 22)
-        Me.ToolStripMenuItem5.Text = "Demo Data (Drill Hole Plot)"
+        Me.DemoDrillHolePlotToolStripMenuItem.Name = "DemoDrillHolePlotToolStripMenuItem"
+        Me.DemoDrillHolePlotToolStripMenuItem.Size = New System.Drawing.Size(221, 22)
+        Me.DemoDrillHolePlotToolStripMenuItem.Text = "Demo Data (Drill Hole Plot)"
         '
-        'ToolStripMenuItem4
+        'DemoCrossSectionToolStripMenuItem
         '
-        Me.ToolStripMenuItem4.Name = "ToolStripMenuItem4"
-        Me.ToolStripMenuItem4.Size = New System.Drawing.Size(221, 22)
-        Me.ToolStripMenuItem4.Text = "Demo Data (Cross Section)"
+        Me.DemoCrossSectionToolStripMenuItem.Name = "DemoCrossSectionToolStripMenuItem"
+        Me.DemoCrossSectionToolStripMenuItem.Size = New System.Drawing.Size(221, 22)
+        Me.DemoCrossSectionToolStripMenuItem.Text = "Demo Data (Cross Section)"
         '
         'ToolStripSeparator15
         '

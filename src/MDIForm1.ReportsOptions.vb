@@ -1,8 +1,6 @@
 Partial Class MDIForm1
     Inherits System.Windows.Forms.Form
 
-    Private MenuItem1 As System.Windows.Forms.ToolStripMenuItem
-
     ''' <summary>
     ''' Loads the igneous report template into the active spreadsheet, tags the window as an igneous
     ''' report, and applies the report font, bold labels and fixed grid size.
@@ -16,7 +14,7 @@ Partial Class MDIForm1
         ' OpenTextFile receives the Delimiter1, Skip1 and Filter1 fields just set above, and they
         ' stay in Module1 afterwards for later imports. Templates are tab-delimited and no leading
         ' lines are skipped.
-        Module1.OpenTextFile(Module1.AppPath & "\templates\1171Ig.wrr", Module1.Delimiter1, Module1.Skip1, CShort(Module1.Filter1))
+        Module1.OpenTextFile(Module1.AppPath & "\templates\1171Ig.wrr", Module1.Delimiter1, Module1.Skip1, Module1.Filter1)
         If Module1.Main IsNot Nothing Then
             ' Precondition: an MDI child must be active and its focused control must be a
             ' FlexCell.Grid. CType throws for any other control, so the Nothing test below only
@@ -94,7 +92,7 @@ Partial Class MDIForm1
         Module1.Filter1 = 2
         Module1.Delimiter1 = vbTab
         Module1.Skip1 = 0
-        Module1.OpenTextFile(Module1.AppPath & "\templates\1175pyro.wrr", Module1.Delimiter1, Module1.Skip1, CShort(Module1.Filter1))
+        Module1.OpenTextFile(Module1.AppPath & "\templates\1175pyro.wrr", Module1.Delimiter1, Module1.Skip1, Module1.Filter1)
         If Module1.Main IsNot Nothing Then
             Dim grid As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If grid IsNot Nothing Then
@@ -153,7 +151,7 @@ Partial Class MDIForm1
         Module1.Filter1 = 2
         Module1.Delimiter1 = vbTab
         Module1.Skip1 = 0
-        Module1.OpenTextFile(Module1.AppPath & "\templates\1172met.wrr", Module1.Delimiter1, Module1.Skip1, CShort(Module1.Filter1))
+        Module1.OpenTextFile(Module1.AppPath & "\templates\1172met.wrr", Module1.Delimiter1, Module1.Skip1, Module1.Filter1)
         If Module1.Main IsNot Nothing Then
             Dim grid As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If grid IsNot Nothing Then
@@ -210,7 +208,7 @@ Partial Class MDIForm1
         Module1.Filter1 = 2
         Module1.Delimiter1 = vbTab
         Module1.Skip1 = 0
-        Module1.OpenTextFile(Module1.AppPath & "\templates\1173sed.wrr", Module1.Delimiter1, Module1.Skip1, CShort(Module1.Filter1))
+        Module1.OpenTextFile(Module1.AppPath & "\templates\1173sed.wrr", Module1.Delimiter1, Module1.Skip1, Module1.Filter1)
         If Module1.Main IsNot Nothing Then
             Dim grid As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If grid IsNot Nothing Then
@@ -277,7 +275,7 @@ Partial Class MDIForm1
         Module1.Filter1 = 2
         Module1.Delimiter1 = vbTab
         Module1.Skip1 = 0
-        Module1.OpenTextFile(Module1.AppPath & "\templates\1174lime.wrr", Module1.Delimiter1, Module1.Skip1, CShort(Module1.Filter1))
+        Module1.OpenTextFile(Module1.AppPath & "\templates\1174lime.wrr", Module1.Delimiter1, Module1.Skip1, Module1.Filter1)
         If Module1.Main IsNot Nothing Then
             Dim grid As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If grid IsNot Nothing Then
@@ -342,7 +340,7 @@ Partial Class MDIForm1
         Module1.Filter1 = 2
         Module1.Delimiter1 = vbTab
         Module1.Skip1 = 0
-        Module1.OpenTextFile(Module1.AppPath & "\templates\1176ore.wrr", Module1.Delimiter1, Module1.Skip1, CShort(Module1.Filter1))
+        Module1.OpenTextFile(Module1.AppPath & "\templates\1176ore.wrr", Module1.Delimiter1, Module1.Skip1, Module1.Filter1)
         If Module1.Main IsNot Nothing Then
             Dim grid As FlexCell.Grid = CType(ActiveMdiChild.ActiveControl, FlexCell.Grid)
             If grid IsNot Nothing Then
@@ -514,18 +512,16 @@ Partial Class MDIForm1
         Module1.AxesTitle(2) = "Z"
         Module1.Prec1 = 3
         Module1.MRight = False
-        ' -1 is the integer form of True in Visual Basic. DTables, Fieldlines1, Tickmarks1 and
-        ' DisplayLabels1 take it, while NamedFile and NewFile are reset to 0.
-        Module1.DTables = -1
+        Module1.DTables = True
         ' QBColor(0) is black, the same value as RGB(0, 0, 0).
         Module1.DefaultColor = QBColor(0)
         Module1.FontColor1 = QBColor(0)
         Module1.View = False
-        Module1.Fieldlines1 = -1
+        Module1.Fieldlines1 = True
         Module1.NamedFile = 0
         Module1.NewFile = 0
-        Module1.Tickmarks1 = -1
-        Module1.DisplayLabels1 = -1
+        Module1.Tickmarks1 = True
+        Module1.DisplayLabels1 = True
         Module1.GraphSize1 = "Medium"
         Module1.AxesFont1 = "Microsoft Sans Serif"
         Module1.AxesFontSize1 = 6.0F
@@ -552,14 +548,14 @@ Partial Class MDIForm1
         Module1.Filen(2) = ""
         Module1.Filen(3) = ""
         Module1.Filen(4) = ""
-        ToolStripMenuItem7.Text = Module1.Filen(1)
-        ToolStripMenuItem7.Visible = True
-        ToolStripMenuItem8.Text = Module1.Filen(2)
-        ToolStripMenuItem8.Visible = True
-        ToolStripMenuItem9.Text = Module1.Filen(3)
-        ToolStripMenuItem9.Visible = True
-        ToolStripMenuItem10.Text = Module1.Filen(4)
-        ToolStripMenuItem10.Visible = True
+        RecentFile1ToolStripMenuItem.Text = Module1.Filen(1)
+        RecentFile1ToolStripMenuItem.Visible = True
+        RecentFile2ToolStripMenuItem.Text = Module1.Filen(2)
+        RecentFile2ToolStripMenuItem.Visible = True
+        RecentFile3ToolStripMenuItem.Text = Module1.Filen(3)
+        RecentFile3ToolStripMenuItem.Visible = True
+        RecentFile4ToolStripMenuItem.Text = Module1.Filen(4)
+        RecentFile4ToolStripMenuItem.Visible = True
         ' Entries are integers in the RGB() layout, where RGB(r, g, b) = r + g*256 + b*65536. For
         ' example, RGB(0, 0, 128) = 128*65536 = 8388608. Slots are assigned out of numeric order,
         ' but each of 1 to 14 is set exactly once.

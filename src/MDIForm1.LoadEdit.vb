@@ -1,10 +1,6 @@
 Partial Public Class MDIForm1
     Inherits System.Windows.Forms.Form
 
-    Private c As System.Windows.Forms.ToolStripMenuItem
-    Private f As System.Windows.Forms.ToolStripMenuItem
-    Private t As System.Windows.Forms.StatusStrip
-
     Private Sub MDIForm1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Any failure while reading settings jumps to err_1, so the settings after the failing
         ' line are never read and GenNew is skipped.
@@ -122,14 +118,14 @@ Partial Public Class MDIForm1
         ToolStripStatusLabel1.Text = "Not Defined"
         ' All four recent-file items are shown whether or not a path was saved, so an empty slot
         ' appears as a blank item.
-        ToolStripMenuItem7.Text = Filen(1)
-        ToolStripMenuItem7.Visible = True
-        ToolStripMenuItem8.Text = Filen(2)
-        ToolStripMenuItem8.Visible = True
-        ToolStripMenuItem9.Text = Filen(3)
-        ToolStripMenuItem9.Visible = True
-        ToolStripMenuItem10.Text = Filen(4)
-        ToolStripMenuItem10.Visible = True
+        RecentFile1ToolStripMenuItem.Text = Filen(1)
+        RecentFile1ToolStripMenuItem.Visible = True
+        RecentFile2ToolStripMenuItem.Text = Filen(2)
+        RecentFile2ToolStripMenuItem.Visible = True
+        RecentFile3ToolStripMenuItem.Text = Filen(3)
+        RecentFile3ToolStripMenuItem.Visible = True
+        RecentFile4ToolStripMenuItem.Text = Filen(4)
+        RecentFile4ToolStripMenuItem.Visible = True
 
         ' Both menu checks are set from MRight so that exactly one direction is ticked.
         Select Case MRight
@@ -156,10 +152,10 @@ err_1:
 
     End Sub
 
-    Private Sub ToolStripMenuItem7_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem7.Click
+    Private Sub RecentFile1ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RecentFile1ToolStripMenuItem.Click
         ' The menu item's text is the file path. Recent files always reopen as tab-delimited, with
         ' no lines skipped and filter 2.
-        Filename1 = ToolStripMenuItem7.Text
+        Filename1 = RecentFile1ToolStripMenuItem.Text
         Filter1 = 2
         Delimiter1 = vbTab
         Skip1 = 0
@@ -167,7 +163,7 @@ err_1:
 
     End Sub
 
-    Private Sub ClearSpreadToolStripMenuItem_Click(sender As Object, e As EventArgs)
+    Private Sub QAPIgneousPlutonicToolStripMenuItem_Click(sender As Object, e As EventArgs)
         Dim Grid1 As FlexCell.Grid
         Dim x As Short
 
@@ -211,9 +207,7 @@ err_1:
 
         Grid1 = ActiveMdiChild.ActiveControl
 
-        ' The value 1 is paired with moving down. The value 0 in MoveRight is paired with moving
-        ' right.
-        If Not Grid1 Is Nothing Then Grid1.EnterKeyMoveTo = 1
+        If Not Grid1 Is Nothing Then Grid1.EnterKeyMoveTo = FlexCell.EnterKeyMoveToEnum.NextRow
 
     End Sub
 
@@ -228,7 +222,7 @@ err_1:
 
         Grid1 = ActiveMdiChild.ActiveControl
 
-        If Not Grid1 Is Nothing Then Grid1.EnterKeyMoveTo = 0
+        If Not Grid1 Is Nothing Then Grid1.EnterKeyMoveTo = FlexCell.EnterKeyMoveToEnum.NextCol
 
     End Sub
 
@@ -252,7 +246,7 @@ done_undo:
         Exit Sub
 
 err_undo:
-        MsgBox("UnDo Error", 48, "Undo Error")
+        MsgBox("UnDo Error", MsgBoxStyle.Exclamation, "Undo Error")
 
     End Sub
 
@@ -283,24 +277,24 @@ err_undo:
         If Main Is Nothing Then Exit Sub
 
         Dim Grid1 As FlexCell.Grid
-        Dim XX As String
-        Dim ZZ As Integer
+        Dim Answer As String
+        Dim NewRows As Integer
 
         Grid1 = ActiveMdiChild.ActiveControl
 
         If Not Grid1 Is Nothing Then
             ' The prompt is pre-filled with the current row count. Cancel returns an empty string.
-            XX = InputBox("Warning! This operation may affect your data. Please input the number of rows, ranging from 1 to 10,000,000:", , Grid1.Rows)
-            If XX = "" Then Exit Sub
+            Answer = InputBox("Warning! This operation may affect your data. Please input the number of rows, ranging from 1 to 10,000,000:", , Grid1.Rows)
+            If Answer = "" Then Exit Sub
 
             ' Text that is not numeric gives 0, which the range check rejects.
-            ZZ = Val(XX)
-            If ZZ = Grid1.Rows Or ZZ < 1 Or ZZ > 10000000 Then
+            NewRows = Val(Answer)
+            If NewRows = Grid1.Rows Or NewRows < 1 Or NewRows > 10000000 Then
                 Exit Sub
             Else
                 ' Rows is set one above the entered count. For example, entering 50 gives Rows =
                 ' 51.
-                Grid1.Rows = ZZ + 1
+                Grid1.Rows = NewRows + 1
             End If
         End If
 
@@ -311,15 +305,15 @@ err_undo:
         If Main Is Nothing Then Exit Sub
 
         Dim Grid1 As FlexCell.Grid
-        Dim XX As String
-        Dim ZZ As Short
+        Dim Answer As String
+        Dim SortCol As Short
 
         Grid1 = ActiveMdiChild.ActiveControl
 
         If Not Grid1 Is Nothing Then
-            XX = InputBox("Please input the column to sort, ranging from 1 to 100:", , "1")
-            ZZ = CShort(XX)
-            ZZ = ZZ + 1
+            Answer = InputBox("Please input the column to sort, ranging from 1 to 100:", , "1")
+            SortCol = CShort(Answer)
+            SortCol = SortCol + 1
 
         End If
     End Sub
@@ -329,8 +323,8 @@ err_undo:
 
     End Sub
 
-    Private Sub ToolStripMenuItem8_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem8.Click
-        Filename1 = ToolStripMenuItem8.Text
+    Private Sub RecentFile2ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RecentFile2ToolStripMenuItem.Click
+        Filename1 = RecentFile2ToolStripMenuItem.Text
         Filter1 = 2
         Delimiter1 = vbTab
         Skip1 = 0
@@ -338,8 +332,8 @@ err_undo:
 
     End Sub
 
-    Private Sub ToolStripMenuItem9_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem9.Click
-        Filename1 = ToolStripMenuItem9.Text
+    Private Sub RecentFile3ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RecentFile3ToolStripMenuItem.Click
+        Filename1 = RecentFile3ToolStripMenuItem.Text
         Filter1 = 2
         Delimiter1 = vbTab
         Skip1 = 0
@@ -347,8 +341,8 @@ err_undo:
 
     End Sub
 
-    Private Sub ToolStripMenuItem10_Click(sender As Object, e As EventArgs) Handles ToolStripMenuItem10.Click
-        Filename1 = ToolStripMenuItem10.Text
+    Private Sub RecentFile4ToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles RecentFile4ToolStripMenuItem.Click
+        Filename1 = RecentFile4ToolStripMenuItem.Text
         Filter1 = 2
         Delimiter1 = vbTab
         Skip1 = 0

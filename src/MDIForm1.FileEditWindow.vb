@@ -1,9 +1,8 @@
 Partial Class MDIForm1
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
     Friend WithEvents ToolStripMenuItem11 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem13 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ListOfElementsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MoreWindowsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ListToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
@@ -50,7 +49,7 @@ L0:
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Open File Error")
     End Sub
 
-    Private Sub SaveAsToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSaveAs.Click
+    Private Sub mnuSaveAs_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSaveAs.Click
         On Error GoTo L0
         Dim SaveFileDialog As New SaveFileDialog
         SaveFileDialog.Filter = "Flexcell Files (*.flx)|*.flx|CrossSectionMS File (*.plt)|*.plt|Tab Delimited File (*.txt)|*.txt|Comma Delimited File (*.csv)|*.csv|Excel File (*.xls)|*.xls|XML File (*.xml)|*.xml|Adobe PDF File (*.pdf)|*.pdf|HTML File (*.html)|*.html|All Files (*.*)|*.*"
@@ -66,7 +65,7 @@ L0:
         MsgBox(Err.Description, MsgBoxStyle.Exclamation, "Save File Error")
     End Sub
 
-    Private Sub ExitToolsStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExitToolStripMenuItem.Click
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExitToolStripMenuItem.Click
         Me.Close()
     End Sub
 
@@ -133,10 +132,10 @@ L0:
         On Error GoTo L0
         Dim Msg As String = "Close Down Now?"
         Dim Title As String = "Exit Now?"
-        Dim Response As String = MessageBox.Show(Msg, Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        ' 6 is the value of DialogResult.Yes. Any other answer cancels the close and returns
+        Dim Response As DialogResult = MessageBox.Show(Msg, Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
+        ' Any answer other than Yes cancels the close and returns
         ' before any setting is written, so settings are saved only on a confirmed exit.
-        If Response = 6 Then
+        If Response = DialogResult.Yes Then
             e.Cancel = False
         Else
             e.Cancel = True

@@ -1,9 +1,9 @@
 Imports FlexCell
-Imports Tee
-Imports TeeChart
-Imports TeeChart.Styles
-Imports TeeChart.Functions
-Imports TeeChart.Draw3D
+Imports Steema
+Imports Steema.TeeChart
+Imports Steema.TeeChart.Styles
+Imports Steema.TeeChart.Functions
+Imports Steema.TeeChart.Drawing
 Imports System.Math
 Imports System.String
 Imports System.Windows.Forms
@@ -14,10 +14,6 @@ Imports System.Drawing
 Partial Public Class MDIForm1
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-
-#End Region
     ''' <summary>
     ''' Each chart handler shows the viewer first, then gives it a new Bitmap read from
     ''' AppPath\diagrams. If the file is missing, the Bitmap constructor throws and the exception
@@ -34,7 +30,7 @@ Partial Public Class MDIForm1
         ' AutoSize makes the picture box take the image's own pixel size.
         ShowPicture1.PictureBox1.SizeMode = PictureBoxSizeMode.AutoSize
     End Sub
-    Private Sub ToolStripMenuItem13_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem13.Click
+    Private Sub ListOfElementsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ListOfElementsToolStripMenuItem.Click
         Grainsize1 = True
         ShowPicture1.Show()
         GraphicsFile1 = AppPath + "\diagrams\Elements.jpg"
@@ -362,17 +358,16 @@ ErrHandler:
 ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
-    Private Sub ToolStripMenuItem14_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem14.Click
+    Private Sub RockClassificationWizardToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles RockClassificationWizardToolStripMenuItem.Click
         On Error GoTo ErrHandler
-        Dim ShellExecute As Integer
         ' With Wait set to False, Shell returns as soon as the wizard starts and does not wait for
         ' it to exit.
-        ShellExecute = Shell(AppPath + "/windows/wrwizard.exe", vbNormalFocus, False, -1)
+        Shell(AppPath + "/windows/wrwizard.exe", vbNormalFocus, False, -1)
         Exit Sub
 ErrHandler:
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
     End Sub
-    Private Sub ToolStripMenuItem15_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem15.Click
+    Private Sub HomePageToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles HomePageToolStripMenuItem.Click
         On Error GoTo ErrHandler
         Dim process1 As New System.Diagnostics.Process
         process1.StartInfo.UseShellExecute = True
@@ -388,19 +383,19 @@ ErrHandler:
     Private Sub AboutToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AboutToolStripMenuItem.Click
         AboutBox1.Show()
     End Sub
-    Private Sub ToolStripMenuItem18_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem18.Click
+    Private Sub SortToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SortToolStripMenuItem.Click
         Sort1.Show()
     End Sub
-    Private Sub ToolStripMenuItem17_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem17.Click
+    Private Sub SearchToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles SearchToolStripMenuItem.Click
         SearchFor.Show()
     End Sub
-    Private Sub ToolStripMenuItem16_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem16.Click
+    Private Sub UpdateToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles UpdateToolStripMenuItem.Click
         Webconn.Show()
     End Sub
     Private Sub DatabaseOptionsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DatabaseOptionsToolStripMenuItem.Click
         dbases.Show()
     End Sub
-    Private Sub EconomicMinerasToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles EconomicMinerasToolStripMenuItem.Click
+    Private Sub EconomicMineralsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles EconomicMineralsToolStripMenuItem.Click
         ' If the path is empty or cannot be opened, the database options form is shown
         ' so the path can be set. The five handlers below follow the same pattern.
         On Error GoTo ErrHandler
@@ -487,15 +482,12 @@ ErrHandler:
     Private Sub ToolStripMenuItem33_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem33.Click
     End Sub
     Private Sub AutoColorsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles AutoColorsToolStripMenuItem.Click
-        Dim value1 As Boolean
-        value1 = True
-        ' The menu tick and AutoColor are flipped together so they always agree; value1 is simply
-        ' True.
+        ' The menu tick and AutoColor are flipped together so they always agree.
         Select Case AutoColorsToolStripMenuItem.Checked
             Case False
                 AutoColorsToolStripMenuItem.Checked = True
                 AutoColor = True
-            Case value1
+            Case True
                 AutoColorsToolStripMenuItem.Checked = False
                 AutoColor = False
         End Select
@@ -504,10 +496,10 @@ ErrHandler:
     End Sub
     Private Sub mnuCore_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuCore.Click
     End Sub
-    Private Sub ClassificationPlotToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ClassificationPlotToolStripMenuItem.Click
+    Private Sub DrillHoleSampleMapToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DrillHoleSampleMapToolStripMenuItem.Click
         XYOpt.Show()
     End Sub
-    Private Sub InsertDiamindHeadingsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles InsertDiamindHeadingsToolStripMenuItem.Click
+    Private Sub InsertDrillholeHeadingsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles InsertDrillholeHeadingsToolStripMenuItem.Click
         Dim j As Short
         Dim ActiveGrid As Grid
         If Not Main Is Nothing Then
@@ -531,7 +523,7 @@ ErrHandler:
             End If
         End If
     End Sub
-    Private Sub ToolStripMenuItem6_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem6.Click
+    Private Sub InsertCrossSectionHeadingsToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles InsertCrossSectionHeadingsToolStripMenuItem.Click
         Dim j As Short
         Dim ActiveGrid As Grid
         If Not Main Is Nothing Then
@@ -562,10 +554,10 @@ ErrHandler:
         PlotFile1 = True
         SectOpt1.Show()
     End Sub
-    Private Sub ToolStripMenuItem1_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem1.Click
+    Private Sub DipCalculatorToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DipCalculatorToolStripMenuItem.Click
         AppDipCalc1.Show()
     End Sub
-    Private Sub ToolStripMenuItem2_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem2.Click
+    Private Sub TrueVerticalDepthCalculatorToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles TrueVerticalDepthCalculatorToolStripMenuItem.Click
         TrueDepth1.Show()
     End Sub
     Private Sub MDIForm1_MenuStart(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Me.MenuStart
@@ -576,10 +568,10 @@ ErrHandler:
     Private Sub ToolStripMenuItem11_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem11.Click
         DeactivateLicense()
     End Sub
-    Private Sub ToolStripMenuItem4_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem4.Click
+    Private Sub DemoCrossSectionToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DemoCrossSectionToolStripMenuItem.Click
         OpenDemo("drillhole2.plt")
     End Sub
-    Private Sub ToolStripMenuItem5_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ToolStripMenuItem5.Click
+    Private Sub DemoDrillHolePlotToolStripMenuItem_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles DemoDrillHolePlotToolStripMenuItem.Click
         OpenDemo("drillhole1.plt")
     End Sub
     ' Help > Demo Data: opens the demo file FileName of the data folder, the cross-section or the drill-hole plot one.
