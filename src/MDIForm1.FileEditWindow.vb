@@ -133,8 +133,8 @@ L0:
         Dim Msg As String = "Close Down Now?"
         Dim Title As String = "Exit Now?"
         Dim Response As DialogResult = MessageBox.Show(Msg, Title, MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-        ' Any answer other than Yes cancels the close and returns
-        ' before any setting is written, so settings are saved only on a confirmed exit.
+        ' Any answer other than Yes cancels the close and returns before any setting is written,
+        ' so settings are saved only on a confirmed exit.
         If Response = DialogResult.Yes Then
             e.Cancel = False
         Else
